@@ -1,0 +1,263 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+''' <summary>
+''' Form that sorts the shared CustomerCollection into meter records and other customers and
+''' cross-checks their link custom field in both directions. CustomerCollection is filled through
+''' CustomerQuerySub by PopulateCBOCustomer or PopulateCustomers.
+''' </summary>
+Friend Class frmCustomerMetersLists
+	Inherits System.Windows.Forms.Form
+	Dim row As Integer
+	Dim Col As Short
+    ''' <summary>
+    ''' Builds two name lists first, then runs a forward pass (customers to their meters) that
+    ''' records messages, then a reverse pass (meters to their links) that only collects mismatched
+    ''' records. The custom field name and the meter customer type both come from combo boxes on
+    ''' frmMain.
+    ''' </summary>
+    Private Sub chkMeterLinkCheck_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkMeterLinkCheck.Click
+        Dim sCustomerType As String
+        Dim cMeters, cMetersCustomer As Collection
+        Dim cMetersPosition, iMetersCustomerPosition, iMetersLinkNbrs, iMeterLinkQBFCErrors As Integer
+        Dim cNotMeterCust, cNotMeterCustMeterLinkErrors As Collection
+        CommonM.CollectionClear(cMeters)
+        CommonM.CollectionClear(cMetersCustomer)
+        CommonM.CollectionClear(cNotMeterCust)
+        CommonM.CollectionClear(cNotMeterCustMeterLinkErrors)
+        Dim iCollectionPement, iArrayPosition, x, sMeterLinkCustomerCnt As Integer
+        Dim custName, MeterLinkCustomerNme, sMeterLinkCustomer, AnswerToUpdate, s, sPreviousMeterLinkName As String
+        Dim sMeterLinkCustomerArr(), sMeterLinkCustomerQBFCErrorsArr(), sMeterLinkCustomerChoices(), sPreviousMeterLinkArr() As String
+        Dim j, ArrCnt As Integer
+        Dim aCustomerRet As Interop.QBFC16.ICustomerRet
+        Dim CustomerCnt As Short
+        ' CustomerCollection must already be loaded, because its Count is read here. ReDim(j)
+        ' gives j+1 slots (0 to j), so 40 customers yield arrays indexed 0 to 40, which is enough
+        ' for every name in either partition.
+        j = CustomerCollection.Count
+        ReDim sMeterLinkCustomerArr(j)
+        ReDim sMeterLinkCustomerChoices(j)
+        ReDim sMeterLinkCustomerQBFCErrorsArr(j)
+        ReDim sPreviousMeterLinkArr(j)
+        ' Customers whose type text differs from frmMain's meter type go to cMeters, with their
+        ' names in sMeterLinkCustomerArr. Customers of that type go to cMetersCustomer, with their
+        ' names in sMeterLinkCustomerChoices, so each name sits at one less than its one-based
+        ' collection index.
+        For Each CustomerRet In CustomerCollection
+            QBGetValFN(CustomerRet.CustomerTypeRef, sCustomerType)
+            If sCustomerType <> MeterBillingMgr.frmMain.cboCustomerTypeMeter.Text Then
+                cMeters.Add(CustomerRet)
+                sMeterLinkCustomerArr(cMetersPosition) = CustomerRet.FullName.GetValue
+                cMetersPosition = cMetersPosition + 1
+            Else
+                cMetersCustomer.Add(CustomerRet)
+                sMeterLinkCustomerChoices(iMetersCustomerPosition) = CustomerRet.FullName.GetValue
+                iMetersCustomerPosition = iMetersCustomerPosition + 1
+            End If
+        Next
+        ' Forward pass: for each non-meter customer that has custom fields, every meter named in
+        ' its link field must exist among the meter records and must link back to this customer's
+        ' full name.
+        For Each CustomerRet In cMeters
+            If CustomerRet.DataExtRetList Is Nothing Then
+            Else
+                custName = CustomerRet.FullName.GetValue()
+                CustomerCnt = CustomerRet.DataExtRetList.Count
+                For CustomerCnt = 0 To CustomerRet.DataExtRetList.Count - 1
+                    DataExtRet = CustomerRet.DataExtRetList.GetAt(CustomerCnt)
+                    DataExtName = DataExtRet.DataExtName.GetValue
+                    DataExtValue = DataExtRet.DataExtValue.GetValue
+                    If DataExtName = MeterBillingMgr.frmMain.cboCFCustMeterLink.Text Then
+                        ' The link field can hold several meter names joined by "~". For example,
+                        ' "M1~M2" splits into two entries with UBound 1, so x runs over 0 and 1.
+                        sAR = Split(DataExtValue, "~")
+                        sarCnt = UBound(sAR)
+                        For x = 0 To sarCnt
+                            ' Linear search of the meter names. When nothing matches, the For ends
+                            ' with iCollectionPement equal to iMetersCustomerPosition, which the
+                            ' next test treats as "not found".
+                            For iCollectionPement = 0 To iMetersCustomerPosition - 1
+                                If sAR(x) = sMeterLinkCustomerChoices(iCollectionPement) Then Exit For
+                            Next iCollectionPement
+                            If iCollectionPement >= iMetersCustomerPosition Then
+                                ' Each message lands in its own slot of the error array, because
+                                ' the index advances after every append.
+                                sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "Meter (" & sAR(x) & ") not found " & vbNewLine
+                                iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
+                            Else
+                                ' The Collection is one-based while the name array is zero-based,
+                                ' hence the +1 to fetch the matching meter record.
+                                aCustomerRet = cMetersCustomer(iCollectionPement + 1)
+                                If aCustomerRet.DataExtRetList Is Nothing Then
+                                    sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "no Meter custom field " & vbNewLine
+                                    iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
+                                Else
+                                    ArrCnt = aCustomerRet.DataExtRetList.Count
+                                    ' iCollectionPement is reused here as the counter over the
+                                    ' meter record's fields, since the found position has already
+                                    ' been used to fetch the record.
+                                    For iCollectionPement = 0 To aCustomerRet.DataExtRetList.Count - 1
+                                        s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtName.GetValue()
+                                        If s = MeterBillingMgr.frmMain.cboCFCustMeterLink.Text Then
+                                            s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtValue.GetValue()
+                                            ' A meter links back correctly only when its own link
+                                            ' field equals this customer's full name in full. A
+                                            ' meter linked to "Smith" while the customer is
+                                            ' "Smith:Job1" counts as a mismatch.
+                                            If s <> custName Then
+                                                cNotMeterCustMeterLinkErrors.Add(CustomerRet)
+                                                sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "Meter does not match (" & sAR(x) & ") " & vbNewLine
+                                                iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
+                                            End If
+                                            ' Jumping to the label leaves all nested loops as soon
+                                            ' as one meter's back link has been compared. The
+                                            ' remaining meter names and fields of this customer
+                                            ' are not examined, and the customer is added to the
+                                            ' error collection at most once.
+                                            GoTo GetOutCust
+                                        End If
+                                    Next
+                                End If
+                            End If
+                        Next
+                    End If
+                Next
+            End If
+GetOutCust:
+        Next
+        ' Reverse pass over meter records. Their link names are looked up in the same meter-name
+        ' list. A name that is not found is passed over without a message, and a mismatch only
+        ' adds the record to the collection, with no text recorded.
+        For Each CustomerRet In cMetersCustomer
+            If CustomerRet.DataExtRetList Is Nothing Then
+            Else
+                custName = CustomerRet.FullName.GetValue()
+                CustomerCnt = CustomerRet.DataExtRetList.Count
+                For CustomerCnt = 0 To CustomerRet.DataExtRetList.Count - 1
+                    DataExtRet = CustomerRet.DataExtRetList.GetAt(CustomerCnt)
+                    DataExtName = DataExtRet.DataExtName.GetValue
+                    DataExtValue = DataExtRet.DataExtValue.GetValue
+                    If DataExtName = MeterBillingMgr.frmMain.cboCFCustMeterLink.Text Then
+                        sAR = Split(DataExtValue, "~")
+                        sarCnt = UBound(sAR)
+                        For x = 0 To sarCnt
+                            For iCollectionPement = 0 To iMetersCustomerPosition - 1
+                                If sAR(x) = sMeterLinkCustomerChoices(iCollectionPement) Then Exit For
+                            Next iCollectionPement
+                            If iCollectionPement >= iMetersCustomerPosition Then
+                                iCollectionPement = iCollectionPement
+                            Else
+                                aCustomerRet = cMetersCustomer(iCollectionPement + 1)
+                                If aCustomerRet.DataExtRetList Is Nothing Then
+                                Else
+                                    ArrCnt = aCustomerRet.DataExtRetList.Count
+                                    For iCollectionPement = 0 To aCustomerRet.DataExtRetList.Count - 1
+                                        s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtName.GetValue()
+                                        If s = MeterBillingMgr.frmMain.cboCFCustMeterLink.Text Then
+                                            s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtValue.GetValue()
+                                            If s <> custName Then
+                                                cNotMeterCustMeterLinkErrors.Add(CustomerRet)
+                                            End If
+                                            ' Same early exit as the forward pass: one back-link
+                                            ' comparison per meter record, then on to the next
+                                            ' record.
+                                            GoTo GetOutCustomer
+                                        End If
+                                    Next
+                                End If
+                            End If
+                        Next
+                    End If
+                Next
+            End If
+GetOutCustomer:
+        Next
+        ' Total of customers and meter records gathered by both passes. Each appears at most once
+        ' because of the early exits.
+        iMetersLinkNbrs = cNotMeterCustMeterLinkErrors.Count
+        If iMetersLinkNbrs > 0 Then
+            For Each CustomerRet In cNotMeterCustMeterLinkErrors
+            Next
+        End If
+    End Sub
+    Private Sub cmdGetCustomers_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGetCustomers.Click
+    End Sub
+    Private Sub cmdReturn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdReturn.Click
+        Me.Close()
+    End Sub
+    ''' <summary>
+    ''' Always returns True.
+    ''' </summary>
+    Function Logical_Form_Load() As Boolean
+        Logical_Form_Load = True
+        Exit Function
+    End Function
+    Private Sub frmCustomerMetersLists_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        Dim x, j, i As Integer
+        Dim s, sName, ParentRefFN As String
+        lblCopyright.Text = My.Application.Info.Copyright
+        ' Overrides the designer's SelectedIndex of 1 so the form opens on the Customers tab.
+        SSTab1.SelectedIndex = 0 ' Select the Customer Page
+    End Sub
+    Private Sub PopulateCBOCustomer()
+        Dim x, j As Integer
+        Dim s, sName, ParentRefFN As String
+        cboCustomer.Items.Clear()
+        ' The leading blank entry lets the box show no customer selected.
+        cboCustomer.Items.Add("")
+        ' The query runs only when no collection is cached, so later calls reuse the loaded list.
+        ' If the query fails, the box keeps only the blank entry.
+        If CustomerCollection Is Nothing Then
+            If Not CustomerQuerySub("", "", "", dravaLorMeterBillingM.DataExtOwner, qbCommonQBOV3.ENActiveStatus.asActiveOnly, False, True, 50, "ListID,TimeCreated,TimeModified,EditSequence,Name,FullName,IsActive,ParentRef,Sublevel,CompanyName,Salutation,FirstName,MiddleName,LastName,Suffix,BillAddress,BillAddressBlock,ShipAddress,ShipAddrBlock,PrintAs,Phone,Mobile,Pager,AltPhone,Fax,Email,Contact,AltContact,CustomerTypeRef,TermsRef,SalesRepRef,Balance,TotalBalance,SalesTaxCodeRef,ItemSalesTaxRef,SalesTaxCountry,ResaleNumber, AccountNumber, CreditLimit, PreferredPaymentMethodRef, CreditCardInfo, JobStatus, JobStartDate, JobProjectedEndDate, JobEndDate, JobDesc, JobTypeRef, Notes, IsStatementWithParent,DeliveryMethod,PriceLevelRef,DataExtRet,PreferredDeliveryMethod,DataExtentRet", CustomerCollection, Nothing, "") Then
+                Exit Sub
+            End If
+        End If
+        For Each CustomerRet In CustomerCollection
+            ' IsActive is read as text. CommonM.B defaults to True and takes that text when it is
+            ' non-empty. Only customers whose text converts to True are listed.
+            QBGetVal(CustomerRet.IsActive, s, False)
+            CommonM.B = True
+            If s <> "" Then CommonM.B = s
+            If s Then
+                sName = CustomerRet.FullName.GetValue()
+                cboCustomer.Items.Add(sName)
+            End If
+        Next
+    End Sub
+    Private Sub PopulateCustomers(ByRef pType As String, ByRef pGrd As DataGridView)
+        ' The Do block runs once and always reloads the shared CustomerCollection. This differs
+        ' from PopulateCBOCustomer, which reuses a loaded collection.
+        Do
+            On Error GoTo Err_Renamed
+            If Not CustomerQuerySub("", "", "", dravaLorMeterBillingM.DataExtOwner, qbCommonQBOV3.ENActiveStatus.asActiveOnly, False, True, 50, "ListID,TimeCreated,TimeModified,EditSequence,Name,FullName,IsActive,ParentRef,Sublevel,CompanyName,Salutation,FirstName,MiddleName,LastName,Suffix,BillAddress,BillAddressBlock,ShipAddress,ShipAddrBlock,PrintAs,Phone,Mobile,Pager,AltPhone,Fax,Email,Contact,AltContact,CustomerTypeRef,TermsRef,SalesRepRef,Balance,TotalBalance,SalesTaxCodeRef,ItemSalesTaxRef,SalesTaxCountry,ResaleNumber, AccountNumber, CreditLimit, PreferredPaymentMethodRef, CreditCardInfo, JobStatus, JobStartDate, JobProjectedEndDate, JobEndDate, JobDesc, JobTypeRef, Notes, IsStatementWithParent,DeliveryMethod,PriceLevelRef,DataExtRet,PreferredDeliveryMethod,DataExtentRet", CustomerCollection, Nothing, "") Then
+                Exit Sub
+            End If
+            Exit Do
+        Loop
+Exit_Err_Renamed:
+        Exit Sub
+Err_Renamed:
+        ' Shows the error number in hex next to its description in lblMsg. Resume then re-runs the
+        ' statement that raised the error. In testing mode, Stop breaks into the debugger before
+        ' that retry.
+        Ern = Err.Number
+        Erd = Err.Description
+        Msg = "cmd Test if there err=" & Erd & " Hex(" & VB.Hex(Ern) & ") " & Erd
+        If MyTesting Then Stop : Resume
+        lblMsg.Text = Msg
+        Resume
+    End Sub
+    ''' <summary>
+    ''' The button is hidden in the designer. Both it and the customer grid double-click handler
+    ''' route to GoToQBFromCust.
+    ''' </summary>
+    Private Sub cmdGoToQB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGoToQB.Click
+        GoToQBFromCust()
+    End Sub
+    Private Sub grdCustomers_DblClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        GoToQBFromCust()
+    End Sub
+    Private Sub GoToQBFromCust()
+        Dim x As Short
+    End Sub
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents _txtWordingTieredOrder_0 As System.Windows.Forms.TextBox
+    Public WithEvents _txtWordTiered_7 As System.Windows.Forms.TextBox
+    Public WithEvents _txtWordTiered_6 As System.Windows.Forms.TextBox
+    Public WithEvents _txtWordTiered_5 As System.Windows.Forms.TextBox
+    Public WithEvents _txtWordTiered_4 As System.Windows.Forms.TextBox
+    Public WithEvents _txtWordTiered_3 As System.Windows.Forms.TextBox
+    Public WithEvents _txtWordTiered_2 As System.Windows.Forms.TextBox
+    Public WithEvents _txtWordTiered_1 As System.Windows.Forms.TextBox
+    Public WithEvents _txtWordTiered_0 As System.Windows.Forms.TextBox
+    Public WithEvents _lblWordingTiered_8 As System.Windows.Forms.Label
+    Public WithEvents _lbl_6 As System.Windows.Forms.Label
+    Public WithEvents lblWordingTieredSep As System.Windows.Forms.Label
+    Public WithEvents _lblWordingTiered_7 As System.Windows.Forms.Label
+    Public WithEvents _lblWordingTiered_6 As System.Windows.Forms.Label
+    Public WithEvents _lblWordingTiered_5 As System.Windows.Forms.Label
+    Public WithEvents _lblWordingTiered_4 As System.Windows.Forms.Label
+    Public WithEvents _lblWordingTiered_3 As System.Windows.Forms.Label
+    Public WithEvents _lblWordingTiered_2 As System.Windows.Forms.Label
+    Public WithEvents _lblWordingTiered_1 As System.Windows.Forms.Label
+    Public WithEvents _lblWordingTiered_0 As System.Windows.Forms.Label
+    Public WithEvents fraWordingTieredPricing As System.Windows.Forms.GroupBox
+    Public WithEvents txtWordEqualSign As System.Windows.Forms.TextBox
+    Public WithEvents txtWordMinusSign As System.Windows.Forms.TextBox
+    Public WithEvents chkPutInLessEq As System.Windows.Forms.CheckBox
+    Public WithEvents txtAmtFormat As System.Windows.Forms.TextBox
+    Public WithEvents txtWordSalesTax As System.Windows.Forms.TextBox
+    Public WithEvents txtWordCredit As System.Windows.Forms.TextBox
+    Public WithEvents _lbl_7 As System.Windows.Forms.Label
+    Public WithEvents _Label1_4 As System.Windows.Forms.Label
+    Public WithEvents _Label1_3 As System.Windows.Forms.Label
+    Public WithEvents _lbl_4 As System.Windows.Forms.Label
+    Public WithEvents _lbl_3 As System.Windows.Forms.Label
+    Public WithEvents _Label1_2 As System.Windows.Forms.Label
+    Public WithEvents _Label1_1 As System.Windows.Forms.Label
+    Public WithEvents _Label1_0 As System.Windows.Forms.Label
+    Public WithEvents _fraBase_1 As System.Windows.Forms.GroupBox
+    Public WithEvents _SSTab1_TabPage1 As System.Windows.Forms.TabPage
+    Public WithEvents optViewLogNotePad As System.Windows.Forms.RadioButton
+    Public WithEvents optViewLogExcel As System.Windows.Forms.RadioButton
+    Public WithEvents optViewLogDefault As System.Windows.Forms.RadioButton
+    Public WithEvents optViewLogWithin As System.Windows.Forms.RadioButton
+    Public WithEvents _Frame5_5 As System.Windows.Forms.GroupBox
+    Public WithEvents chkOpenUnattended As System.Windows.Forms.CheckBox
+    Public WithEvents chkPutQtyInService As System.Windows.Forms.CheckBox
+    Public WithEvents _fraBase_2 As System.Windows.Forms.GroupBox
+    Public WithEvents _SSTab1_TabPage2 As System.Windows.Forms.TabPage
+    Public WithEvents chkCurrentReadingDoesntHaveDate As System.Windows.Forms.CheckBox
+    Public WithEvents _fraBase_3 As System.Windows.Forms.GroupBox
+    Public WithEvents _SSTab1_TabPage3 As System.Windows.Forms.TabPage
+    Public WithEvents SSTab1 As System.Windows.Forms.TabControl
+    Public WithEvents lblCopyright As System.Windows.Forms.Label
+    Public WithEvents lblMsg As System.Windows.Forms.Label
+End Class

@@ -1,7 +1,6 @@
 Partial Module CommonM
     '2016-07-08 making release r401
 
-    Public Const Ts2 As String = vbTab & vbTab
 
     Private i As Double
 

@@ -5,8 +5,6 @@ Partial Module CommonM
 
 #Region "Globals"
 
-    Public Const TS3 As String = vbTab & vbTab & vbTab
-    Public Const Ts4 As String = vbTab & vbTab & vbTab & vbTab
 
 #End Region
     ''' <summary>
@@ -325,7 +323,7 @@ EndErr:
             dTestMonth = TestMonth
             sYear = Year(dTestMonth)
             If Len(sYear) = 2 Then sYear = "20" & sYear
-            TestMonth = VB6.Format(Year(dTestMonth), "0000") & "-" & Format(Month(dTestMonth), "00") & "-" & VB6.Format(Day(dTestMonth), "00")
+            TestMonth = VB6.Format(Year(dTestMonth), "0000") & "-" & Format(Month(dTestMonth), "00") & "-" & VB6.Format(DateAndTime.Day(dTestMonth), "00")
             pTo = TestMonth
             Return True
         End If

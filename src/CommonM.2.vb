@@ -17,7 +17,6 @@ Partial Module CommonM
 
     Public Const US As String = "US"
     ''''''''''''''''''''''''''Not changeable without errors ''''''''''''''''''''''''''''''''
-    Public Const NL As String = vbNewLine
 
     Private r As String
 #End Region
@@ -311,7 +310,7 @@ L6:
     ''' </summary>
     Function FixDateMDY(Optional ByRef pFrom As String = "", Optional ByRef pOutMMDDYY As String = "",
     Optional ByRef pOutMMDDYYYY As String = "", Optional ByRef pOutShort As String = "", Optional ByRef pOutLong As String = Nothing, Optional ByRef pFormat As String = US) As Boolean
-        Dim bIsDate As Boolean, s As String, iDatearS, s0 As String, s1 As String, s2 As String, s3 As String, s4 As String, yyyy As String, yy As String, mm As String, dd As String
+        Dim bIsDate As Boolean, s As String, iDatearS() As String, s0 As String, s1 As String, s2 As String, s3 As String, s4 As String, yyyy As String, yy As String, mm As String, dd As String
         Dim m As Short, d As Short, Y As Short, big As Short
         Dim mmddyy As String, mmddyyyy As String, MMddyys As String, mmddyyyys As String
         On Error GoTo L7

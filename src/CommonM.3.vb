@@ -11,6 +11,12 @@ Partial Module CommonM
     '                           Debug routines
     '----------------------------------------------------------------------------
 
+    ''' <summary>
+    ''' Light trace to the debugger output with a time stamp; writes no log file (fnDebug does that).
+    ''' </summary>
+    Public Sub Dbg(ByVal pMsg As String)
+        System.Diagnostics.Debug.WriteLine(Format(Now, "HH:mm:ss.fff") & " " & pMsg)
+    End Sub
     Public Function fnDebug(ByRef pID As String, Optional pLevel As Short = 5,
                    Optional pJustData As Boolean = False,
                    Optional pOpen As Boolean = True, Optional pClose As Boolean = True,
@@ -497,6 +503,8 @@ GetOut:
             iniChanged = True : SaveSettingsDoIt(frmCustomerClose)
 
             iniChanged = True : SaveSettingsDoIt(frmReadings)
+
+            iniChanged = True : SaveSettingsDoIt(frmSettingsBase)
 
             ' frmMeterProbes is the only form given False, True as extra arguments.
             iniChanged = True : SaveSettingsDoIt(frmMeterProbes, False, True)

@@ -16,7 +16,6 @@ Imports MeterBillingMgr.dravaLorMeterBillingM
 Partial Module CommonM
 #Region "Variables"
 
-    Public Const NL As String = vbNewLine
 
 #End Region
 

@@ -6,7 +6,6 @@ Imports System.Security.Cryptography
 
 Partial Module CommonM
 
-    Public Const NL As String = vbNewLine
 
 ''' <summary>
 ''' Returns True only when a message box was shown, and the user's reply is left in retB; when

@@ -4,12 +4,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module CommonM
 
-    Public Const NL As String = vbNewLine
 
-    ''' <summary>
-    ''' Five tabs placed before the message when it is posted to a results tab.
-    ''' </summary>
-    Public Const TS5 As String = vbTab & vbTab & vbTab & vbTab & vbTab
     Private bFlag As Boolean
     Private wFlag As Boolean
 
@@ -349,7 +344,7 @@ FixAmtErr:
     ''' two, so month 3 becomes 03.
     ''' </summary>
     Function YYYYmmDD(ByRef pDate As Date) As String
-        YYYYmmDD = VB6.Format(Year(pDate), "0000") & "-" & Format(Month(pDate), "00") & "-" & VB6.Format(Day(pDate), "00")
+        YYYYmmDD = VB6.Format(Year(pDate), "0000") & "-" & Format(Month(pDate), "00") & "-" & VB6.Format(DateAndTime.Day(pDate), "00")
     End Function
 
     ''' <summary>

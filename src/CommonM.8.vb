@@ -71,7 +71,7 @@ L6:
 
     ' Errors raised by SetPVEnables come back to the handler below, which passes its message to
     ' CloseWmsg.
-    SetPVEnables(pForm, pTesting, pSetOff)
+    SetPVEnables(pForm, Nothing, pTesting, pSetOff)
 
     Exit Function
 L0:

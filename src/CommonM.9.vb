@@ -321,7 +321,7 @@ PgmExit:
         ' pDate is used only if it is non-empty and parses as a date; otherwise today's date is
         ' kept.
         If pDate <> "" And IsDate(pDate) Then tDate = CDate(pDate)
-        tRet = Format(Year(tDate), "0000") & Format(Month(tDate), "00") & Format(Day(tDate), "00")
+        tRet = Format(Year(tDate), "0000") & Format(Month(tDate), "00") & Format(DateAndTime.Day(tDate), "00")
         ' A Date with a non-zero time converts to text with a space before the time, so the space
         ' shows that pDate carried its own time.
         tDateStr = CStr(tDate)

@@ -273,6 +273,25 @@ Partial Module CommonM
     Public Const AddrMaxEn As Short = 16
     Public BAddrAR() As String
     Public SAddrAR() As String
+    ''' <summary>
+    ''' The current customer's custom fields, one "name" &amp; tab &amp; "value" per entry with an empty
+    ''' last slot; filled by CustomerLoadAddrIntoArrays with BAddrAR and SAddrAR.
+    ''' </summary>
+    Public DataExtsStrAR() As String
+    ''' <summary>
+    ''' fnDebug levels; a message is logged when its level is at or below DebugLevel (5 by default).
+    ''' </summary>
+    Public Enum DBLt As Short
+        Critical = 1
+        Err = 2
+        Warning = 3
+        Info = 5
+        Detail = 9
+    End Enum
+    ''' <summary>
+    ''' VB6 colour constant green (OLE colour, for ColorTranslator.FromOle).
+    ''' </summary>
+    Public Const vbGreen As Integer = &HFF00
 
 
     '
@@ -573,6 +592,11 @@ Partial Module CommonM
     Public Const pvPlatinum As Short = 8
     Public Const pvDiamond As Short = 9
     Public Const pvTrialExpired As Short = 0 '...this refers to the db pv, key pv will go pvlite
+    ''' <summary>
+    ''' Put into thisPV right after a desktop company file is opened through the API, before the
+    ''' licence check sets the real level. Outside the pv range, so it is never taken for an edition.
+    ''' </summary>
+    Public Const API_QuickBooks As Short = -1
     ''' <summary>
     ''' Nothing for a Date is the default DateTime value, DateTime.MinValue. Comparing a Date field
     ''' with DateNilCon therefore tests whether it was ever assigned.

@@ -34,6 +34,17 @@ Public Class OAuthPopupIENew
         AddHandler Load, AddressOf OAuthPopupIE_Load
     End Sub
     ''' <summary>
+    ''' A login process that failed to start leaves CurrOAuthDelegate unset; nothing can then close
+    ''' the dialog, so it closes itself with Cancel.
+    ''' </summary>
+    Private Sub OAuthPopupIE_Load(sender As Object, e As EventArgs)
+        CommonM.fnDebug("OAuth Popup Load started=" & (CurrOAuthDelegate IsNot Nothing), 5, False, True, True, False, False, False, 3000000)
+        If CurrOAuthDelegate Is Nothing Then
+            DialogResult = DialogResult.Cancel
+            Close()
+        End If
+    End Sub
+    ''' <summary>
     ''' On a failed start, the reason goes to the shared status label and CurrOAuthDelegate is left
     ''' unset. On success, the label is cleared and the delegate points at LoginProcessCallBack.
     ''' </summary>
@@ -45,7 +56,7 @@ Public Class OAuthPopupIENew
         ' a non-empty browser argument.
         If pUseBrowser.StartsWith("-") OrElse pUseBrowser = "" Then pUseBrowser = " "
         'Begin Login
-        CurrLoginProcess = New OAuthToLoginProcess(8, pItemOutMs, CommonM.ProdPath, pUseBrowser)
+        CurrLoginProcess = New OAuthToLoginProcess(8, pItemOutMs, CommonM.ProdPath, pUseBrowser, qbCommonOAuth2.OAuth2URL)
         If CurrLoginProcess.Start(lOutReason) = False Then
             CommonM.lblMsgCurr.Text = lOutReason
         Else

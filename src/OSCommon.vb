@@ -122,6 +122,17 @@ Module OSCommon
     Public WindowsRegistryDateTimeFormat As String 'v12.8 format for reg date & time so further DB input is yyyy-MM-dd hh:mm               
     Private Declare Function RegCloseKey Lib "advapi32.dll" (ByVal lngRootKey As Integer) As Integer
     Public ScriptsThrd As Threading.Thread = Nothing 'v15.5 still in testing
+    ''' <summary>
+    ''' Body of ScriptsThrd, started while the connect dialog is up to answer browser script-error
+    ''' dialogs. This build uses no embedded Internet Explorer, so no such dialog can appear: it only
+    ''' logs and ends. It touches no form control.
+    ''' </summary>
+    Public Sub ScriptErrs()
+        Try
+            fnDebug("Script Errs thread: no browser script dialogs to answer", 5)
+        Catch ex As Exception
+        End Try
+    End Sub
     '-----------------------------------------------
     Public Function DoEnviron() As Boolean
         Dim S As String = ""
@@ -138,8 +149,8 @@ Module OSCommon
         If RegisteredOrg Is Nothing Then
             RegisteredOrg = ""
         End If
-        osProductName = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows NT\CurrentVersion\", "ProductName", "").ToString()
-        OSCurrentVersion = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows NT\CurrentVersion", "CurrentVersion", "").ToString()
+        osProductName = CStr(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows NT\CurrentVersion\", "ProductName", ""))
+        OSCurrentVersion = CStr(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows NT\CurrentVersion", "CurrentVersion", ""))
         'v12.8a registryDateTimeFormat
         RegistryDateFormat = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Control Panel\International\", "sShortDate", "")
         t = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Control Panel\International\", "sShortTime", "")

@@ -24,6 +24,15 @@ Module ProductCompanies
     ''' </summary>
     Public ProductTotalCompaniesSupported As Integer = 1
     ''' <summary>
+    ''' Companies per licence in effect, from the update reply or the registration; 0 is taken as 1
+    ''' and a negative value means multiple companies are not supported.
+    ''' </summary>
+    Public ProductMaxCompanies As Short = 1
+    ''' <summary>
+    ''' Additional licences in effect, from the update reply or the registration.
+    ''' </summary>
+    Public ProductMaxAddtlLicences As Short = 0
+    ''' <summary>
     ''' Replacement for backslashes in names and file names; both the update path and GetCompanyNdx
     ''' apply it, so stored entries and search keys take the same form.
     ''' </summary>

@@ -515,4 +515,91 @@ L0:     Ern = Err.Number() : Erd = Err.Description()
                          "Hit YES to continue, NO to terminate", MsgBoxStyle.YesNo,
                          7, False, False, 0, 0, Nothing, False, Nothing, 1, False, False)
     End Function
+    ''' <summary>
+    ''' Field codes of the IIF cache columns: indexes into sNdxAR, TheNdxAR and IIFNamesAR.
+    ''' fCUSTFLD1 to fCUSTFLD15 are 15 consecutive codes, one per CUSTFLDn column.
+    ''' </summary>
+    Public Const fNAME As Short = 1
+    Public Const fListID As Short = 2
+    Public Const fINVITEMTYPE As Short = 3
+    Public Const fPRICE As Short = 4
+    Public Const fCOST As Short = 5
+    Public Const fDESC As Short = 6
+    Public Const fISPASSEDTHRU As Short = 7
+    Public Const fPREFVEND As Short = 8
+    Public Const fHIDDEN As Short = 9
+    Public Const fINUSE As Short = 10
+    Public Const fINDEX As Short = 11
+    Public Const fLABEL As Short = 12
+    Public Const fCUSTFLD1 As Short = 13
+    Public Const fCUSTFLD15 As Short = fCUSTFLD1 + 14
+    ''' <summary>
+    ''' IIF column name of each field code, filled by CommonHeaderHouseKeeperIIF.
+    ''' </summary>
+    Private IIFNamesAR() As String
+    ''' <summary>
+    ''' Column map of the last header row read (-1 = column absent).
+    ''' </summary>
+    Private tNdxAR() As Short
+    ''' <summary>
+    ''' Column map per record type (header name without "!"), so data rows of a type read with
+    ''' their own header's layout.
+    ''' </summary>
+    Private HdrNdxD As New Dictionary(Of String, Short())
+
+    ''' <summary>
+    ''' Start of a cache load: names every field code's IIF column and marks every column as
+    ''' absent (-1) in sNdxAR, tNdxAR and TheNdxAR.
+    ''' </summary>
+    Private Sub CommonHeaderHouseKeeperIIF()
+        Dim i As Short
+        IIFNamesAR(fNAME) = "NAME" : IIFNamesAR(fListID) = "LISTID" : IIFNamesAR(fINVITEMTYPE) = "INVITEMTYPE"
+        IIFNamesAR(fPRICE) = "PRICE" : IIFNamesAR(fCOST) = "COST" : IIFNamesAR(fDESC) = "DESC"
+        IIFNamesAR(fISPASSEDTHRU) = "ISPASSEDTHRU" : IIFNamesAR(fPREFVEND) = "PREFVEND" : IIFNamesAR(fHIDDEN) = "HIDDEN"
+        IIFNamesAR(fINUSE) = "INUSE" : IIFNamesAR(fINDEX) = "INDEX" : IIFNamesAR(fLABEL) = "LABEL"
+        For i = fCUSTFLD1 To fCUSTFLD15
+            IIFNamesAR(i) = "CUSTFLD" & (i - fCUSTFLD1 + 1)
+        Next
+        ReDim TheNdxAR(UBound(sNdxAR))
+        For i = 0 To UBound(sNdxAR)
+            sNdxAR(i) = -1 : tNdxAR(i) = -1 : TheNdxAR(i) = -1
+        Next
+        HdrNdxD.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Marks every column as absent before a header row is mapped.
+    ''' </summary>
+    Private Sub Resetflds()
+        For i As Short = 0 To UBound(sNdxAR)
+            sNdxAR(i) = -1
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Maps the header row in Flds: each known column name sets sNdxAR(code) to its column. The
+    ''' cache writer's INVTYPE is taken as INVITEMTYPE. The map is kept for the header's record type.
+    ''' </summary>
+    Private Sub DoCommonHdr()
+        Dim i As Short, j As Short, ColNm As String
+        For i = 1 To iFlds
+            ColNm = UCase(Trim(Flds(i)))
+            If ColNm = "INVTYPE" Then ColNm = "INVITEMTYPE"
+            If ColNm = "" Then Continue For
+            For j = 0 To UBound(IIFNamesAR)
+                If IIFNamesAR(j) = ColNm Then sNdxAR(j) = i : Exit For
+            Next
+        Next
+        tNdxAR = VB6.CopyArray(sNdxAR)
+        HdrNdxD(UCase(Mid(Flds(0), 2))) = tNdxAR
+    End Sub
+
+    ''' <summary>
+    ''' Makes sNdxAR the column map of the current data row's record type (Flds(0)) when a header
+    ''' of that type was read; otherwise the last header's map stays.
+    ''' </summary>
+    Private Sub GetDynaNdxAR()
+        Dim Map() As Short = Nothing
+        If HdrNdxD.TryGetValue(UCase(Flds(0)), Map) Then sNdxAR = VB6.CopyArray(Map)
+    End Sub
 End Module

@@ -128,8 +128,8 @@ Public Declare Function SetFileAttributes Lib "kernel32.dll" _
     Public Const SkeyStart As Short = 3
     Const SupportEmail As String = "support@vendor.example"
     Const SalesEmail As String = "sales@vendor.example"
-    Const ContactSupport As String = "contact " & TheName & " Support " & SupportEmail
-    Const ContactSales As String = "contact " & TheName & " Sales " & SalesEmail
+    ReadOnly ContactSupport As String = "contact " & TheName & " Support " & SupportEmail
+    ReadOnly ContactSales As String = "contact " & TheName & " Sales " & SalesEmail
 
     Public AntiPirFilePath As String
     Public AntiPirFilePathNew As String
@@ -984,7 +984,7 @@ ExitOtherUtil:
             Mid(sKey62NotCoded, I, 1) = Mid(AlfaNum, rint, 1)
         Next
         sMM = VB6.Format(Month(UseTodaysDate), "00")
-        sDD = VB6.Format(Day(UseTodaysDate), "00")
+        sDD = VB6.Format(DateAndTime.Day(UseTodaysDate), "00")
         I = Year(UseTodaysDate)
         If I > 2000 Then
             I = I - 2000

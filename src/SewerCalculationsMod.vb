@@ -1,6 +1,7 @@
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports Microsoft.Office.Interop
 Imports QBFC16Lib
+Imports Interop.QBFC16
 Imports System.Math
 Imports Intuit.Ipp.Data
 Imports Intuit.Ipp.DataService

@@ -268,7 +268,7 @@ get0:
 
             ' cnt is never assigned in this function, so DataExt is always resized to a single
             ' slot.
-            ReDim DataExt(cnt)
+            ReDim qbCommonQBOV3.DataExt(cnt)
 
             ' With no data extensions the array keeps one empty slot, so callers can still index
             ' element 0.

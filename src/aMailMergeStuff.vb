@@ -571,14 +571,14 @@ L1:
         ' Otherwise the raw text from QuickBooks is written unchanged.
         If IsDate(Sc) Then
             Dt = Sc
-            Sc = Format(Month(Dt), "00") & "/" & Format(Day(Dt), "00") & "/" & Right(Format(Year(Dt), "00"), 2)
+            Sc = Format(Month(Dt), "00") & "/" & Format(DateAndTime.Day(Dt), "00") & "/" & Right(Format(Year(Dt), "00"), 2)
         End If
         sTar(MailMInvDateEn) = Sc
 
         ' The due date is written as the late-after date in the same two-digit month/day/year
         ' form.
         Dt1 = pInvRet.DueDate.GetValue()
-        sTar(MailMLateAferDateEn) = Format(Month(Dt1), "00") & "/" & Format(Day(Dt1), "00") & "/" & Right(Format(Year(Dt1), "00"), 2)
+        sTar(MailMLateAferDateEn) = Format(Month(Dt1), "00") & "/" & Format(DateAndTime.Day(Dt1), "00") & "/" & Right(Format(Year(Dt1), "00"), 2)
         ' The late amount is the late fee plus this invoice amount, and the late fee column is the
         ' fee alone. Either can be replaced below by a matching custom field value.
         sTar(MailMLateAfterAmtEn) = Format(LateAfterNewChargesDbl + D, frmSettings.txtAmtFormat.Text)
@@ -590,7 +590,7 @@ L1:
             Dt1 = LastReceivePaymentRet.TxnDate.GetValue()
             ' Taking the rightmost two characters of the year gives the same two-digit year as the
             ' other dates without using Format.
-            Sc = Format(Month(Dt1), "00") & "/" & Format(Day(Dt1), "00") & "/" & Right((Year(Dt1)), 2)
+            Sc = Format(Month(Dt1), "00") & "/" & Format(DateAndTime.Day(Dt1), "00") & "/" & Right((Year(Dt1)), 2)
             sTar(MailMPaymentLastDateEn) = Sc
             sTar(MailMPaymentLastAmtEn) = Format(LastReceivePaymentRet.TotalAmount.GetValue(), frmSettings.txtAmtFormat.Text)
         End If
@@ -762,7 +762,7 @@ L1:
         ' The due date is fetched again into Dt1 for the due date column, with the same two-digit
         ' formatting as the late-after date.
         QBGetVal(pInvRet.DueDate, Dt1, False)
-        sTar(MailMDueDateEn) = Format(Month(Dt1), "00") & "/" & Format(Day(Dt1), "00") & "/" & Right(Format(Year(Dt1), "00"), 2)
+        sTar(MailMDueDateEn) = Format(Month(Dt1), "00") & "/" & Format(DateAndTime.Day(Dt1), "00") & "/" & Right(Format(Year(Dt1), "00"), 2)
         Sc = UseReadingDateStr
         ' A reading date that parses as a date is reformatted with a two-digit year. Otherwise the
         ' text is treated as six packed digits and split into slash-separated pairs, so "abcdef"
@@ -772,7 +772,7 @@ L1:
             If Len(sRdfo) = 4 Then
                 sRdfo = Right(sRdfo, 2)
             End If
-            Sc = Format(Month(UseReadingDateStr), "00") & "/" & Format(Day(UseReadingDateStr), "00") & "/" & sRdfo
+            Sc = Format(Month(UseReadingDateStr), "00") & "/" & Format(DateAndTime.Day(UseReadingDateStr), "00") & "/" & sRdfo
         Else
             Sc = Left(UseReadingDateStr, 2) & "/" & Mid(UseReadingDateStr, 3, 2) & "/" & Right(UseReadingDateStr, 2)
         End If

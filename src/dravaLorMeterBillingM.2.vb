@@ -182,6 +182,7 @@ Partial Module dravaLorMeterBillingM
     Public XTaxAmtDbl As Double                         'tax amt for this meter hmmmm
 
     Public DataExtsForOurGuidGenDefined As Boolean         'flag set at beginning of each run to know if customer has custom fields
+    Public DEShowGuid As String = ""                       'owner GUID (upper case) of our data extensions found in the company
 
     'Multiple Readings for single meter
     Public DoingMultipleReadings As Boolean                     'if true there is more than 1 reading for a meter

@@ -191,6 +191,7 @@ Partial Module dravaLorMeterBillingM
             ' HouseKeeper must follow the path setup above, since it reads UtilNames.txt and
             ' ReadingNames.txt from CommonM.ProdPath.
             HouseKeeper("")
+            System.Windows.Forms.Application.Run(FormMain)
         Catch ex As Exception
             ' Any startup failure builds one message with the error number, the inner exception
             ' message and, in testing, the stack trace, then ends the program with End.

@@ -307,7 +307,7 @@ CustFound:
                                     ' UtilName is first "03", then "03" & "07" & Right("03",2) =
                                     ' "030703".
                                     UtilName = Format(Month(dtpReadingFinal.Value), "00")
-                                    UtilName = Format(Month(dtpReadingFinal.Value), "00") & Format(Day(dtpReadingFinal.Value), "00") & Strings.Right(UtilName, 2)
+                                    UtilName = Format(Month(dtpReadingFinal.Value), "00") & Format(DateAndTime.Day(dtpReadingFinal.Value), "00") & Strings.Right(UtilName, 2)
                                     ndxAR = ndxAR
                                     ' A job-date history entry for the meter is written unless the
                                     ' "None" option is chosen; a failure here doesn't stop the

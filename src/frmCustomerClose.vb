@@ -10,8 +10,8 @@ Partial Friend Class frmCustomerClose
 
 #Region "Options to close form"
     Private Sub PopulateListOFs()
-        MakeCtlArray(_lblReading_0, lblReading)
-        MakeCtlArray(_txtFinalReading_0, txtFinalReading)
+        MakeCtlArray(_lblReading_0, lblReading, 9, Me)
+        MakeCtlArray(_txtFinalReading_0, txtFinalReading, 9, Me)
     End Sub
 
     Private Sub AddHandlers()

@@ -66,7 +66,7 @@ Public Class frmHTTPSettings
         If iniRead = False Then
             ' Runs before ReadIni, in this order, and only on the first call for this instance.
             CreateCtlCollection(Me)
-            ReadIni(Me, pCodes:=True, pLabels:=True)
+            ReadIni(Me)
             iniRead = True
 
         End If
@@ -278,7 +278,7 @@ HTTPDoDownload_ERH:
 
         Msg = "An Internal program has occurred " & vbCrLf & vbCrLf & Msg
         pOutReason = Msg
-        DoErrorsNoReturnStdCancel(Msg)
+        DoErrorsNoReturnStdCancel(Msg, "ERROR")
         ' Control goes to the exit label with the result still False.
         Resume HTTPDoDownload_XIT
 

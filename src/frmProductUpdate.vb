@@ -262,7 +262,7 @@ ProductUpdateRequestVerXit:
                     GoTo ProductUpdateGetVerXit
                 End If
             End If
-            LastValue = Timer
+            LastValue = DateAndTime.Timer
             Do While (Not WB.ReadyState = WebBrowserReadyState.Complete) AndAlso (Not WB.ReadyState = WebBrowserReadyState.Interactive)
                 Sleep(500)
                 System.Windows.Forms.Application.DoEvents()
@@ -278,7 +278,7 @@ ProductUpdateRequestVerXit:
                         stct = 0
                     End If
                 End If
-                CurrTime = Timer
+                CurrTime = DateAndTime.Timer
                 ElapsedTime = CurrTime - LastValue
                 lblMsg.Text = "Nav Loop - Timer=" & ElapsedTime & " " & CurrTime & ", Status = " & Me.WB.ReadyState
                 If ElapsedTime > 120 Then

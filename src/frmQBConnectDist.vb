@@ -867,7 +867,7 @@ getout:
                 cmdManageConnection.Visible = Not cmdManageConnectionDisconnect.Visible
                 msg = "cmd Manage Connection Disconnect - disconnected now closing"
                 fnDebug(msg, 5, False, True, True, False, False, False, 3000000)
-                QBClose()
+                qbCommonQBOV3.QBClose()
             Else
                 msg = "cmd Manage Connection Disconnect DoConnDisconn failed " & mStr
                 fnDebug(msg, 5, False, True, True, False, False, False, 3000000)

@@ -236,7 +236,7 @@ Partial Friend Class frmRegister
         TrialSt = "1"
         LvlSt = "0"
         ID = ""
-        Dim TS2Base As New FixedLengthString(4)
+        Dim TS2Base As New Compatibility.VB6.FixedLengthString(4)
 
         sRegistrationCode = Trim(txtRegistrationCode.Text)
 
@@ -525,7 +525,7 @@ Partial Friend Class frmRegister
 
             Dim regkey As String = ""
 
-            LoopDelay = Strings.Right(CStr(Timer), 2)
+            LoopDelay = Strings.Right(CStr(DateAndTime.Timer), 2)
 
             If Strings.Right(bFlags, 1) = "," Then bFlags = Strings.Left(bFlags, Len(bFlags) - 1)
             bData = bData & "&RegOrg=" & theOrg & "&RegOwner=" & theOwner & "&key=" & regkey & "&opt=" & theOpts & "&zip=" & cpc & "&phone=" & cph _
@@ -547,7 +547,7 @@ Partial Friend Class frmRegister
 
             RegWB.Navigate(sAddress, "", byteData, CStr(headerString))
 
-            Test1 = Timer
+            Test1 = DateAndTime.Timer
             While RegWB.ReadyState <> WebBrowserReadyState.Complete
 
                 If RegWB.ReadyState = WebBrowserReadyState.Complete Then Exit While
@@ -573,7 +573,7 @@ Partial Friend Class frmRegister
                     End If
 
                 End If
-                OppTest = Timer
+                OppTest = DateAndTime.Timer
                 Dif = OppTest - Test1
                 lblMsg.Text = "Nav Loop - Timer=" & Format(Dif, "#0.00 secs") & " , Status = " & RegWB.ReadyState
 

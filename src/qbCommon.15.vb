@@ -3,11 +3,6 @@ Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility
 Partial Module qbCommon
 	
-	''' <summary>
-	''' Compared with Err.Number in the ItemSalesTaxQuerySub error handler. A match makes that
-	''' handler Resume Next, so the failing statement is skipped and no error dialog appears.
-	''' </summary>
-	Public Const QBErrNotInVer As Integer = &H8004030B
 	
 	'QB globals
 	'UPGRADE_WARNING: Arrays in structure ItemSalesTaxRetList may need to be initialized before they can be used. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="814DF224-76BD-4BFF-BE60-F91F3AF1A8EE"'

@@ -31,40 +31,6 @@ Partial Module qbCommon
     ''' QBClose ends the session and drops the request sets, so none of the request routines may run
     ''' after it until the session and sets are set up again.
     ''' </summary>
-    Public PreferencesRet As IPreferencesRet
-    Public DataExtRetList As IDataExtRetList
-    Public DataExtRet As IDataExtRet
-    Public DataExtName As String
-    Public DataExtValue As String
-    Public DataExtType As Object
-    Public HowPaySalesTax As ENPaySalesTax
-    ''' <summary>
-    ''' Holds either a negative marker set by GetPreferences (-33, -11 or -22, showing how far the
-    ''' preferences response got) or the value read from PaySalesTax.
-    ''' </summary>
-    Public PaySalesTax As Object 'short
-    Public DefaultNonTaxableSalesTaxCodeRef As String
-    Public DefaultItemSalesTax As String
-    Public DefaultNonTaxableSalesTaxCode As String
-    Public DefaultTaxableSalesTaxCode As String
-    Public StatusMessage As Object
-    Public StatusCode As Object
-    Public Response As IResponse 'Holds the actual response from QB
-    Public ResponseList As IResponseList
-    ''' <summary>
-    ''' GetPreferences clears and reuses this set rather than building a new one, so it must be
-    ''' non-Nothing before that call; QBClose sets it to Nothing.
-    ''' </summary>
-    Public RequestMsgSet As IMsgSetRequest 'Holds the request info including the request XML
-    Public RequestMsgSetC As IMsgSetRequest 'Holds the request info including the request XML
-    Public RequestMsgSetDE As IMsgSetRequest 'Holds the request info including the request XML
-    Public ResponseMsgSet As IMsgSetResponse 'Holds the XML response from QB
-
-    ''' <summary>
-    ''' QBClose resets this to False after tearing down the session.
-    ''' </summary>
-    Public QBOpened As Boolean 'Doing this to know if have opened QuickBooks or not
-    Public QBsessionManager As QBSessionManager 'Global QuickBooks session
 
 
     ''' <summary>

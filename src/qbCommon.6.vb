@@ -9,12 +9,6 @@ Imports System.Linq
 Imports MiscSupport
 
 Partial Module qbCommon
-    ''' <summary>
-    ''' Failure code that TemplateQuerySub compares with Ern at L1; when the template query fails
-    ''' with exactly this code, no "Crash" error is reported and the empty TemplateCollection is
-    ''' kept.
-    ''' </summary>
-    Public Const QBErrNotInVer As Integer = &H8004030B ' Not found in current version
 
     ''' <summary>
     ''' Builds one customer query and sends it in pages until done. The query selects by name

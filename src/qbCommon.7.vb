@@ -18,7 +18,7 @@ Partial Module qbCommon
                                      Optional ByRef pOwner As String = "0", Optional ByRef pDoNow As Boolean = True,
                                      Optional ByRef pClear As Boolean = True, Optional ByRef pDoModIfFails As Boolean = False,
                                      Optional ByRef pDoMsgSet As Boolean = False, Optional ByRef pDoingDueToErr As Boolean = False,
-                                     Optional ByRef pErrMsgSet = Nothing, Optional ByRef pOutReason As String = "") As Boolean
+                                     Optional ByRef pErrMsgSet As Object = Nothing, Optional ByRef pOutReason As String = "") As Boolean
         ' On any runtime error, control jumps to the handler. The function then ends without
         ' reaching Return, so it reports False.
         On Error GoTo DataExtAddTxn_Error
@@ -169,7 +169,7 @@ DataExtAddTxn_Error:
                                      Optional ByRef pDoNow As Boolean = True, Optional ByRef pClear As Boolean = True,
                                      Optional ByRef pDoAddIfFails As Boolean = False,
                                      Optional ByRef pDoMsgSet As Boolean = False, Optional ByRef pDoingDueToErr As Boolean = False,
-                                     Optional ByRef pErrMsgSet = Nothing, Optional ByRef pOutReason As String = "") As Boolean
+                                     Optional ByRef pErrMsgSet As Object = Nothing, Optional ByRef pOutReason As String = "") As Boolean
         ' Errors go to the handler below. The function then returns False unless Return has
         ' already run.
         On Error GoTo DataExtModTxn_Error
@@ -367,7 +367,7 @@ DataExtDelTxn_Error:
     End Function
 
     'Delete a List data extension
-    Public Function DataExtDelListSub(ByRef pField As String, ByRef pListID,
+    Public Function DataExtDelListSub(ByRef pField As String, ByRef pListID As Object,
                                       Optional ByRef pListType As ENListDataExtType = 1,
                                       Optional ByRef pOwner As String = "0", Optional ByRef pOutReason As String = "") As Boolean
         On Error GoTo DataExtDelList_Error

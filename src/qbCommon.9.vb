@@ -4,7 +4,6 @@ Option Explicit On
 
 Partial Module qbCommon
 	
-	Public Const QBErrNotInVer As Integer = &H8004030B
 	
 	''' <summary>
 	''' Adds a customer or job named pName under a parent and copies the other fields from

@@ -153,7 +153,11 @@ Partial Module qbCommon
     Public ItemRet
     Public ItemGroupRet As Interop.QBFC16.IItemGroupRet
     Public HowPaySalesTax As Interop.QBFC16.ENPaySalesTax
-    Public PaySalesTax
+    ''' <summary>
+    ''' Holds either a negative marker set by GetPreferences (-33, -11 or -22, showing how far the
+    ''' preferences response got) or the value read from PaySalesTax.
+    ''' </summary>
+    Public PaySalesTax As Object 'short
     ''' <summary>
     ''' These sales-tax strings are Nothing until sales-tax settings are read, so code that uses
     ''' them before then gets Nothing instead of a name.
@@ -259,7 +263,8 @@ Partial Module qbCommon
     Public RequestMsgSetD As Interop.QBFC16.IMsgSetRequest
     ''' <summary>
     ''' Every field here is a single shared copy, so a second operation that reuses one of them
-    ''' replaces the objects left by the first.
+    ''' replaces the objects left by the first. GetPreferences clears and reuses RequestMsgSet rather
+    ''' than building a new one, so it must be non-Nothing before that call; QBClose sets it to Nothing.
     ''' </summary>
     Public RequestMsgSet As Interop.QBFC16.IMsgSetRequest
     Public RequestMsgSetC As Interop.QBFC16.IMsgSetRequest
@@ -291,6 +296,9 @@ Partial Module qbCommon
     Public AppliedToTxnRet As Interop.QBFC16.IAppliedToTxnRet
 
     ' Jan '11
+    ''' <summary>
+    ''' QBClose resets this to False after tearing down the session.
+    ''' </summary>
     Public QBOpened As Boolean
 
     ''' <summary>

@@ -2,6 +2,30 @@ Imports Interop
 
 Partial Module qbCommon
     Public DataExtType As Object
+    ''' <summary>
+    ''' Item return kinds as stored in ItemXTypeAR; each equals the QBFC ENORItemRet value of the same name.
+    ''' </summary>
+    Public Enum OrderRetTypes As Short
+        ItemServiceRet = Interop.QBFC16.ENORItemRet.orirItemServiceRet
+        ItemNonInventoryRet = Interop.QBFC16.ENORItemRet.orirItemNonInventoryRet
+        ItemOtherChargeRet = Interop.QBFC16.ENORItemRet.orirItemOtherChargeRet
+        ItemInventoryRet = Interop.QBFC16.ENORItemRet.orirItemInventoryRet
+        ItemInventoryAssemblyRet = Interop.QBFC16.ENORItemRet.orirItemInventoryAssemblyRet
+        ItemFixedAssetRet = Interop.QBFC16.ENORItemRet.orirItemFixedAssetRet
+        ItemSubtotalRet = Interop.QBFC16.ENORItemRet.orirItemSubtotalRet
+        ItemDiscountRet = Interop.QBFC16.ENORItemRet.orirItemDiscountRet
+        ItemPaymentRet = Interop.QBFC16.ENORItemRet.orirItemPaymentRet
+        ItemSalesTaxRet = Interop.QBFC16.ENORItemRet.orirItemSalesTaxRet
+        ItemSalesTaxGroupRet = Interop.QBFC16.ENORItemRet.orirItemSalesTaxGroupRet
+        ItemGroupRet = Interop.QBFC16.ENORItemRet.orirItemGroupRet
+    End Enum
+    ''' <summary>
+    ''' ItemXOrTypeAR codes offered as fee items; the same two codes FillCBOsWithCFsBQBD lists (0 and 2).
+    ''' </summary>
+    Public Enum QBItemType As Short
+        QBInventory = 0
+        QBNonInventory = 2
+    End Enum
 
     ''' <summary>
     ''' Fills an already created customer-add object and then sends the shared RequestMsgSetC, so

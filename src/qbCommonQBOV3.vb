@@ -1311,7 +1311,7 @@ L0:
     ''' service returns a created entity, which is also handed back in pOutRetObj.
     ''' </summary>
     Public Function qbDoRequestV3(Optional ByVal pID As String = "", Optional ByVal pGetLines As Boolean = False _
-            , Optional ByVal pRequestMsgSet = Nothing, Optional ByVal pResponseMsgSet = Nothing, Optional ByVal pClearDoing As Boolean = False _
+            , Optional ByVal pRequestMsgSet As Object = Nothing, Optional ByVal pResponseMsgSet As Object = Nothing, Optional ByVal pClearDoing As Boolean = False _
            , Optional ByVal pReportErr As Boolean = True, Optional ByRef pLineColl As Collection = Nothing _
            , Optional ByVal pRetry As Boolean = False, Optional ByVal pIgnoreNotInList As Boolean = False _
            , Optional ByVal pdoErrChecks As Boolean = False, Optional ByRef pOutListID As String = "", Optional ByRef pOutTxnID As String = "" _

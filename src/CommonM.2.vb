@@ -127,6 +127,13 @@ Partial Module CommonM
                                 Else
                                     If My.Computer.FileSystem.DirectoryExists(sAR(1)) Then DebugPath = SlashAdd(sAR(1)) Else MsgBox("New Debug folder does not exist=" & sAR(1))
                                 End If
+                            ElseIf UCase(sAR(0)) = "VENDORURL" Then
+                                ' Example: VENDORURL=http://127.0.0.1:8781/ZenCart/ points the vendor's web server
+                                ' (registration, update check, buy page, downloads) at that address.
+                                dravaLorMeterBillingM.AaaTeXSSLURL = sAR(1).TrimEnd("/"c) & "/"
+                            ElseIf UCase(sAR(0)) = "OAUTH2URL" Then
+                                ' Example: OAUTH2URL=http://127.0.0.1:8782/ points the online sign-in broker there.
+                                qbCommonOAuth2.OAuth2URL = sAR(1).TrimEnd("/"c) & "/"
                             End If
                         Else
                             ' A line with no "=" is only recognised as SERVER or NOSERVER.

@@ -30,7 +30,16 @@ Partial Module dravaLorMeterBillingM
     ''' what another left there.
     ''' </summary>
     Public GuidGen As String = GuidGenNew           'the guid guidgen used to tell if specific custom field : value combo created by me
-    Public AaaTeXSSLURL As String = "https://www.lorvetor.example/ZenCart/"
+    Public AaaTeXSSLURL As String = AaaTeXSSLURLDefault
+    Public Const AaaTeXSSLURLDefault As String = "https://www.lorvetor.example/ZenCart/"
+    ''' <summary>
+    ''' A fixed address of the vendor's web server (buy page, downloads ...) moved onto the scheme, host and port
+    ''' of AaaTeXSSLURL when the MeterBillingMgr.SYS line VENDORURL= changed that base; otherwise unchanged.
+    ''' </summary>
+    Public Function VendorURL(ByVal pURL As String) As String
+        If AaaTeXSSLURL = AaaTeXSSLURLDefault Then Return pURL
+        Return New Uri(New Uri(AaaTeXSSLURL), New Uri(pURL).PathAndQuery).AbsoluteUri
+    End Function
 
     Public TierItemPrefix As String = " "   'must be default blank
 
@@ -1207,7 +1216,7 @@ L1:
             CommonM.Msg = installerFn & " was not found in " & vbCrLf & OSCommon.AaaTeXEXEPath & vbCrLf & vbCrLf & "Do you want to download it from our web site?"
             CommonM.DoErrorsNoReturn(CommonM.Msg, "INFO" & vbTab & vbTab & CommonM.Msg, "Hit YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, True, False, 0, 0, Nothing, False, Nothing, 1, False, False)
             CommonM.fnDebug("Downloading QBFC from our site", 5, False, True, True, False, False, False, 3000000)
-            CommonM.retB = CommonM.ShellExecute(0, Nothing, "https://www.lorvetor.example/downloads/" & installerFn, Nothing, OSCommon.AaaTeXEXEPath, 1)
+            CommonM.retB = CommonM.ShellExecute(0, Nothing, VendorURL("https://www.lorvetor.example/downloads/" & installerFn), Nothing, OSCommon.AaaTeXEXEPath, 1)
         End If
         CommonM.Sleep(30000)
         CommonM.retB = CInt(CommonM.MyMsgBox("Hit Yes AFTER qbFC has installed (downloaded and ran) or No to terminate." & vbCrLf & vbCrLf & "You may have to end this program to install it. If so then click on No then just restart after it is installed", 4, "MeterBillingMgr", Nothing, "", 0, "", Nothing))

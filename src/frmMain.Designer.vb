@@ -218,6 +218,8 @@ Partial Friend Class frmMain
 		Me.chkSetToEmail = Put(New CheckBox(), _fraBase_0, "chkSetToEmail", "Set invoices to be e-mailed", 280, 330, 260)
 		Me.chkSetToPreference = Put(New CheckBox(), _fraBase_0, "chkSetToPreference", "Use customer's preferred delivery", 280, 355, 260)
 		Me.cboCustMsg = Put(New ComboBox(), _fraBase_0, "cboCustMsg", "", 10, 385, 300)
+		Cap(_fraBase_0, "Customer message", 320, 388, 30)
+		Cap(pg, "Company", 580, 12, 30)
 		Me.cboCompanyCurr = Put(New ComboBox(), pg, "cboCompanyCurr", "", 580, 30, 280)
 		Me.chkOnlineEdition = Put(New CheckBox(), pg, "chkOnlineEdition", "QuickBooks Online", 580, 60, 280)
 		Me.chkUnattendedEnabled = Put(New CheckBox(), pg, "chkUnattendedEnabled", "Open company file unattended", 580, 90, 280)
@@ -379,13 +381,13 @@ Partial Friend Class frmMain
 		Next
 	End Sub
 
-	''' <summary>Adds pCtl to pParent at (pX, pY), named pName; Tag = name for the ini unless pNoTag.</summary>
+	''' <summary>Adds pCtl to pParent at (pX, pY), named pName; Tag (the ini keyword) = its name, the base name for "_name_n", unless not pTag.</summary>
 	Private Function Put(Of T As Control)(ByVal pCtl As T, ByVal pParent As Control, ByVal pName As String, ByVal pText As String, ByVal pX As Integer, ByVal pY As Integer, ByVal pW As Integer, Optional ByVal pTag As Boolean = True) As T
 		pCtl.Name = pName
 		pCtl.Text = pText
 		pCtl.Location = New System.Drawing.Point(pX, pY)
 		pCtl.Width = pW
-		If pTag Then pCtl.Tag = pName
+		If pTag Then pCtl.Tag = If(pName.StartsWith("_"), Split(pName, "_")(1), pName)
 		If TypeOf pCtl Is Label Then CType(pCtl, Control).Height = 20
 		pParent.Controls.Add(pCtl)
 		Return pCtl

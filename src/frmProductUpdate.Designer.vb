@@ -21,7 +21,7 @@ Partial Class frmProductUpdate
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents Timer1 As System.Windows.Forms.Timer
-    Public WithEvents WB As System.Windows.Forms.WebBrowser
+    Public WithEvents WB As SHDocVw.WebBrowser
     Public WithEvents lblCopyRight As Label
     Public WithEvents lblMsg As Label
     'NOTE: The following procedure is required by the Windows Form Designer
@@ -32,7 +32,7 @@ Partial Class frmProductUpdate
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmProductUpdate))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.WB = New System.Windows.Forms.WebBrowser()
+        Me.WB = New SHDocVw.WebBrowser()
         Me.lblCopyRight = New System.Windows.Forms.Label()
         Me.lblMsg = New System.Windows.Forms.Label()
         Me.SuspendLayout()

@@ -106,7 +106,7 @@ Friend Class frmProductUpdate
         End If
         lblCopyRight.Text = My.Application.Info.Copyright
         Url = "https://www.lorvetor.example/ZenCart/LorveTorGetVerCtl.php?fn=MeterBillingMgr&comp=" & Replace(QBCommonBoth.QBCompanyName, " ", "%20") & "&v=" & thisPV
-        WB.Navigate(New Uri(Url))
+        WB.Navigate(New Uri(VendorURL(Url)))
     End Sub
     Public Function ProductUpdateRequestVer_2022_03_18(Optional ByRef pPgm As String = "") As Boolean
         Dim FSvrF, iver1, iver2, iver3, ipos, iposstart As Integer
@@ -143,7 +143,7 @@ Friend Class frmProductUpdate
             End If
         End If
 ProductUpdateRequestVerXit:
-        WB.Navigate(New Uri(urlsaved))
+        WB.Navigate(New Uri(VendorURL(urlsaved)))
         Return True
     End Function
     '
@@ -576,7 +576,7 @@ ProductUpdateCheckIfThereIsUpdateXit:
         Dim Ppgmx As String = "MeterBillingMgr"
         Dim BaseFold As String
         If pPgm <> "" Then Ppgmx = pPgm
-        ProductDLURL = "https://www.lorvetor.example/downloads/MeterBillingMgrUpdate.exe"
+        ProductDLURL = VendorURL("https://www.lorvetor.example/downloads/MeterBillingMgrUpdate.exe")
         retB = ShellExecute(0, vbNullString, ProductDLURL, vbNullString, AaaTeXEXEPath, 1)
         If Not MyTesting Then
             iRet = iRet

@@ -20,7 +20,7 @@ Partial Class frmRegister
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
-    Public WithEvents RegWB As System.Windows.Forms.WebBrowser
+    Public WithEvents RegWB As SHDocVw.WebBrowser
     Public WithEvents cmdBuy As System.Windows.Forms.Button
     Public WithEvents txtCompanyName As System.Windows.Forms.TextBox
     Public WithEvents cmdClose As System.Windows.Forms.Button
@@ -52,7 +52,7 @@ Partial Class frmRegister
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.lblHelperTest = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.RegWB = New System.Windows.Forms.WebBrowser()
+        Me.RegWB = New SHDocVw.WebBrowser()
         Me.cmdBuy = New System.Windows.Forms.Button()
         Me.txtCompanyName = New System.Windows.Forms.TextBox()
         Me.cmdClose = New System.Windows.Forms.Button()

@@ -200,7 +200,7 @@ Partial Friend Class frmRegister
 
     Private Sub cmdBuy_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdBuy.Click
 
-        Dim url As String = "https://www.LorveTor.example/ZenCart/BuyProduct.php?ProdID=MBMR01"
+        Dim url As String = VendorURL("https://www.LorveTor.example/ZenCart/BuyProduct.php?ProdID=MBMR01")
         Dim sT As String = ""
 
         If thisPV > 0 Then sT = "&level=" & pvLevelsAR(thisPV)
@@ -534,7 +534,7 @@ Partial Friend Class frmRegister
             headerString = "Content-Type: application/x-www-form-urlencoded " & vbCrLf
 
 
-            theURL = pTheURL
+            theURL = VendorURL(pTheURL)
             If CommonM.MyTesting Then
             End If
 

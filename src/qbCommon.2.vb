@@ -386,7 +386,7 @@ ErrHandler:     '///////////////////////////////////////////////////////////////
 
                 ' When the installer is not in ProdPath, the download address is opened through
                 ' the shell from the same folder.
-                retB = ShellExecute(0, Nothing, "https://www.lorvetor.com/downloads/" & qbfcInstaller, Nothing, ProdPath, 1)
+                retB = ShellExecute(0, Nothing, VendorURL("https://www.lorvetor.com/downloads/" & qbfcInstaller), Nothing, ProdPath, 1)
             End If
 
             ' After a one-minute wait the user confirms completion, and the desktop open is

@@ -530,7 +530,7 @@ Retry:
                         fnDebug("Call service error - trying .net " & response.Content, 5, False, True, True, False, False, False, 3000000)
                         ' Downloads the current host address into OAuth2log.txt and returns its
                         ' text in oStr. If the download fails, the retry reuses the same URL.
-                        If WebCommon.GetWebFile("https://oauth-broker.example/oauth2login/Redirect/HostURL.txt", ProdPath & "OAuth2log.txt", "", "", False, False, True, oStr, pOutReason) Then
+                        If WebCommon.GetWebFile(If(_OAuth2URL = "https://www.oauth-broker.example/", "https://oauth-broker.example/oauth2login/Redirect/HostURL.txt", _OAuth2URL & "oauth2login/Redirect/HostURL.txt"), ProdPath & "OAuth2log.txt", "", "", False, False, True, oStr, pOutReason) Then
                             If oStr <> "" Then
                                 ' Assigning sets the base; reading OAuth2URL back appends the
                                 ' login path again.

@@ -1,10 +1,14 @@
 ' Stand-in for the desktop accounting program behind the QBFC16 SDK: one company kept in a plain XML
-' file that a user can read and edit. The root <QBCompany> holds the Ret elements directly, each in the
+' file that a user can read and edit. Where: the company file BeginSession is given (the .qbw path chosen
+' on frmQBFiles) + ".xml", e.g. C:\Data\Water.qbw -> C:\Data\Water.qbw.xml, so a real .qbw is never
+' written into; with an empty name ("the company open now") QBFC16Company.qbw.xml in the current
+' directory. A missing file starts a new, empty company; a file seeded with lists only is completed
+' with what a new company has. The file is read at BeginSession and written after every DoRequests
+' that changed something (edit it while no session is open). The root <QBCompany> holds the Ret elements directly, each in the
 ' form the SDK objects are read from: <HostRet>, <CompanyRet>, <PreferencesRet>, <CustomerRet> (jobs are
 ' customers with a ParentRef), <CustomerTypeRet>, <CustomerMsgRet>, <TemplateRet>, <ClassRet>,
 ' <AccountRet>, <ItemServiceRet>/<ItemInventoryRet>/... /<ItemSalesTaxRet>, <InvoiceRet>,
 ' <ReceivePaymentRet>, <DataExtDefRet>; custom field values sit in the owner's <DataExtRetList>.
-' Requests are answered from it and the file is saved after every DoRequests that changed something.
 ' Status codes: 0 OK, 1 no match (Info), 500 a named object not found (Warn), 3100 name in use,
 ' 3120 object not found, 3140 invalid reference, 3170 cannot delete an object in use,
 ' 3180 custom field value already there, 3200 stale EditSequence.
@@ -33,10 +37,10 @@ Namespace Interop.QBFC16
             QBWFile = pQBWFile
             XmlFile = pQBWFile & ".xml"
             If IO.File.Exists(XmlFile) Then
-                ' a file a user seeded with lists only gets the host, company and preferences of a new company
+                ' a file a user seeded with lists only gets what a new company has and it lacks (host, company, preferences, template, A/R account)
                 Doc = XDocument.Load(XmlFile)
                 Dim blank As XElement = NewCompany(IO.Path.GetFileNameWithoutExtension(pQBWFile)).Root
-                For Each part As String In {"PreferencesRet", "CompanyRet", "HostRet"}
+                For Each part As String In {"AccountRet", "TemplateRet", "PreferencesRet", "CompanyRet", "HostRet"}
                     If Root.Element(part) Is Nothing Then Root.AddFirst(blank.Element(part))
                 Next
                 If Root.Attribute("nextID") Is Nothing Then Root.SetAttributeValue("nextID", 1000)
@@ -51,7 +55,7 @@ Namespace Interop.QBFC16
             Dim now As String = QBX.ToText(Date.Now)
             Return New XDocument(New XElement("QBCompany", New XAttribute("nextID", 2),
                 New XElement("HostRet", New XElement("ProductName", "QuickBooks Desktop stand-in (Interop.QBFC16)"),
-                    New XElement("MajorVersion", "34"), New XElement("MinorVersion", "0"), New XElement("Country", "US"),
+                    New XElement("MajorVersion", "34"), New XElement("MinorVersion", "0"),
                     New XElement("SupportedQBXMLVersionList", From v In {"13.0", "14.0", "15.0", "16.0"} Select New XElement("SupportedQBXMLVersion", v)),
                     New XElement("IsAutomaticLogin", "false")),
                 New XElement("CompanyRet", New XElement("IsSampleCompany", "false"), New XElement("CompanyName", pName),

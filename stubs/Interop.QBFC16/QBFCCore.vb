@@ -181,11 +181,17 @@ Namespace Interop.QBFC16
             Throw New ArgumentException("'" & s & "' is not a value of " & t.Name)
         End Function
 
-        Friend Function Props(t As Type) As IEnumerable(Of PropertyInfo)
-            ' base-class fields first, as the host writes them
-            Return t.GetProperties(BindingFlags.Public Or BindingFlags.Instance).Where(
-                Function(p) p.CanWrite AndAlso GetType(QBObj).IsAssignableFrom(p.PropertyType) AndAlso p.GetIndexParameters().Length = 0) _
-                .OrderBy(Function(p) Depth(p.DeclaringType))
+        Private ReadOnly PropCache As New Dictionary(Of Type, PropertyInfo())
+        ''' <summary>The child-element properties of a type, base-class fields first, as the host writes them.</summary>
+        Friend Function Props(t As Type) As PropertyInfo()
+            SyncLock PropCache
+                If Not PropCache.ContainsKey(t) Then
+                    PropCache(t) = t.GetProperties(BindingFlags.Public Or BindingFlags.Instance).Where(
+                        Function(p) p.CanWrite AndAlso GetType(QBObj).IsAssignableFrom(p.PropertyType) AndAlso p.GetIndexParameters().Length = 0) _
+                        .OrderBy(Function(p) Depth(p.DeclaringType)).ToArray()
+                End If
+                Return PropCache(t)
+            End SyncLock
         End Function
         Private Function Depth(t As Type) As Integer
             Return If(t.BaseType Is Nothing, 0, 1 + Depth(t.BaseType))

@@ -139,6 +139,7 @@ Namespace Interop.QBFC16
 #Region "Customers"
         ''' <summary>Sets each reference the host keeps lists for to the element it names (3140 when there is none).</summary>
         Private Sub ResolveRefs(x As XElement)
+            x.Elements().Where(Function(c) c.Name.LocalName.EndsWith("Ref") AndAlso c.Elements().All(Function(k) k.Value = "")).Remove()
             Resolve(x.Element("CustomerTypeRef"), "CustomerType", "CustomerTypeRet")
             Resolve(x.Element("ClassRef"), "Class", "ClassRet")
             Resolve(x.Element("ItemSalesTaxRef"), "ItemSalesTax", "ItemSalesTaxRet", "ItemSalesTaxGroupRet")
@@ -187,12 +188,12 @@ Namespace Interop.QBFC16
             Dim newFull As String = If(parent Is Nothing, "", V(parent, "FullName") & ":") & If(V(m, "Name"), V(e, "Name"))
             If Not Same(oldFull, newFull) Then CheckNameFree(newFull)
             Merge(e, m)
-            SetChild(e, "Sublevel", If(parent Is Nothing, 0, CInt(V(parent, "Sublevel")) + 1))
             Touch(e, NextSeq())
             ' a new name or parent renames the customer's jobs and every reference to them
             Dim renamed As New Dictionary(Of String, String)
             For Each c As XElement In Elems("CustomerRet").Where(Function(k) k Is e OrElse V(k, "FullName").StartsWith(oldFull & ":"))
                 SetChild(c, "FullName", newFull & V(c, "FullName").Substring(oldFull.Length))
+                SetChild(c, "Sublevel", V(c, "FullName").Count(Function(ch) ch = ":"c))
                 renamed(V(c, "ListID")) = V(c, "FullName")
             Next
             For Each r As XElement In Root.Descendants().Where(Function(d) d.Name.LocalName.EndsWith("Ref") AndAlso renamed.ContainsKey(If(V(d, "ListID"), "")))
@@ -253,6 +254,11 @@ Namespace Interop.QBFC16
             For Each f As String In {"BillAddress", "ShipAddress", "TermsRef", "ItemSalesTaxRef"}
                 If x.Element(f) Is Nothing AndAlso cust.Element(f) IsNot Nothing Then inv.Add(New XElement(cust.Element(f)))
             Next
+            ' the host's default invoice template and receivables account when none is named
+            Dim tmpl As XElement = Elems("TemplateRet").FirstOrDefault(Function(t) V(t, "TemplateType") = "Invoice")
+            If inv.Element("TemplateRef") Is Nothing AndAlso tmpl IsNot Nothing Then inv.Add(RefTo("TemplateRef", tmpl))
+            Dim ar As XElement = Elems("AccountRet").FirstOrDefault(Function(a) V(a, "AccountType") = "AccountsReceivable")
+            If inv.Element("ARAccountRef") Is Nothing AndAlso ar IsNot Nothing Then inv.Add(RefTo("ARAccountRef", ar))
             ' lines
             Dim lines As New XElement("ORInvoiceLineRetList")
             Dim subtotal As Double = 0, taxable As Double = 0

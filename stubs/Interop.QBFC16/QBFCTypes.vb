@@ -10,24 +10,24 @@ Namespace Interop.QBFC16
 #Region "Enums"
     Public Enum ENActiveStatus : asActiveOnly = 0 : asInactiveOnly = 1 : asAll = 2 : End Enum
     Public Enum ENMatchCriterion : mcStartsWith = 0 : mcContains = 1 : mcEndsWith = 2 : End Enum
-    Public Enum ENiterator : itStart = 0 : itContinue = 1 : itStop = 2 : End Enum
-    Public Enum ENOpenMode : omSingleUser = 0 : omMultiUser = 1 : omDontCare = 2 : End Enum
-    Public Enum ENRqOnError : roeStop = 0 : roeContinue = 1 : roeRollback = 2 : End Enum
-    Public Enum ENAssignToObject : atoAccount = 0 : atoCompany = 6 : atoCustomer = 12 : atoEmployee = 14 : atoItem = 20 : atoVendor = 33 : End Enum ' 12: what the program passes for customer fields
+    Public Enum ENiterator : itStart = 0 : itContinue = 1 : End Enum
+    Public Enum ENOpenMode : omDontCare = 2 : End Enum
+    Public Enum ENRqOnError : roeStop = 0 : roeContinue = 1 : End Enum
+    Public Enum ENAssignToObject : atoCustomer = 12 : atoItem = 20 : End Enum ' 12: what the program passes for customer fields
     Public Enum ENDataExtType : detAMTTYPE = 0 : detDATETIMETYPE = 1 : detINTTYPE = 2 : detPERCENTTYPE = 3 : detPRICETYPE = 4 : detQUANTYPE = 5 : detSTR1024TYPE = 6 : detSTR255TYPE = 7 : End Enum
     Public Enum ENListDataExtType
-        ldetAccount = 0 : ldetCustomer = 1 : ldetEmployee = 2 : ldetItem = 3 : ldetOtherName = 4 : ldetVendor = 5
+        ldetCustomer = 1 : ldetItem = 3
         ldtCustomer = 1 : ldxCustomer = 1 ' spellings the program also uses for the customer list
     End Enum
     Public Enum ENTxnDataExtType : tdetEstimate = 11 : tdetInvoice = 13 : tdetSalesOrder = 18 : tdetSalesReceipt = 19 : End Enum ' 13: the program's default, an invoice
-    Public Enum ENListDelType : ldtAccount = 0 : ldtClass = 1 : ldtCustomer = 2 : ldtCustomerMsg = 3 : ldtCustomerType = 4 : ldtItemService = 5 : End Enum
-    Public Enum ENTxnType : ttCreditMemo = 9 : ttEstimate = 11 : ttInvoice = 13 : ttReceivePayment = 17 : ttSalesOrder = 18 : ttSalesReceipt = 19 : ttUnanticipatedTransfer = 25 : End Enum
-    Public Enum ENTemplateType : ttInvoice = 0 : ttSalesReceipt = 1 : ttSalesOrder = 2 : ttEstimate = 3 : ttCreditMemo = 4 : ttPurchaseOrder = 5 : End Enum
-    Public Enum ENObjectType : otCustomer = 0 : otDataExtDef = 1 : otInvoice = 2 : otItem = 3 : End Enum
+    Public Enum ENListDelType : ldtCustomer = 2 : End Enum
+    Public Enum ENTxnType : ttEstimate = 11 : ttInvoice = 13 : ttReceivePayment = 17 : ttSalesOrder = 18 : ttSalesReceipt = 19 : ttUnanticipatedTransfer = 25 : End Enum
+    Public Enum ENTemplateType : ttInvoice = 0 : ttSalesReceipt = 1 : ttEstimate = 3 : End Enum
+    Public Enum ENObjectType : otDataExtDef = 1 : End Enum
     Public Enum ENPaySalesTax : pstMonthly = 0 : pstQuarterly = 1 : pstAnnually = 2 : End Enum
     Public Enum ENFirstMonthFiscalYear : fmfyJanuary = 0 : fmfyFebruary : fmfyMarch : fmfyApril : fmfyMay : fmfyJune : fmfyJuly : fmfyAugust : fmfySeptember : fmfyOctober : fmfyNovember : fmfyDecember : End Enum
     Public Enum ENFirstMonthIncomeTaxYear : fmityJanuary = 0 : fmityFebruary : fmityMarch : fmityApril : fmityMay : fmityJune : fmityJuly : fmityAugust : fmitySeptember : fmityOctober : fmityNovember : fmityDecember : End Enum
-    Public Enum ENAccountType : atAccountsReceivable = 0 : atBank = 1 : atIncome = 2 : atExpense = 3 : atOtherCurrentLiability = 4 : atEquity = 5 : End Enum
+    Public Enum ENAccountType : atAccountsReceivable = 0 : atBank = 1 : atIncome = 2 : atExpense = 3 : End Enum
     Public Enum ENORItemRet
         orirItemServiceRet = 0 : orirItemInventoryRet = 1 : orirItemNonInventoryRet = 2 : orirItemOtherChargeRet = 3
         orirItemSubtotalRet = 4 : orirItemGroupRet = 5 : orirItemSalesTaxRet = 6 : orirItemSalesTaxGroupRet = 7
@@ -45,8 +45,8 @@ Namespace Interop.QBFC16
         rtInvoiceRet = rtInvoiceAddRs : rtSalesOrderRet = rtSalesOrderAddRs : rtSalesReceiptRet = rtSalesReceiptAddRs : rtEstimateRet = rtEstimateAddRs
     End Enum
     Public Enum ENCustomDetailReportType : cdrtCustomTxnDetail = 0 : End Enum
-    Public Enum ENReportDetailLevelFilter : rdlfAll = 0 : rdlfAllExceptSummary = 1 : rdlfSummaryOnly = 2 : End Enum
-    Public Enum ENSummarizeRowsBy : srbAccount = 0 : srbCustomer = 1 : srbItemDetail = 2 : srbTotalOnly = 23 : End Enum
+    Public Enum ENReportDetailLevelFilter : rdlfAll = 0 : rdlfSummaryOnly = 2 : End Enum
+    Public Enum ENSummarizeRowsBy : srbTotalOnly = 23 : End Enum
     Public Enum ENTxnTypeFilter : ttfAll = 0 : ttfInvoice = 7 : ttfReceivePayment = 14 : ttfSalesReceipt = 16 : ttfCreditMemo = 10 : ttfEstimate = 11 : ttfSalesOrder = 21 : End Enum
     Public Enum ENIncludeColumn
         icAccount = 2 : icAmount = 8 : icName = 13 : icDate = 26 : icDueDate = 27 : icTxnType = 28
@@ -438,19 +438,15 @@ Namespace Interop.QBFC16
     Public Class ITemplateRetList : Inherits QBList(Of ITemplateRet) : End Class
     Public Class IAccountRet : Inherits QBListRet
         Public Property AccountType As QBVal(Of ENAccountType)
-        Public Property AccountNumber As QBStr
-        Public Property Balance As QBDbl
     End Class
     Public Class IAccountRetList : Inherits QBList(Of IAccountRet) : End Class
     Public Class ISalesOrPurchase : Inherits QBObj
         Public Property Desc As QBStr
         Public Property Price As QBDbl
-        Public Property AccountRef As IQBBaseRef
     End Class
     Public Class ISalesAndPurchase : Inherits QBObj
         Public Property SalesDesc As QBStr
         Public Property SalesPrice As QBDbl
-        Public Property IncomeAccountRef As IQBBaseRef
         Public Property PurchaseDesc As QBStr
         Public Property PurchaseCost As QBDbl
     End Class
@@ -592,10 +588,8 @@ Namespace Interop.QBFC16
         Public Property TxnDate As QBDate
         Public Property RefNumber As QBStr
         Public Property TotalAmount As QBDbl
-        Public Property PaymentMethodRef As IQBBaseRef
         Public Property Memo As QBStr
         Public Property UnusedPayment As QBDbl
-        Public Property UnusedCredits As QBDbl
         Public Property AppliedToTxnRetList As IAppliedToTxnRetList
     End Class
     Public Class IReceivePaymentRetList : Inherits QBList(Of IReceivePaymentRet) : End Class
@@ -619,7 +613,6 @@ Namespace Interop.QBFC16
         Public Property ProductName As QBStr
         Public Property MajorVersion As QBStr
         Public Property MinorVersion As QBStr
-        Public Property Country As QBStr
         Public Property SupportedQBXMLVersionList As IBSTRList
         Public Property IsAutomaticLogin As QBBool
     End Class

@@ -114,7 +114,7 @@ Namespace Intuit.Ipp.DataService
             aPrefs.TaxPrefs.TaxableSalesTaxCodeRef = Ref("TAX", "TAX")
             aPrefs.TaxPrefs.NonTaxableSalesTaxCodeRef = Ref("NON", "NON")
             Dim anIncome = aCo.Entities.OfType(Of Account).First(Function(a) a.Name = "Services")
-            Dim anItem As New Item With {.Name = "Services", .FullyQualifiedName = "Services", .Type = ItemTypeEnum.Service, .TypeSpecified = True,
+            Dim anItem As New Item With {.Name = "Services", .FullyQualifiedName = "Services", .Type = ItemTypeEnum.Service,
                                          .IncomeAccountRef = Ref(anIncome.Id, anIncome.Name), .SalesTaxCodeRef = Ref("NON", "NON")}
             AddNew(aCo, anItem)
             aPrefs.SalesFormsPrefs.DefaultItem = Ref(anItem.Id, anItem.Name)

@@ -1,7 +1,7 @@
 ' Stand-in for the Intuit.Ipp.Data namespace of the accounting program's online .NET SDK
 ' (IppDotNetSdkForQuickBooksApiV3), which can't be had here. Plain XmlSerializer-friendly entities
-' with only the members the program's files and QBOAPIV3DT use. They are kept in the local company
-' file described in CompanyStore.vb.
+' with only the members the program's files and QBOAPIV3DT use (plus what the service fills on
+' Add). They are kept in the local company file described in CompanyStore.vb.
 Imports System.Xml.Serialization
 
 Namespace Intuit.Ipp.Data
@@ -15,7 +15,6 @@ Namespace Intuit.Ipp.Data
     ''' <summary>Reference to another entity: its Id as text, its name as attribute.</summary>
     Public Class ReferenceType
         <XmlAttribute> Public Property name As String
-        <XmlAttribute> Public Property type As String
         <XmlText> Public Property Value As String
         Public Overrides Function ToString() As String
             Return Value
@@ -27,7 +26,6 @@ Namespace Intuit.Ipp.Data
         Public Property Line2 As String
         Public Property Line3 As String
         Public Property Line4 As String
-        Public Property Line5 As String
         Public Property City As String
         Public Property CountrySubDivisionCode As String
         Public Property PostalCode As String
@@ -75,13 +73,8 @@ Namespace Intuit.Ipp.Data
         Public Property EmployerId As String
         Public Property Country As String
     End Class
-    ''' <summary>The company record with its extra settings as name/value pairs.</summary>
+    ''' <summary>The stored company record; "select * from Company" finds it too.</summary>
     Public Class CompanyInfo : Inherits Company
-        Public Property NameValue As NameValue()
-    End Class
-    Public Class NameValue
-        <XmlAttribute> Public Property Name As String
-        <XmlText> Public Property Value As String
     End Class
 
     Public Class Preferences : Inherits IntuitEntity
@@ -97,8 +90,8 @@ Namespace Intuit.Ipp.Data
         Public Property ClassTrackingPerTxnLine As Boolean
         Public Property AutoJournalEntryNumber As Boolean
     End Class
-    ''' <summary>One group of custom field settings (the service sends booleans "UseSalesCustomN"
-    ''' in one group and the names "SalesCustomNameN" in another).</summary>
+    ''' <summary>One group of custom field settings (the booleans "UseSalesCustomN" in one group,
+    ''' the names "SalesCustomNameN" in another).</summary>
     Public Class CustomFieldGroup
         Public Property CustomField As CustomField() = {}
     End Class
@@ -130,26 +123,20 @@ Namespace Intuit.Ipp.Data
     Public Class Customer : Inherits IntuitEntity
         Public Property DisplayName As String
         Public Property CompanyName As String
-        Public Property GivenName As String
-        Public Property FamilyName As String
         Public Property FullyQualifiedName As String
-        Public Property PrintOnCheckName As String
         Public Property Active As Boolean = True
-        Public Property Notes As String
         Public Property BillAddr As PhysicalAddress
-        Public Property ShipAddr As PhysicalAddress
-        Public Property PrimaryPhone As TelephoneNumber
-        Public Property Fax As TelephoneNumber
-        Public Property PrimaryEmailAddr As EmailAddress
         Public Property CustomerTypeRef As ReferenceType
-        Public Property SalesTermRef As ReferenceType
-        Public Property DefaultTaxCodeRef As ReferenceType
-        Public Property ParentRef As ReferenceType
-        Public Property Taxable As Boolean
-        Public Property Balance As Decimal
     End Class
     Public Class CustomerType : Inherits IntuitEntity
         Public Property Name As String
+        Public Property Active As Boolean = True
+    End Class
+    Public Class Vendor : Inherits IntuitEntity
+        Public Property DisplayName As String
+    End Class
+    Public Class [Class] : Inherits IntuitEntity
+        Public Property FullyQualifiedName As String
         Public Property Active As Boolean = True
     End Class
 
@@ -172,42 +159,27 @@ Namespace Intuit.Ipp.Data
         Public Property Description As String
         Public Property FullyQualifiedName As String
         Public Property Active As Boolean = True
-        Public Property Type As ItemTypeEnum
-        Public Property TypeSpecified As Boolean
+        Public Property Type As ItemTypeEnum = ItemTypeEnum.Service
         Public Property UnitPrice As Decimal
-        Public Property UnitPriceSpecified As Boolean
         Public Property PurchaseCost As Decimal
-        Public Property PurchaseCostSpecified As Boolean
-        Public Property Taxable As Boolean
-        Public Property Sku As String
         Public Property IncomeAccountRef As ReferenceType
         Public Property ExpenseAccountRef As ReferenceType
         Public Property SalesTaxCodeRef As ReferenceType
-        Public Property PrefVendorRef As ReferenceType
-        Public Property ParentRef As ReferenceType
     End Class
 
     Public Enum AccountTypeEnum
         Bank
         AccountsReceivable
         OtherCurrentAsset
-        FixedAsset
-        OtherAsset
         AccountsPayable
-        CreditCard
         OtherCurrentLiability
-        LongTermLiability
-        Equity
         Income
-        OtherIncome
         CostofGoodsSold
         Expense
-        OtherExpense
     End Enum
     Public Class Account : Inherits IntuitEntity
         Public Property Name As String
         Public Property FullyQualifiedName As String
-        Public Property AcctNum As String
         Public Property AccountType As AccountTypeEnum
         Public Property Active As Boolean = True
     End Class
@@ -220,25 +192,20 @@ Namespace Intuit.Ipp.Data
     End Class
     Public Class TaxRate : Inherits IntuitEntity
         Public Property Name As String
-        Public Property Description As String
         Public Property RateValue As Decimal
-        Public Property Active As Boolean = True
     End Class
 
     ' ---- transactions ----
     Public Enum LineDetailTypeEnum
         SalesItemLineDetail
         SubTotalLineDetail
-        DiscountLineDetail
         DescriptionOnly
         AccountBasedExpenseLineDetail
-        ItemBasedExpenseLineDetail
         JournalEntryLineDetail
     End Enum
     ''' <summary>A transaction line: DetailType says which detail AnyIntuitObject holds.</summary>
     Public Class Line
         Public Property Id As String
-        Public Property LineNum As String
         Public Property Description As String
         Public Property Amount As Decimal
         Public Property DetailType As LineDetailTypeEnum
@@ -255,10 +222,8 @@ Namespace Intuit.Ipp.Data
         Public Property TaxCodeRef As ReferenceType
     End Class
     Public Class AccountBasedExpenseLineDetail
-        Public Property AccountRef As ReferenceType
     End Class
     Public Class JournalEntryLineDetail
-        Public Property AccountRef As ReferenceType
     End Class
 
     Public Class Invoice : Inherits IntuitEntity
@@ -266,19 +231,10 @@ Namespace Intuit.Ipp.Data
         Public Property TxnDate As Date
         Public Property DueDate As Date
         Public Property CustomerRef As ReferenceType
-        Public Property BillAddr As PhysicalAddress
-        Public Property ShipAddr As PhysicalAddress
-        Public Property PrivateNote As String
-        Public Property CustomField As CustomField()
         Public Property Line As Line()
         Public Property TotalAmt As Decimal
         Public Property Balance As Decimal
     End Class
-    Public Class [Class] : Inherits IntuitEntity
-        Public Property FullyQualifiedName As String
-        Public Property Active As Boolean = True
-    End Class
-
     Public Class Purchase : Inherits IntuitEntity
         Public Property Line As Line()
     End Class
@@ -289,7 +245,6 @@ Namespace Intuit.Ipp.Data
     ' ---- types the files only declare ----
     Public Class BillPayment : Inherits IntuitEntity
     End Class
-
     Public Class CreditCardPayment : Inherits IntuitEntity
     End Class
     Public Class CreditMemo : Inherits IntuitEntity
@@ -317,10 +272,6 @@ Namespace Intuit.Ipp.Data
     Public Class Term : Inherits IntuitEntity
     End Class
     Public Class TimeActivity : Inherits IntuitEntity
-    End Class
-    Public Class Vendor : Inherits IntuitEntity
-        Public Property DisplayName As String
-        Public Property Active As Boolean = True
     End Class
     Public Class VendorCredit : Inherits IntuitEntity
     End Class

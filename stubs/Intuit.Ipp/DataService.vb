@@ -1,10 +1,11 @@
 ' Stand-in for Intuit.Ipp.DataService (DataService) and Intuit.Ipp.QueryFilter (QueryService) of
 ' the online accounting SDK, which can't be had here. Requests are answered from the local company
 ' file (see CompanyStore.vb). Queries: "select * from Entity [where Field op value [and ...]]
-' [orderby Field [asc|desc]] [startposition n] [maxresults n]"; op is =, !=, <, >, <=, >=, like
-' ('%' wildcards) or in ('a','b'); Field may be dotted (BillAddr.City); a reference compares its Id. As the service
-' does, list entities with Active come back active only unless the query names Active, and at most
-' 100 rows come back unless maxresults says otherwise (up to 1000).
+' [orderby Field [asc|desc]] [startposition n] [maxresults n]"; op is =, !=, <, >, <=, >=,
+' like ('%' wildcards) or in ('a','b'); quotes inside values are escaped \'; Field may be dotted
+' (BillAddr.City); a reference (CustomerRef) compares its Id. As the service does, entities with
+' Active come back active only unless the query names Active (Active in (true,false) for all),
+' and at most 100 rows come back unless maxresults says otherwise (up to 1000).
 Imports System.Collections.ObjectModel
 Imports System.Text.RegularExpressions
 Imports Intuit.Ipp.Data
@@ -33,12 +34,11 @@ Namespace Intuit.Ipp.DataService
             Dim aName = Intuit.Ipp.QueryFilter.Query.GetPath(pEntity, NameField(pEntity))
             If TypeOf pEntity Is Customer Then
                 Dim aCust = CType(pEntity, Customer)
-                If String.IsNullOrEmpty(aCust.DisplayName) Then aCust.DisplayName = Trim(If(aCust.CompanyName, Trim(aCust.GivenName & " " & aCust.FamilyName)))
+                If String.IsNullOrEmpty(aCust.DisplayName) Then aCust.DisplayName = Trim(aCust.CompanyName)
                 aName = aCust.DisplayName
                 aCust.FullyQualifiedName = aName
             ElseIf TypeOf pEntity Is Item Then
                 CType(pEntity, Item).FullyQualifiedName = CStr(aName)
-                CType(pEntity, Item).TypeSpecified = True
             ElseIf TypeOf pEntity Is Invoice Then
                 Dim anInv = CType(pEntity, Invoice)
                 Dim aCust = If(anInv.CustomerRef Is Nothing, Nothing, pCo.Entities.OfType(Of Customer).FirstOrDefault(Function(c) c.Id = anInv.CustomerRef.Value))
@@ -49,7 +49,6 @@ Namespace Intuit.Ipp.DataService
                 For Each aLine In anInv.Line
                     aLineNo += 1
                     aLine.Id = CStr(aLineNo)
-                    aLine.LineNum = CStr(aLineNo)
                     Dim aDetail = TryCast(aLine.AnyIntuitObject, SalesItemLineDetail)
                     If aDetail IsNot Nothing AndAlso aDetail.ItemRef IsNot Nothing Then
                         Dim anItem = pCo.Entities.OfType(Of Item).FirstOrDefault(Function(i) i.Id = aDetail.ItemRef.Value)

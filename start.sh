@@ -6,7 +6,11 @@ cd "$(dirname "$0")"
 EXE_DIR="$PWD/src/bin/Debug/net48"
 [ -f "$EXE_DIR/MeterBillingMgr.exe" ] || dotnet build MeterBillingMgr.sln -nologo -v q -clp:NoSummary
 WF="${MBM_WF:-$HOME/MeterBillingMgr}"
-mkdir -p "$WF"
+# The Windows folders the program builds its paths from (%Public%, %ProgramFiles% ...) point into the working folder;
+# the public product folder is made as the installer would.
+export Public="$WF/Public" ALLUSERSPROFILE="$WF/Public" ProgramData="$WF/Public" ProgramFiles="$WF/Program Files"
+export APPDATA="$WF/AppData" LOCALAPPDATA="$WF/AppData" USERPROFILE="$WF"
+mkdir -p "$WF/Public/Documents/LorveTor/MeterBillingMgr"
 printf 'WF=%s\r\nDF=%s\r\n' "$WF" "$WF" > "$EXE_DIR/MeterBillingMgr.SYS"
 cd "$WF"
 export MONO_IOMAP=all

@@ -28,7 +28,7 @@ Partial Module CommonM
     ''' Blocks the calling thread for the given number of milliseconds. Called on the UI thread, it
     ''' freezes the forms for that whole time.
     ''' </summary>
-    Public Declare Sub Sleep Lib "Kernel32" (ByVal dwMilliseconds As Integer)
+    Public ReadOnly Sleep As Action(Of Integer) = AddressOf System.Threading.Thread.Sleep ' kernel32's Sleep cannot be loaded under Mono
     ''' <summary>
     ''' The Alias binds the ANSI entry point, so the strings are marshalled as ANSI text. Paths with
     ''' characters outside the current code page may not survive the call.

@@ -201,7 +201,7 @@ Partial Friend Class frmMain
 		Me._fraBase_0 = Put(New GroupBox(), pg, "_fraBase_0", "Readings", 6, 6, 560, False)
 		Me._fraBase_0.Height = 420
 		Me.lblPath = Put(New Label(), _fraBase_0, "lblPath", "", 10, 20, 440, False)
-		Me.txtPattern = Put(New TextBox(), _fraBase_0, "txtPattern", "*.xls*", 10, 44, 120)
+		Me.txtPattern = Put(New TextBox(), _fraBase_0, "txtPattern", "*.xls*;*.csv", 10, 44, 120)
 		Me.cmdBrowse = Put(New Button(), _fraBase_0, "cmdBrowse", "Browse...", 140, 42, 90, False)
 		Me.filXLS = Put(New Microsoft.VisualBasic.Compatibility.VB6.FileListBox(), _fraBase_0, "filXLS", "", 10, 70, 300, False)
 		Me.filXLS.Height = 220

@@ -1,6 +1,7 @@
 Public Class SmokeTest
     <Fact>
     Public Sub Runs()
-        Assert.True(True)
+        Dim f As New MeterBillingMgr.frmAbout
+        Assert.NotNull(f)
     End Sub
 End Class

@@ -30,7 +30,7 @@ Module OAuthBroker
                 Disconnected.Clear()
             End SyncLock
             Dim lCompany = Companies().First
-            pCtx.Response.RedirectLocation = lPath.Substring(0, lLower.LastIndexOf("/oauthapp") + 1) & "OAuthComplete.aspx?e=" & Cipher(UserEmail, "<encryption-key>", True) &
+            pCtx.Response.RedirectLocation = pCtx.Request.Url.GetLeftPart(UriPartial.Authority) & lPath.Substring(0, lLower.LastIndexOf("/oauthapp") + 1) & "OAuthComplete.aspx?e=" & Cipher(UserEmail, "<encryption-key>", True) &
                 "&c=" & Web.HttpUtility.UrlEncode(lCompany.Value.Replace("&", "{amp}")) & "&r=" & lCompany.Key
             Reply(pCtx, 302, "")
         ElseIf lLower.EndsWith("/oauthcomplete.aspx") Then

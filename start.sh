@@ -12,7 +12,15 @@ export Public="$WF/Public" ALLUSERSPROFILE="$WF/Public" ProgramData="$WF/Public"
 export APPDATA="$WF/AppData" LOCALAPPDATA="$WF/AppData" USERPROFILE="$WF"
 mkdir -p "$WF/Public/Documents/LorveTor/MeterBillingMgr"
 printf 'WF=%s\r\nDF=%s\r\n' "$WF" "$WF" > "$EXE_DIR/MeterBillingMgr.SYS"
+X=exec
+if [ "${MBM_STANDINS:-}" = 1 ]; then  # opt-in: stand-ins for the vendor's web server and the online sign-in broker
+  SI="$PWD/stubs/WebStandIns/bin/Debug/net48/WebStandIns.exe"
+  [ -f "$SI" ] || dotnet build stubs/WebStandIns/WebStandIns.vbproj -nologo -v q -clp:NoSummary
+  mono "$SI" --vendor 8781 --broker 8782 --company "$WF/QBOCompany.xml" >> "$WF/WebStandIns.log" 2>&1 &
+  trap "kill $!" EXIT; X=
+  printf 'VENDORURL=http://127.0.0.1:8781/ZenCart/\r\nOAUTH2URL=http://127.0.0.1:8782/\r\n' >> "$EXE_DIR/MeterBillingMgr.SYS"
+fi
 cd "$WF"
 export MONO_IOMAP=all
-if [ -n "${DISPLAY:-}" ]; then exec mono "$EXE_DIR/MeterBillingMgr.exe" "$@"; fi
-exec xvfb-run -a mono "$EXE_DIR/MeterBillingMgr.exe" "$@"
+if [ -n "${DISPLAY:-}" ]; then $X mono "$EXE_DIR/MeterBillingMgr.exe" "$@"; exit; fi
+$X xvfb-run -a mono "$EXE_DIR/MeterBillingMgr.exe" "$@"

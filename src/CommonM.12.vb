@@ -34,10 +34,10 @@ Partial Module CommonM
             If IsNumeric(sAR(0)) And IsNumeric(sAR(1)) Then
                 StartPos = Val(sAR(0))
                 FieldLen = Val(sAR(1))
-                ' Example: "5,3" on "ABCDEFGHIJ" gives StartPos 5, FieldLen 3 and EndPos 8. Both
+                ' Example: "5,3" on "ABCDEFGHIJ" gives StartPos 5, FieldLen 3 and EndPos 7. Both
                 ' checks pass, so the result is "EFG". The shared check after the If repeats the
                 ' cut with the same result.
-                EndPos = StartPos + FieldLen
+                EndPos = StartPos + FieldLen - 1
                 ' The start must be strictly less than the line length. With a 10-character line,
                 ' start 10 is rejected even though one character exists there.
                 If StartPos < Len(pS) Then

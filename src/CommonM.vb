@@ -30,10 +30,17 @@ Partial Module CommonM
     ''' </summary>
     Public ReadOnly Sleep As Action(Of Integer) = AddressOf System.Threading.Thread.Sleep ' kernel32's Sleep cannot be loaded under Mono
     ''' <summary>
-    ''' The Alias binds the ANSI entry point, so the strings are marshalled as ANSI text. Paths with
-    ''' characters outside the current code page may not survive the call.
+    ''' Opens a file or address with the program the system associates with it. Returns more than 32
+    ''' on success and 2 when nothing could open it (shell32's ShellExecute cannot be loaded under Mono).
     ''' </summary>
-    Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+    Public Function ShellExecute(ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+        Try
+            Process.Start(New ProcessStartInfo(lpFile, lpParameters) With {.UseShellExecute = True, .WorkingDirectory = lpDirectory})
+            Return 33
+        Catch
+            Return 2
+        End Try
+    End Function
 
     Public ProductMsgDate As String = ""
     Public ProductEndDate As Date

@@ -140,6 +140,7 @@ Namespace Microsoft.Office.Interop.Excel
         Implements _Worksheet
         Private mName As String
         Friend Rows As List(Of Object())
+        Private mUsed As Range
 
         Friend Sub New(pName As String, pRows As List(Of Object()))
             mName = pName
@@ -155,20 +156,23 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>The rectangle from the first to the last non-empty row and column (A1 on an empty sheet).</summary>
         Public ReadOnly Property UsedRange As Range Implements _Worksheet.UsedRange
             Get
-                Dim r1 As Integer = 0, r2 As Integer = 0, c1 As Integer = 0, c2 As Integer = 0
-                For r As Integer = 0 To Rows.Count - 1
-                    For c As Integer = 0 To Rows(r).Length - 1
-                        Dim v As Object = Rows(r)(c)
-                        If v IsNot Nothing AndAlso Not (TypeOf v Is String AndAlso CStr(v) = "") Then
-                            If r1 = 0 Then r1 = r + 1
-                            r2 = r + 1
-                            If c1 = 0 OrElse c + 1 < c1 Then c1 = c + 1
-                            If c + 1 > c2 Then c2 = c + 1
-                        End If
+                If mUsed Is Nothing Then
+                    Dim r1 As Integer = 0, r2 As Integer = 0, c1 As Integer = 0, c2 As Integer = 0
+                    For r As Integer = 0 To Rows.Count - 1
+                        For c As Integer = 0 To Rows(r).Length - 1
+                            Dim v As Object = Rows(r)(c)
+                            If v IsNot Nothing AndAlso Not (TypeOf v Is String AndAlso CStr(v) = "") Then
+                                If r1 = 0 Then r1 = r + 1
+                                r2 = r + 1
+                                If c1 = 0 OrElse c + 1 < c1 Then c1 = c + 1
+                                If c + 1 > c2 Then c2 = c + 1
+                            End If
+                        Next
                     Next
-                Next
-                If r1 = 0 Then Return New Range(Me, 1, 1, 1, 1)
-                Return New Range(Me, r1, c1, r2, c2)
+                    ' The sheet is only read, so its used rectangle is worked out once.
+                    mUsed = If(r1 = 0, New Range(Me, 1, 1, 1, 1), New Range(Me, r1, c1, r2, c2))
+                End If
+                Return mUsed
             End Get
         End Property
 

@@ -30,9 +30,9 @@ Namespace Scripting
             Return New File(FilePath)
         End Function
 
-        ''' <summary>Creates (or, with Overwrite, replaces) a text file, ANSI or (Unicode) UTF-16, open for writing.</summary>
+        ''' <summary>Creates (or, with Overwrite, replaces) a text file, ANSI or (Unicode) UTF-16, open for writing. ANSI is the system code page with no byte-order mark (Mono's Encoding.Default is UTF-8 and writes one).</summary>
         Public Function CreateTextFile(ByVal FileName As String, Optional ByVal Overwrite As Boolean = True, Optional ByVal Unicode As Boolean = False) As TextStream
-            Dim Enc As Encoding = If(Unicode, Encoding.Unicode, Encoding.Default)
+            Dim Enc As Encoding = If(Unicode, Encoding.Unicode, If(TypeOf Encoding.Default Is UTF8Encoding, New UTF8Encoding(False), Encoding.Default))
             Dim Fs As New FileStream(FileName, If(Overwrite, FileMode.Create, FileMode.CreateNew), FileAccess.Write)
             Return New TextStream(New StreamWriter(Fs, Enc))
         End Function

@@ -688,6 +688,8 @@ ERH:
             pListOf = New List(Of ListBox)
         ElseIf TypeOf pCtl Is NumericUpDown Then
             pListOf = New List(Of NumericUpDown)
+        ElseIf TypeOf pCtl Is DateTimePicker Then
+            pListOf = New List(Of DateTimePicker)
         Else
             ' For any other type, pListOf is left as it was passed in.
             MsgBox("Unknown control type for " & pCtl.Name)

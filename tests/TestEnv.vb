@@ -42,9 +42,9 @@ Friend Module TestEnv
                                 For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
                                     If Not f.GetType().Name.Contains("MessageBox") Then Continue For
                                     titles.Add(f.Text)
-                                    For Each c As System.Windows.Forms.Control In f.Controls
-                                        If TypeOf c Is System.Windows.Forms.Button AndAlso c.Text.Replace("&", "") = pButton Then DirectCast(c, System.Windows.Forms.Button).PerformClick()
-                                    Next
+                                    Dim btns = f.Controls.OfType(Of System.Windows.Forms.Button)().ToList()
+                                    Dim b = If(btns.FirstOrDefault(Function(x) x.Text.Replace("&", "") = pButton), btns.FirstOrDefault(Function(x) x.Text.Replace("&", "") = "OK"))
+                                    If b IsNot Nothing Then b.PerformClick()
                                 Next
                             End Sub
         tm.Start()

@@ -320,7 +320,7 @@ PgmExit:
         If IsDate(pTime) Then tTime = CDate(pTime)
         ' pDate is used only if it is non-empty and parses as a date; otherwise today's date is
         ' kept.
-        If pDate <> "" And IsDate(pDate) Then tDate = CDate(pDate)
+        If CStr(pDate) <> "" And IsDate(pDate) Then tDate = CDate(pDate)
         tRet = Format(Year(tDate), "0000") & Format(Month(tDate), "00") & Format(DateAndTime.Day(tDate), "00")
         ' A Date with a non-zero time converts to text with a space before the time, so the space
         ' shows that pDate carried its own time.
@@ -331,7 +331,7 @@ PgmExit:
         ' eight-digit date.
         If tPos > 0 Then
             tRet = tRet & "_" & Format(Hour(tDate), "00") & Format(Minute(tDate), "00") & Format(Second(tDate), "00")
-        ElseIf pDate = "" Then
+        ElseIf CStr(pDate) = "" Then
             tRet = tRet & "_" & Format(Hour(tTime), "00") & Format(Minute(tTime), "00") & Format(Second(tTime), "00")
         End If
         Return tRet

@@ -61,10 +61,10 @@ ca:
             For mNn = 0 To CustomerFNAR.Length - 1
                 If CustomerAccntNoAR(mNn) <> "" Then
                     If CustomerAccntNoAR(mNn).ToUpper.StartsWith(mAccntNoU) Then ' and has a sno
+                        ' The first prefix match sets mSNoNdx; after that only a higher suffix
+                        ' (d1 below) moves it, so it ends at the row with the highest suffix.
+                        If Not mFound Then mSNoNdx = mNn
                         mFound = True
-                        ' Every prefix match moves mSNoNdx here, so after the loop it points at
-                        ' the last matching row, not necessarily the row with the highest suffix.
-                        mSNoNdx = mNn
 cc:
                         If CustomerAccntNoAR(mNn).ToUpper.StartsWith(mAccntNoU) AndAlso mAccntNoU <> CustomerAccntNoAR(mNn).ToUpper Then
                             ' IndexOf is zero-based and Mid is one-based, so Mid(..., mDLM + 1)

@@ -305,15 +305,14 @@ GetOut:
             usageRounding = FormMain.Controls.Find(usageRounding, True)(0).Text
 
             ' Example: 1250 readings, a 200 minimum and 100 units give 10.5. "Ceiling" makes that
-            ' 11 and "Floor" makes it 10. Any other rounding text uses the raw total readings,
-            ' with neither the minimum subtracted nor the units divided.
+            ' 11 and "Floor" makes it 10. Any other rounding text leaves 10.5 unrounded.
             workUsage = (totalReadings - minReading) / minReadingMultiplier
             If usageRounding = "Ceiling" Then
                 usage = CInt(Math.Ceiling(workUsage))
             ElseIf usageRounding = "Floor" Then
                 usage = CInt(Math.Floor(workUsage))
             Else
-                usage = totalReadings
+                usage = workUsage
             End If
 
             minReadingBox = "_txtItemForUsage" & (pBSUsageNo + 1) & "Price_" & (pBSBaseNo - 1)

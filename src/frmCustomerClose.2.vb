@@ -303,10 +303,10 @@ CustFound:
                                     UtilName1St = txtFinalReading(ThisReadingAsPerSettingsNdx).Text     'old stuff
                                     OldFinal = FormMain.cboCFCustPrevious(0).Text    'seems wrong, but should list   x x x__ x__ of previous readings to save
                                     NewFinal = txtFinalReading(ThisReadingAsPerSettingsNdx).Text
-                                    ' The date stamp is built from dtpReadingFinal. For March 7,
-                                    ' UtilName is first "03", then "03" & "07" & Right("03",2) =
-                                    ' "030703".
-                                    UtilName = Format(Month(dtpReadingFinal.Value), "00")
+                                    ' The date stamp is built from dtpReadingFinal. For March 7, 2026,
+                                    ' UtilName is first "2026", then "03" & "07" & Right("2026",2) =
+                                    ' "030726" (MMddyy, as the billing run stores readings).
+                                    UtilName = Format(Year(dtpReadingFinal.Value), "0000")
                                     UtilName = Format(Month(dtpReadingFinal.Value), "00") & Format(DateAndTime.Day(dtpReadingFinal.Value), "00") & Strings.Right(UtilName, 2)
                                     ndxAR = ndxAR
                                     ' A job-date history entry for the meter is written unless the

@@ -170,7 +170,7 @@ ProductUpdateRequestVerXit:
                 ard2 = ard
                 fnDebug("PURV ActReg length=" & Len(ard), 5, False, True, True, False, False, False, 3000000)
                 If Not (Mid(ard, 6, 1) = "2" AndAlso IsNumeric(Mid(ard, 4, 2)) AndAlso IsNumeric(Mid(ard, 7, 5))) OrElse Not IsNumeric(Mid(ard, 10, 2)) Then
-                    ard2 = StringCipher.Decrypt(ard, "ACTREG_KEY_PLACEHOLDER", False, pOutReason)
+                    ard2 = StringCipher.Decrypt(ard, "YOUR_REGISTRATION_CIPHER_KEY", False, pOutReason)
                 Else
                     ard2 = ard
                 End If

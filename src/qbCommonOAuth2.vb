@@ -1083,7 +1083,7 @@ Err:
             QBOpened = True
             aQBCom.QBOpened = True
             aQB.encryptedRealmProfile = encryptedRealmProfile
-            QBAPIV3Cl.TheCyberKey = "YOUR_CIPHER_KEY"
+            QBAPIV3Cl.TheCyberKey = "YOUR_PROFILE_ENCRYPTION_KEY"
             ' The result is ignored; GetQBPreferences runs either way.
             If aQBCom.QBOpen("", True, False, "", False, True, "XML", pOutReason) = False Then
                 theErr = theErr

@@ -43,7 +43,8 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             End Set
         End Property
 
-        Public Overrides Sub Refresh()
+        ' Shadows, not Overrides: Mono calls Refresh itself when Enabled changes, which must not re-read the folder.
+        Public Shadows Sub Refresh()
             ReadFolder()
             MyBase.Refresh()
         End Sub

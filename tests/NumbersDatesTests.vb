@@ -2,6 +2,17 @@ Imports MeterBillingMgr
 
 ''' <summary>Amounts, dates and numeric checks on values read from files and boxes.</summary>
 Public Class NumbersDatesTests
+    Implements IDisposable
+    Private ReadOnly mKeep As IDisposable
+
+    Public Sub New()
+        TestEnv.Ready()
+        mKeep = TestEnv.Keep()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mKeep.Dispose()
+    End Sub
 
     <Theory>
     <InlineData("10/8/2019 14:00", "2019-10-08")>

@@ -2,6 +2,17 @@ Imports MeterBillingMgr
 
 ''' <summary>Reading-file parsing: delimited lines (ParseCSV / ParseIt), fixed-position fields, column letters.</summary>
 Public Class ParsingTests
+    Implements IDisposable
+    Private ReadOnly mKeep As IDisposable
+
+    Public Sub New()
+        TestEnv.Ready()
+        mKeep = TestEnv.Keep()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mKeep.Dispose()
+    End Sub
 
     <Fact>
     Public Sub ParseCSV_SplitsPlainEmptyAndQuotedFields()

@@ -2,6 +2,17 @@ Imports MeterBillingMgr
 
 ''' <summary>Usage units and per-item rounding (DoRoundings), and the precision modes (DoPrecision).</summary>
 Public Class RoundingsTests
+    Implements IDisposable
+    Private ReadOnly mKeep As IDisposable
+
+    Public Sub New()
+        TestEnv.Ready()
+        mKeep = TestEnv.Keep()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mKeep.Dispose()
+    End Sub
 
     Private Function Round(pQty As Double, pUnits As String, pRounding As String, pItem As Integer, Optional ByRef pWhy As String = "") As Double
         TestEnv.Ready()

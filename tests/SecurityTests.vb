@@ -2,6 +2,17 @@ Imports MeterBillingMgr
 
 ''' <summary>The licence engine's ciphers and its key: they must keep decoding what they encode.</summary>
 Public Class SecurityTests
+    Implements IDisposable
+    Private ReadOnly mKeep As IDisposable
+
+    Public Sub New()
+        TestEnv.Ready()
+        mKeep = TestEnv.Keep()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mKeep.Dispose()
+    End Sub
 
     <Fact>
     Public Sub DoEncode_DeCode_RoundTrip_AndTrialCodeKeepsPositions2And4()

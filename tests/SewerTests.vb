@@ -2,13 +2,25 @@ Imports MeterBillingMgr
 
 ''' <summary>Sewer usage from the months of a readings sheet (CalcSewerUsage, GetStartSewerMonthColNo).</summary>
 Public Class SewerTests
+    Implements IDisposable
+    Private ReadOnly mKeep As IDisposable
+
+    Public Sub New()
+        TestEnv.Ready()
+        mKeep = TestEnv.Keep()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mKeep.Dispose()
+    End Sub
 
     Private Sub OpenSheet()
         TestEnv.Ready()
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "sewer.csv"), ProdPath & "sewer.csv", True)
         Dim wb As Microsoft.Office.Interop.Excel.Workbook = Nothing
         ExcelStuffM.ssOpened = False
-        Assert.True(ExcelStuffM.openSS("sewer.csv", wb, ExcelStuffM.WS))
+        Dim why As String = ""
+        Assert.True(ExcelStuffM.openSS("sewer.csv", wb, ExcelStuffM.WS, "1", False, "O", True, "", why), why)
         thisPV = 7
         FormMain.txtSewerMissingFee.Text = "40.00"
         FormMain.txtSewerMissingUsageFee.Text = "0.00"
@@ -23,7 +35,7 @@ Public Class SewerTests
     Private Function Sewer(pRow As Integer, pRounding As String, ByRef pWhy As String) As String
         FormMain.Controls.Find("_cboUsageRounding1_0", True)(0).Text = pRounding
         Dim outUsage As String = ""
-        Assert.True(SewerCalculationsMod.CalcSewerUsage(ExcelStuffM.WS, pRow, 1, 0, outUsage, pWhy))
+        Assert.True(SewerCalculationsMod.CalcSewerUsage(ExcelStuffM.WS, pRow, 1, 0, outUsage, pWhy), pWhy)
         Return outUsage
     End Function
 
@@ -33,14 +45,10 @@ Public Class SewerTests
     <InlineData("", "25.00 31.25 1450")>
     Public Sub CalcSewerUsage_WindowLessMinimumInUnitsRounded(rounding As String, expected As String)
         ' Newest month Apr (col 6), 3 months back is Jan (col 3): 5450-4000=1450; (1450-200)/100 = 12.5 units at 2.50.
-        Dim why As String = "", r As String = ""
-        Dim t = TestEnv.Answering("Yes", Sub()
         OpenSheet()
         FormMain.txtSewerStartMonthInd.Text = "apr*"
-        r = Sewer(2, rounding, why)
-        End Sub)
-        Console.WriteLine(String.Join("|", t) & " why=" & why)
-        Assert.Equal(expected, r)
+        Dim why As String = ""
+        Assert.Equal(expected, Sewer(2, rounding, why))
         Assert.Equal("", why)
     End Sub
 

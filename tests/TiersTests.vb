@@ -6,6 +6,17 @@ Imports MeterBillingMgr
 ''' no further tier, and the row's allowed (base) usage.
 ''' </summary>
 Public Class TiersTests
+    Implements IDisposable
+    Private ReadOnly mKeep As IDisposable
+
+    Public Sub New()
+        TestEnv.Ready()
+        mKeep = TestEnv.Keep()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mKeep.Dispose()
+    End Sub
 
     Private Sub SetRow(pRates() As Double, pLimits() As Double, Optional pAllowed As Double = 0)
         TestEnv.Ready()
@@ -49,15 +60,16 @@ Public Class TiersTests
     End Sub
 
     <Theory>
-    <InlineData(100, 200)>
-    <InlineData(300, 400)>
-    <InlineData(350, 425)>
-    <InlineData(100400, 50450)>
-    Public Sub CalcTiered_LimitIsInclusiveAndLastTierTakesTheRest(qty As Double, expected As Double)
+    <InlineData(100, 200, 1)>
+    <InlineData(300, 400, 2)>
+    <InlineData(350, 425, 3)>
+    <InlineData(100400, 50450, 4)>
+    Public Sub CalcTiered_LimitIsInclusiveAndLastTierTakesTheRest(qty As Double, expected As Double, tiersUsed As Integer)
         SetRow({2, 1, 0.5}, {100, 300, 99999})
-        Dim amt, price As Double
-        Assert.True(Tiered(qty, amt, price))
+        Dim amt, price As Double, brk() As String = Nothing
+        Assert.True(Tiered(qty, amt, price, brk))
         Assert.Equal(expected, amt, 6)
+        Assert.Equal(tiersUsed, brk.Length)
     End Sub
 
     <Theory>

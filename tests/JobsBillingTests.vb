@@ -1,0 +1,96 @@
+Imports System.Xml.Linq
+Imports MeterBillingMgr
+
+''' <summary>
+''' The billing run as the main window's Go button starts it (cmdGo_Click: ProcessInit, the readings file,
+''' GenInvoiceForAllReadings, DoTheTableRow, InvoiceAdd), on a readings file and a rate table of data/jobs.
+''' </summary>
+Public Class JobsBillingTests
+
+    ''' <summary>Runs Go on the readings file pReadings of data/jobs with the rate table pTiers.</summary>
+    Friend Shared Function Run(pReadings As String, Optional pTiers As String = "Tiers.csv") As List(Of String)
+        JobsEnv.BillingSettings(pTiers)
+        With FormMain
+            .lblPath.Text = JobsEnv.Data
+            .filXLS.Path = JobsEnv.Data
+            .filXLS.Pattern = pReadings
+        End With
+        Return JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(FormMain, "cmdGo_Click"))
+    End Function
+
+    ''' <summary>The lines "item qty rate amount" of the newest invoice of pCustomer.</summary>
+    Friend Shared Function LastInvoice(pCustomer As String) As List(Of String)
+        Dim inv As XElement = JobsEnv.Co().Root.Elements("InvoiceRet").Last(Function(i) i.Element("CustomerRef").Element("FullName").Value = pCustomer)
+        Return inv.Descendants("InvoiceLineRet").Select(Function(l) String.Join(" ", {"ItemRef", "Quantity", "Rate", "Amount"}.Select(Function(n) If(l.Descendants(n).FirstOrDefault()?.Element("FullName")?.Value, If(l.Descendants(n).FirstOrDefault()?.Value, ""))))).ToList()
+    End Function
+
+    ''' <summary>J11/J12/J13: Go reads the rate table and the readings and adds the invoice (base + tiered usage), then stores the new reading.</summary>
+    <Fact>
+    Public Sub BillingRun_CreatesInvoiceLines()
+        Run("Readings.csv")
+        Assert.Equal("1 invoices created, 0 failed", FormMain.lblMsg.Text)
+        Assert.Equal({"Water Base   15", "Water Usage 250 2.5 625"}, LastInvoice("Adams, Ann"))
+        Assert.Equal("1250 120126", JobsEnv.CF("Adams, Ann", "PrevReading"))
+    End Sub
+
+    ''' <summary>J15: with a sewer-rate field and the month columns set, the run stores the row's customer's sewer rate.</summary>
+    <Fact>
+    Public Sub BillingRun_StoresSewerRate()
+        JobsEnv.Ready()
+        Dim before As String = JobsEnv.CF("Cole, Carl", "SewerRate")
+        ' the scenario's sewer items: the base one is "minimum is flat", the usage one is not
+        Dim items = {"_cboItemForUsage1ID_0", "_cboItemForUsage2ID_0", "_chkItemMinFlat1_0", "_chkItemMinFlat2_0", "_txtMinReading1_0", "_txtItemForUsage1Price_0", "_cboUsageRounding1_0"}.Select(Function(n) FormMain.Controls.Find(n, True)(0)).ToArray()
+        With FormMain
+            .cboCFCustSewerRate.Text = "SewerRate"
+            .txtSewerItemKeyWord.Text = "Sewer"
+            .txtSewerStartMonthInd.Text = "Dec*"
+            .nudSewerRateMonths.Value = 3
+            .txtSewerFee.Text = "25.00" : .txtSewerMissingFee.Text = "40.00" : .txtSewerMissingUsageFee.Text = "0.00"
+        End With
+        items(0).Text = "Sewer Usage" : items(1).Text = "Sewer Base"
+        CType(items(2), Windows.Forms.CheckBox).Checked = False : CType(items(3), Windows.Forms.CheckBox).Checked = True
+        items(4).Text = "200" : items(5).Text = "0.10" : items(6).Text = ""
+        Try
+            Run("Sewer.csv")
+        Finally
+            FormMain.cboCFCustSewerRate.Text = ""
+            For i As Integer = 0 To 6
+                If i <> 2 AndAlso i <> 3 Then items(i).Text = ""
+            Next
+        End Try
+        ' base fee, usage amount ((1450 - 200) x 0.10), newest reading less the one 3 months before (2450 - 1000), date
+        Assert.Equal("25.00 125.00 1450 " & Today.ToString("MMddyy"), JobsEnv.CF("Adams, Ann", "SewerRate"))
+        Assert.Equal(before, JobsEnv.CF("Cole, Carl", "SewerRate"))
+    End Sub
+
+    ''' <summary>J17: a rate-table row marked "Qty In CF" bills its item in the quantity of the customer's special-quantity field.</summary>
+    <Fact>
+    Public Sub BillingRun_SpecialQtyFromCustomField()
+        JobsEnv.Ready()
+        FormMain.cboCFCustSpecialQty.Text = "SpecialQty"
+        Try
+            Run("Special.csv", "TiersSpecial.csv")
+        Finally
+            FormMain.cboCFCustSpecialQty.Text = ""
+        End Try
+        Assert.Contains("Garbage 3 10 30", LastInvoice("Cole, Carl"))
+    End Sub
+
+    ''' <summary>J19: Reprint finds the customer's row of that day in the mail-merge archive and writes it to the mail-merge file.</summary>
+    <Fact>
+    Public Sub Reprint_FromArchive()
+        JobsEnv.Ready()
+        Directory.CreateDirectory(ArchivePath)
+        File.Copy(Path.Combine(JobsEnv.Data, "MailMerge_20261201_120000.tsv"), ArchivePath & "MailMerge_20261201_120000.tsv", True)
+        FormMain.lblTxnFFn.Text = ProdPath & "Reprint.tsv"
+        Dim rp As frmReprint = MeterBillingMgr.My.MyProject.Forms.frmReprint
+        rp.Logical_Forms_load("")
+        rp.txtReprintName(0).Text = "COLE*"
+        rp.cboReprintNameIs(0).Text = "Customer Full Name"
+        rp.dtpReprint(0).Value = #12/01/2026#
+        JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(rp, "cmdGo_Click"))
+        Assert.Equal("File Ready for printing", rp.lblMsg.Text)
+        Dim lines = File.ReadAllLines(Replace(FormMain.lblTxnFFn.Text, "\", "/"))
+        Assert.StartsWith("Cole, Carl" & vbTab, lines.Last())
+    End Sub
+End Class

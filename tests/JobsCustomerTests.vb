@@ -1,0 +1,110 @@
+Imports System.Xml.Linq
+Imports MeterBillingMgr
+
+''' <summary>
+''' Customer and meter upkeep through its windows' handlers, on the desktop stand-in's company:
+''' new customer and meters, linking meters, closing an account with its final bill, custom fields.
+''' </summary>
+Public Class JobsCustomerTests
+
+    Private Shared Function Customer(pName As String) As XElement
+        Return JobsEnv.Co().Root.Elements("CustomerRet").FirstOrDefault(Function(c) c.Element("FullName").Value = pName)
+    End Function
+
+    ''' <summary>Meter settings of the main window and the settings window the customer windows need (CheckRequirements).</summary>
+    Private Shared Sub MeterSettings()
+        JobsEnv.BillingSettings()
+        FormMain.cboCFCustMeterLink.Text = "MeterLink"
+        FormMain.cboCFCustMeterID(0).Text = "MeterIDs"
+        FormMain.cboCFCustPrevious(0).Text = "PrevReading"
+        FormMain.cboCustomerTypeMeter.Text = "Meter"
+        FormSettings.txtMeterPrefixDefault.Text = "MTR"
+        MeterPrefix = "MTR"
+    End Sub
+
+    ''' <summary>J25/J26: "Add A Cust" adds the customer typed in; Add Meters adds numbered meter customers of the meter type.</summary>
+    <Fact>
+    Public Sub NewCustomerAndMeters_AddedToCompany()
+        MeterSettings()
+        FormCustomerNew.Logical_Form_Load()
+        JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormCustomerNew, "cmdAddCust_Click"), "Evans, Eve")
+        Assert.NotNull(Customer("Evans, Eve"))
+        Dim am As frmAddMeter = MeterBillingMgr.My.MyProject.Forms.frmAddMeter
+        am.Logical_Form_Load()
+        am.txtMeterStart.Text = "7" : am.txtMeterCount.Text = "2" : am.txtMeterNoOfDigitsDefault.Text = "4"
+        ' "Use meter-customer links": the customer details (the meter type among them) go with the add
+        FormMain.chks(chksUseMeterCustomerEn).Checked = True
+        Try
+            JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(am, "cmdAdd_Click"))
+        Finally
+            FormMain.chks(chksUseMeterCustomerEn).Checked = False
+        End Try
+        For Each m As String In {"MTR0007", "MTR0008"}
+            Assert.Equal("Meter", Customer(m)?.Element("CustomerTypeRef")?.Element("FullName")?.Value)
+        Next
+    End Sub
+
+    ''' <summary>J24: Add links the chosen meter to the chosen customer: each names the other in the link field.</summary>
+    <Fact>
+    Public Sub LinkMeters_WritesLinkFields()
+        MeterSettings()
+        FormCustomerNew.Logical_Form_Load()
+        FormCustomerNew.lstCustomersFree.SelectedItem = FormCustomerNew.lstCustomersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("Cole, Carl"))
+        FormCustomerNew.lstMetersFree.SelectedItem = FormCustomerNew.lstMetersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("MTR0001"))
+        JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormCustomerNew, "cmdAdd_Click"))
+        Assert.Equal("Cole, Carl", JobsEnv.CF("MTR0001", "MeterLink"))
+        Assert.Equal("MTR0001", JobsEnv.CF("Cole, Carl", "MeterLink"))
+    End Sub
+
+    ''' <summary>J23: Close Account bills the meter's final reading, unlinks the meter and marks the customer inactive with an account-number suffix.</summary>
+    <Fact>
+    Public Sub CloseAccount_FinalBill()
+        MeterSettings()
+        ' a billing run earlier in the session (it also reads the rate table the close bills with)
+        JobsBillingTests.Run("Readings.csv")
+        Dim cc As frmCustomerClose = FormCustomerClose
+        cc.Logical_Form_Load("")
+        cc.chkCreateFinalInvoice.Checked = True
+        cc.chkMarkCustInactive.Checked = True
+        cc.cboTemplateFinal.Text = "Intuit Service Invoice"
+        ' "Use meter-customer links": close the customer's meters with a final bill each
+        FormMain.chks(chksUseMeterCustomerEn).Checked = True
+        JobsEnv.Dialogs("OK", Sub() cc.Show())
+        cc.lstCustomers.SelectedItem = cc.lstCustomers.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("Dunn, Dora"))
+        cc.txtFinalReading(0).Text = "560"
+        Try
+            JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(cc, "cmdCloseAccount_Click"))
+        Finally
+            cc.Hide()
+            FormMain.chks(chksUseMeterCustomerEn).Checked = False
+        End Try
+        Dim dunn As XElement = JobsEnv.Co().Root.Elements("CustomerRet").First(Function(c) c.Element("ListID").Value = "30-4")
+        Assert.Equal({"false", "1004-01"}, {dunn.Element("IsActive").Value, dunn.Element("AccountNumber").Value})
+        Assert.Equal({"Water Base   15", "Water Usage 60 2.5 150"}, JobsBillingTests.LastInvoice("Dunn, Dora"))
+        ' the meter keeps the final reading (MMddyy) and loses its link
+        Assert.Equal("560 " & Today.ToString("MMddyy"), JobsEnv.CF("MTR0002", "PrevReading"))
+        Assert.Equal("", JobsEnv.CF("MTR0002", "MeterLink"))
+    End Sub
+
+    ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it in a CSV.</summary>
+    <Fact>
+    Public Sub CustomFields_DefineChangeReport()
+        MeterSettings()
+        Dim cf As frmCustomFlds = FormCustomFlds
+        cf.Logical_Form_Load("")
+        cf.cboCFCustPreviousPgm.Text = "AaaTeXMBPrevReading"
+        cf.cboCFCustMeterIDPgm.Text = "AaaTeXMBMeterID"
+        JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(cf, "cmdDefine_Click"))
+        Dim defs = JobsEnv.Co().Root.Elements("DataExtDefRet").Select(Function(d) d.Element("DataExtName").Value).ToList()
+        Assert.Contains("AaaTeXMBPrevReading", defs)
+        Assert.Contains("AaaTeXMBMeterID", defs)
+        cf.cboCustomer.Text = "Cole, Carl"
+        cf.txtCFData(cf.cboCFName.FindIndex(Function(c) c.Text = "PrevReading")).Text = "2050 120526"
+        JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(cf, "cmdChange_Click"))
+        Assert.Equal("2050 120526", JobsEnv.CF("Cole, Carl", "PrevReading"))
+        Dim before = Directory.GetFiles(ProdPath.Replace("\", "/"), "LorveTorCustomersMeters*.csv")
+        JobsEnv.Dialogs("No", Sub() JobsEnv.Click(cf, "cmdReport_Click"))
+        Dim report As String = Directory.GetFiles(ProdPath.Replace("\", "/"), "LorveTorCustomersMeters*.csv").Except(before).Single()
+        Assert.Contains(File.ReadAllLines(report), Function(l) l.Contains("Cole, Carl"))
+    End Sub
+End Class

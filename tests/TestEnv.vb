@@ -13,6 +13,7 @@ Friend Module TestEnv
     Friend Sub Ready()
         If mReady Then Return
         WF = Path.Combine(Path.GetTempPath(), "MeterBillingMgr.Tests." & Process.GetCurrentProcess().Id)
+        If Directory.Exists(WF) Then Directory.Delete(WF, True) ' a fresh machine: no trial file or company from an earlier run
         Directory.CreateDirectory(WF & "/Public/Documents/LorveTor/MeterBillingMgr")
         For Each v In {"Public", "ALLUSERSPROFILE", "ProgramData"}
             Environment.SetEnvironmentVariable(v, WF & "/Public")

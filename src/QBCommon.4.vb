@@ -71,7 +71,7 @@ Partial Module qbCommon
             ItemXTypeStrAR = CopyArray(QBAPIV3Cl.ItemXTypeStrAR)
 
             ' Copied from the array filled just above, so this line must stay after the loop.
-            ItemXTypeCodeAR = CopyArray(ItemXITypeAR)
+            ItemXTypeCodeAR = Array.ConvertAll(ItemXITypeAR, Function(t) CStr(t)) ' Object() to the String() codes
 
             ItemXListIDAR = CopyArray(QBAPIV3Cl.ItemXIDAR)
 
@@ -83,7 +83,7 @@ Partial Module qbCommon
 
             ItemXSalesAndPurchaseAR = CopyArray(QBAPIV3Cl.ItemXSalesAndPurchaseAR)
 
-            ItemXTaxCodeAR = CopyArray(QBAPIV3Cl.ItemXTaxCodeAR)
+            ItemXSalesTaxCodeAR = CopyArray(QBAPIV3Cl.ItemXTaxCodeAR) ' the tax code the tier lines read
 
             ' The count is copied last. If an earlier copy throws, ItemXNdx keeps its old value
             ' while some arrays have already been replaced.

@@ -609,6 +609,7 @@ NoT1B:
                     ' are copied, trimmed, into Flds from index 1.
                     War = CType(wsAR(ThisFileNdx), Excel._Worksheet).Range("A" & Row & ":" & sReading & Row).Value
                     iFlds = UBound(War, 2)
+                    ReDim Flds(iFlds) ' sized to the row, as the tier read does; Flds is shared and may be shorter
                     WhereAT = "Doing Excel Con B4 DIFT " & Row
                     If iFlds > 0 Then
                         For RowPtr = 1 To iFlds

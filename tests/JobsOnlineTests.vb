@@ -27,7 +27,10 @@ Public Class JobsOnlineTests
             FormQBConnectDist.Timer1.Enabled = False
             FormMain.chkOnlineEdition.Checked = False
             qbCommon.QBClose()
-            QBOpen("", "") : FormMain.QBInit("")
+            JobsEnv.Dialogs("Yes", Sub()
+                                       QBOpen("", "")
+                                       FormMain.QBInit("")
+                                   End Sub)
         End Try
     End Sub
 End Class

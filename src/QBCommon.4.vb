@@ -64,8 +64,10 @@ Partial Module qbCommon
             ' ReDim(n) makes n+1 elements, but the loop fills only indexes 0 to n-1 with the same
             ' type value; for example ItemXndx=3 gives 4 elements with indexes 0, 1 and 2 set.
             ReDim ItemXITypeAR(QBAPIV3Cl.ItemXndx)
+            ReDim ItemXOrTypeAR(UBound(QBAPIV3Cl.ItemXFNAR)) ' as long as the copied arrays; the kinds the fee lists offer
             For cnt As Integer = 0 To QBAPIV3Cl.ItemXndx - 1
                 ItemXITypeAR(cnt) = CType(8, ItemTypeEnum)
+                ItemXOrTypeAR(cnt) = If(QBAPIV3Cl.ItemXTypeStrAR(cnt) = "Inventory", QBItemType.QBInventory, If(QBAPIV3Cl.ItemXTypeStrAR(cnt) = "NonInventory", QBItemType.QBNonInventory, -1))
             Next
 
             ItemXTypeStrAR = CopyArray(QBAPIV3Cl.ItemXTypeStrAR)

@@ -18,8 +18,8 @@ Imports System.Data.SqlClient
 
 Module SewerCalculationsMod
     ''' <summary>
-    ''' Nothing in this module assigns BSBaseNo or reads it; the functions here return the base item
-    ''' index through their ByRef pBSBaseNo arguments instead.
+    ''' The invoice line builders (DoTheTableRow, CreateUsageLinesFromTable) fill BSBaseNo and
+    ''' BSUsageNo through SewerFindBSes before they apply the stored sewer rates.
     ''' </summary>
     Public BSBaseNo As Integer
     ''' <summary>
@@ -79,8 +79,8 @@ Module SewerCalculationsMod
             End If
 
             ' The stamp is today's date as MMddyy with no separators. For a normal calculation it
-            ' becomes the fourth token, which DoSpecialSewerRates2 reads as ListWorkAR(3) and
-            ' compares against its cutoff month.
+            ' becomes the fourth token (the third after the two fallback fees), which
+            ' DoSpecialSewerRates2 reads as the last token and compares against its cutoff month.
             sewerRate = sewerRate & " " & Today.ToString("MMddyy")
 
             Dim NewCFStr As String = ""
@@ -649,19 +649,23 @@ GetOutFunction:
                 AndAlso FormMain.cboCFCustSewerRate.Text <> "" _
             Then
 
-                ' If the lookup fails and retB reads 2, the function leaves with False. Otherwise
-                ' it goes on with whatever ListWorkLine holds.
+                ' If the lookup fails and retB reads 2, the function leaves with False. A customer
+                ' without a stored rate leaves with True, and the line keeps its own price.
                 If Not qbCommon.GetCustomFieldsForObject(qbCommon.CustomerRet, ListWorkLine, FormMain.cboCFCustSewerRate.Text, pOutReason) Then
                     If retB = 2 Then
                         GoTo GetOutFunction
                     End If
+                    pOutReason = ""
+                    DoSpecialSewerRates2 = True
+                    GoTo GetOutFunction
                 End If
 
                 ListWorkAR = Split(ListWorkLine, " ")
 
-                ' Token 3 is the MMddyy stamp, rebuilt as MM/dd/yy by taking two characters at a
+                ' The last token is the MMddyy stamp (token 3, or token 2 when a missing reading
+                ' stored the two fallback fees), rebuilt as MM/dd/yy by taking two characters at a
                 ' time. CDate then parses it using the current culture's date order.
-                SewerStartDateStr = Left(ListWorkAR(3), 2) & "/" & Mid(ListWorkAR(3), 3, 2) & "/" & Right(ListWorkAR(3), 2)
+                SewerStartDateStr = Left(ListWorkAR(UBound(ListWorkAR)), 2) & "/" & Mid(ListWorkAR(UBound(ListWorkAR)), 3, 2) & "/" & Right(ListWorkAR(UBound(ListWorkAR)), 2)
                 SewerRateStartDate = CDate(SewerStartDateStr)
                 ' The cutoff is day 1 of month (rate start month + rate months) in the current
                 ' year. For example, 3 + 3 gives month 6. A sum above 12 makes CDate throw, and

@@ -312,6 +312,7 @@ L3:
             Msg = "It looks like the sheet was not found in the Excel workbook file" _
                 & " sheet=" & pSheet
         End If
+        pOutReason = Replace(Msg, vbCrLf, " ")
         ' Closes whatever was partly opened before the operator is asked whether to continue.
         closeSS()
         DoErrorsNoReturn(Msg, Msg & vbTab & "Critical", "Hit YES to continue, NO to terminate", vbYesNo, 7)

@@ -659,6 +659,7 @@ GetOutFunction:
                     DoSpecialSewerRates2 = True
                     GoTo GetOutFunction
                 End If
+                pOutReason = "" ' the lookup leaves "Fld not found" also when it finds the field
 
                 ListWorkAR = Split(ListWorkLine, " ")
 

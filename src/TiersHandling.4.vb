@@ -582,7 +582,7 @@ NoT1B:
                    & " My Readings Ndx ForT his Cust=" & pOutMyReadingsNdxForThisCust, 5)
 
             ' A sewer base line bills the customer's stored sewer rate (UpdateSewerUsageForCust): its base fee.
-            If Item.ToUpper.Contains(FormMain.txtSewerItemKeyWord.Text.ToUpper) AndAlso SewerFindBSes(ThisCustTypeNdx, BSBaseNo, BSUsageNo) Then
+            If Not DoingInitialLoadBol AndAlso Item.ToUpper.Contains(FormMain.txtSewerItemKeyWord.Text.ToUpper) AndAlso SewerFindBSes(ThisCustTypeNdx, BSBaseNo, BSUsageNo) Then
                 If Not DoSpecialRatesSewer1(sServicePrice, BaseQtyDbl, QtyAfterMultDbl, BaseAmt, BaseAmt, pOutReason) OrElse Not DoSpecialSewerRates2(BSBaseNo, BaseAmt, sReading, pCustomerID, BaseQtyDbl, sReading, QtyAfterMultDbl, pOutReason) Then GoTo ExitTR
             End If
             ' Both totals include the amount even when the tier is combined. A combined tier adds

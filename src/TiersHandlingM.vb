@@ -260,7 +260,7 @@ Partial Module TiersHandling
                         MinUsageDbl = 0
                     End If
                     ' A sewer item bills the customer's stored sewer rate (UpdateSewerUsageForCust) with no allowance.
-                    If Item.ToUpper.Contains(FormMain.txtSewerItemKeyWord.Text.ToUpper) AndAlso SewerFindBSes(ThisCustTypeNdx, BSBaseNo, BSUsageNo) Then
+                    If Not DoingInitialLoadBol AndAlso Item.ToUpper.Contains(FormMain.txtSewerItemKeyWord.Text.ToUpper) AndAlso SewerFindBSes(ThisCustTypeNdx, BSBaseNo, BSUsageNo) Then
                         If Not DoSpecialRatesSewer1(TmpStr1, QtyLessMinDbl, QtyAfterMultDbl, MinUsageDbl, TmpDbl2, pOutReason) OrElse Not DoSpecialSewerRates2(BSUsageNo, MinUsageDbl, MinUsageStr, pCustomerID, QtyLessMinDbl, QtyLessMinStr, QtyAfterMultDbl, pOutReason) Then GoTo AllDone
                     End If
                     MinUsageStr = MinUsageDbl

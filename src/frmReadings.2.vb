@@ -292,10 +292,10 @@ EventExitSub:
         iFlds = UBound(Flds)
         ' w and iaCol(0)+iRowCntr advance together. Example: iaCol(0)=10, iaCol(2)=12,
         ' iRowsToDo=3, UBound(Flds)=20. w=10 reads Flds(10) and Flds(12); w=13 reads Flds(13) and
-        ' Flds(15); w=16 reads Flds(16) and Flds(18); w=19 exits because 22 > 20.
+        ' Flds(15); w=16 reads Flds(16) and Flds(18); w=19 exits because its last field, 21, is past 20.
         For w = iaCol(0) To iFlds Step iRowsToDo
             ' Stops before a group whose fields would run past the end of Flds.
-            If w + iRowsToDo > UBound(Flds) Then
+            If w + iRowsToDo - 1 > UBound(Flds) Then
                 Exit For ' can't get there from here
             End If
             ccCol = "" 'groups combined column for all multi item amounts

@@ -7,15 +7,15 @@ Imports MeterBillingMgr
 ''' </summary>
 Public Class JobsBillingTests
 
-    ''' <summary>Runs Go on the readings file pReadings of data/jobs with the rate table pTiers.</summary>
-    Friend Shared Function Run(pReadings As String, Optional pTiers As String = "Tiers.csv") As List(Of String)
+    ''' <summary>Runs Go (or the main window's button pButton) on the readings file pReadings of data/jobs with the rate table pTiers.</summary>
+    Friend Shared Function Run(pReadings As String, Optional pTiers As String = "Tiers.csv", Optional pButton As String = "cmdGo_Click") As List(Of String)
         JobsEnv.BillingSettings(pTiers)
         With FormMain
             .lblPath.Text = JobsEnv.Data
             .filXLS.Path = JobsEnv.Data
             .filXLS.Pattern = pReadings
         End With
-        Return JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(FormMain, "cmdGo_Click"))
+        Return JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(FormMain, pButton))
     End Function
 
     ''' <summary>The lines "item qty rate amount" of the newest invoice of pCustomer.</summary>
@@ -33,7 +33,46 @@ Public Class JobsBillingTests
         Assert.Equal("1250 120126", JobsEnv.CF("Adams, Ann", "PrevReading"))
     End Sub
 
-    ''' <summary>J15: with a sewer-rate field and the month columns set, the run stores the row's customer's sewer rate.</summary>
+    ''' <summary>The invoices of pCustomer in the company.</summary>
+    Private Shared Function Invoices(pCustomer As String) As Integer
+        Return JobsEnv.Co().Root.Elements("InvoiceRet").Count(Function(i) i.Element("CustomerRef").Element("FullName").Value = pCustomer)
+    End Function
+
+    ''' <summary>J12/J20: a reading that is not a number fails its row (no invoice, an ERROR line); a row's extra items (Readings file layout) reach its invoice.</summary>
+    <Fact>
+    Public Sub BillingRun_BadReadingFailsItsRow_ExtraItemsOnTheInvoice()
+        JobsEnv.Ready()
+        Dim before As Integer = Invoices("Cole, Carl")
+        Dim cols = {"E", "F", "G", "H"} ' item, description, quantity, price
+        For i As Integer = 0 To 3
+            FormReadings.cboExtraItem(i).Text = cols(i)
+        Next
+        FormReadings.txtExtraItemsRowsInGroup.Text = "4"
+        Try
+            Run("Extra.csv")
+        Finally
+            For i As Integer = 0 To 3
+                FormReadings.cboExtraItem(i).Text = ""
+            Next
+        End Try
+        Assert.Equal("1 invoices created, 1 failed", FormMain.lblMsg.Text)
+        Assert.Equal(before, Invoices("Cole, Carl"))
+        Assert.Contains("Cole, Carl" & vbTab & "BAD reading abc", File.ReadAllText(Replace(TheErrFFN, "\", "/")))
+        Assert.Contains("Garbage 2 10 20", LastInvoice("Adams, Ann"))
+    End Sub
+
+    ''' <summary>J12: "Load initial readings" stores each customer's reading as its reading history and creates no invoice.</summary>
+    <Fact>
+    Public Sub InitialLoad_StoresReadingHistory()
+        JobsEnv.Ready()
+        Dim before As Integer = Invoices("Adams, Ann")
+        Run("Initial.csv", , "cmdLoadInitialReadings_Click")
+        Assert.Equal("1 customers' readings stored (no invoices), 0 failed", FormMain.lblMsg.Text)
+        Assert.Equal("1300 120526", JobsEnv.CF("Adams, Ann", "PrevReading"))
+        Assert.Equal(before, Invoices("Adams, Ann"))
+    End Sub
+
+    ''' <summary>J15/J16: with a sewer-rate field and the month columns set, the run stores the row's customer's sewer rate, and its sewer lines bill it.</summary>
     <Fact>
     Public Sub BillingRun_StoresSewerRate()
         JobsEnv.Ready()
@@ -51,7 +90,7 @@ Public Class JobsBillingTests
         CType(items(2), Windows.Forms.CheckBox).Checked = False : CType(items(3), Windows.Forms.CheckBox).Checked = True
         items(4).Text = "200" : items(5).Text = "0.10" : items(6).Text = ""
         Try
-            Run("Sewer.csv")
+            Run("Sewer.csv", "TiersSewer.csv")
         Finally
             FormMain.cboCFCustSewerRate.Text = ""
             For i As Integer = 0 To 6
@@ -61,6 +100,8 @@ Public Class JobsBillingTests
         ' base fee, usage amount ((1450 - 200) x 0.10), newest reading less the one 3 months before (2450 - 1000), date
         Assert.Equal("25.00 125.00 1450 " & Today.ToString("MMddyy"), JobsEnv.CF("Adams, Ann", "SewerRate"))
         Assert.Equal(before, JobsEnv.CF("Cole, Carl", "SewerRate"))
+        ' the stored base fee, not the rate table's 20; the stored usage amount as the quantity, with no allowance
+        Assert.Equal({"Water Base   15", "Water Usage 100 2.5 250", "Sewer Base   25", "Sewer Usage 125 1 125"}, LastInvoice("Adams, Ann"))
     End Sub
 
     ''' <summary>J17: a rate-table row marked "Qty In CF" bills its item in the quantity of the customer's special-quantity field.</summary>

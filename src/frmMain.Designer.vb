@@ -33,6 +33,7 @@ Partial Friend Class frmMain
 	Public WithEvents mnuCustomFlds As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuSpecialBilling As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuHTTPSettings As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuSettingsBase As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuInternal As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuCustomers As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuCustomersNew As System.Windows.Forms.ToolStripMenuItem
@@ -161,6 +162,7 @@ Partial Friend Class frmMain
 		Me.mnuCustomFlds = Mnu(mnuSettingsTop, "mnuCustomFlds", "Custom fields", "")
 		Me.mnuSpecialBilling = Mnu(mnuSettingsTop, "mnuSpecialBilling", "Special billing", "")
 		Me.mnuHTTPSettings = Mnu(mnuSettingsTop, "mnuHTTPSettings", "Web download", "")
+		Me.mnuSettingsBase = Mnu(mnuSettingsTop, "mnuSettingsBase", "Connection settings", "")
 		Me.mnuInternal = Mnu(mnuSettingsTop, "mnuInternal", "Internal", "internal use")
 		Me.mnuCustomers = Mnu(Nothing, "mnuCustomers", "&Customers", "")
 		Me.mnuCustomersNew = Mnu(mnuCustomers, "mnuCustomersNew", "New customer / link meters", "")

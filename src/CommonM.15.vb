@@ -7,6 +7,8 @@ Partial Module CommonM
     ''' not written again are copied from here.
     ''' </summary>
     Private SaveIniOldAR As New List(Of String)
+    ''' <summary>The "[FORMNAME]" sections this save has written, so the last call keeps the others.</summary>
+    Private SaveIniDoneAR As New List(Of String)
     Private SaveIniOpen As Boolean
 
     ''' <summary>
@@ -15,8 +17,8 @@ Partial Module CommonM
     ''' "Tag[item]=True/False" per item of checked and multi-select lists), then "[]". pFirst (the
     ''' first form) starts a new file with the version line; pLast closes it, refreshes the
     ''' emergency copy (ini path &amp; "~") and makes the next ReadIni read the file again. A form
-    ''' that is not loaded, or when iniChanged is not set, keeps its previous section. File #59
-    ''' stays open between the calls.
+    ''' that is not loaded, or when iniChanged is not set, keeps its previous section, and pLast
+    ''' keeps the sections of forms the save did not name. File #59 stays open between the calls.
     ''' </summary>
     Public Sub SaveSettingsDoIt(ByVal pForm As System.Windows.Forms.Form,
                                 Optional ByVal pFirst As Boolean = False,
@@ -35,6 +37,7 @@ Partial Module CommonM
             If pFirst OrElse Not SaveIniOpen Then
                 If pFirst Then
                     SaveIniOldAR.Clear()
+                    SaveIniDoneAR.Clear()
                     If My.Computer.FileSystem.FileExists(INIFFn) Then SaveIniOldAR.AddRange(System.IO.File.ReadAllLines(INIFFn))
                 End If
                 FileClose(59)
@@ -57,6 +60,7 @@ Partial Module CommonM
             End If
 
             If FormName <> "" Then
+                SaveIniDoneAR.Add("[" & UCase(FormName) & "]")
                 If SlotNdx < 0 OrElse Not iniChanged OrElse CtlCollectionAR(SlotNdx) Is Nothing Then
                     ' Not loaded or unchanged: the previous section is copied as it was.
                     For Each S As String In SaveIniOldAR
@@ -115,6 +119,14 @@ Partial Module CommonM
             iniChanged = False
 
             If pLast Then
+                ' Sections of windows this save does not write are kept as they were.
+                InSection = False
+                For Each S As String In SaveIniOldAR
+                    If Trim(S).StartsWith("[") AndAlso Trim(S) <> "[]" Then InSection = Not SaveIniDoneAR.Contains(UCase(Trim(S)))
+                    If InSection Then PrintLine(59, S)
+                    If Trim(S) = "[]" Then InSection = False
+                Next
+                If InSection Then PrintLine(59, "[]")
                 FileClose(59)
                 SaveIniOpen = False
                 If My.Computer.FileSystem.FileExists(INIFFn) Then My.Computer.FileSystem.CopyFile(INIFFn, INIFFn & "~", True)

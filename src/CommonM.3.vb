@@ -506,6 +506,10 @@ GetOut:
 
             iniChanged = True : SaveSettingsDoIt(frmSettingsBase)
 
+            iniChanged = True : SaveSettingsDoIt(frmHTTPSettings)
+
+            iniChanged = True : SaveSettingsDoIt(frmQBFiles)
+
             ' frmMeterProbes is the only form given False, True as extra arguments.
             iniChanged = True : SaveSettingsDoIt(frmMeterProbes, False, True)
 

@@ -77,20 +77,29 @@ Public Class JobsStartTests
         Assert.False(File.Exists(ProdPath & "CTL\ActReg.dat"))
     End Sub
 
-    ''' <summary>J4/J3: Save Settings writes the forms' values to the ini; ReadIni puts them back into the controls.</summary>
+    ''' <summary>J4/J3: Save Settings writes the forms' values to the ini (Web download's too) and keeps the sections of windows it
+    ''' does not write; ReadIni puts them back into the controls. The start gates the settings windows at the trial's edition.</summary>
     <Fact>
     Public Sub Settings_SavedAndReadBack()
         JobsEnv.Ready()
+        Assert.True(FormReadings.chkMultipleReadings.Enabled) ' "(Gold Edition or Better)": gated after the licence check
+        Dim http As frmHTTPSettings = MeterBillingMgr.My.MyProject.Forms.frmHTTPSettings
+        http.Logical_Form_Load(0, "")
+        http.txtHTTPOutFn.Text = "Water.IIF"
+        File.AppendAllLines(INIFFn, {"[frmNotSaved]", "txtKept=1", "[]"})
         FormSettings.txtMeterPrefixDefault.Text = "MTR"
         FormMain.txtSewerItemKeyWord.Text = "Sewage"
         Try
             JobsEnv.Click(FormSettings, "cmdSaveSettings_Click")
             Assert.Contains("txtMeterPrefixDefault=MTR", File.ReadAllLines(INIFFn))
-            FormSettings.txtMeterPrefixDefault.Text = "" : FormMain.txtSewerItemKeyWord.Text = ""
+            Assert.Contains("txtKept=1", File.ReadAllLines(INIFFn))
+            FormSettings.txtMeterPrefixDefault.Text = "" : FormMain.txtSewerItemKeyWord.Text = "" : http.txtHTTPOutFn.Text = ""
             ReadIni(FormSettings, True, True, Nothing, False, -32, -32, "")
             ReadIni(FormMain, True, True, Nothing, False, -32, -32, "")
+            ReadIni(http, True, True, Nothing, False, -32, -32, "")
             Assert.Equal("MTR", FormSettings.txtMeterPrefixDefault.Text)
             Assert.Equal("Sewage", FormMain.txtSewerItemKeyWord.Text)
+            Assert.Equal("Water.IIF", http.txtHTTPOutFn.Text)
         Finally
             FormMain.txtSewerItemKeyWord.Text = "Sewer"
         End Try

@@ -115,6 +115,7 @@ Partial Module dravaLorMeterBillingM
             QBCommonBoth.CFItemsMaxEn = QBCommonBoth.MaxCustomerCFs
             CommonM.DebugLevel = 5
             CommonM.AppVer = My.Application.Info.Version.ToString()
+            CommonM.ThisVer = CommonM.AppVer ' the ini's ";Ver=" line
             appVerStr = CommonM.AppVer
             CommonM.sAR = Split(appVerStr, ".")
             CommonM.sarCnt = CShort(UBound(CommonM.sAR))

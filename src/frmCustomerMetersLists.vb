@@ -173,14 +173,25 @@ GetOutCust:
 GetOutCustomer:
         Next
         ' Total of customers and meter records gathered by both passes. Each appears at most once
-        ' because of the early exits.
+        ' because of the early exits. They are shown by name, then the messages, which name the meters.
         iMetersLinkNbrs = cNotMeterCustMeterLinkErrors.Count
+        s = ""
         If iMetersLinkNbrs > 0 Then
             For Each CustomerRet In cNotMeterCustMeterLinkErrors
+                s = s & CustomerRet.FullName.GetValue() & vbNewLine
             Next
         End If
+        For x = 0 To iMeterLinkQBFCErrors - 1
+            s = s & sMeterLinkCustomerQBFCErrorsArr(x)
+        Next
+        lblMsg.Text = iMetersLinkNbrs & " customers/meters, " & iMeterLinkQBFCErrors & " meter link errors"
+        If s <> "" Then MsgBox(s, MsgBoxStyle.Information, lblMsg.Text)
     End Sub
     Private Sub cmdGetCustomers_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGetCustomers.Click
+        ' The customers, then the meters (the main window's meter customer type), each into its grid.
+        PopulateCBOCustomer()
+        PopulateCustomers("", grdCustomers)
+        PopulateCustomers(MeterBillingMgr.frmMain.cboCustomerTypeMeter.Text, grdMeters)
     End Sub
     Private Sub cmdReturn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdReturn.Click
         Me.Close()
@@ -224,7 +235,11 @@ GetOutCustomer:
             End If
         Next
     End Sub
+    ''' <summary>
+    ''' Fills pGrd with the customers of type pType, or with those not of the meter type when pType is "".
+    ''' </summary>
     Private Sub PopulateCustomers(ByRef pType As String, ByRef pGrd As DataGridView)
+        Dim s, sAccnt, sLink As String
         ' The Do block runs once and always reloads the shared CustomerCollection. This differs
         ' from PopulateCBOCustomer, which reuses a loaded collection.
         Do
@@ -234,6 +249,21 @@ GetOutCustomer:
             End If
             Exit Do
         Loop
+        If pGrd.Columns.Count = 0 Then
+            For Each s In {"Name", "Account No", "Type", "Meter Link"}
+                pGrd.Columns.Add(s, s)
+            Next
+        End If
+        pGrd.Rows.Clear()
+        For Each CustomerRet In CustomerCollection
+            QBGetValFN(CustomerRet.CustomerTypeRef, s)
+            If IIf(pType = "", s <> MeterBillingMgr.frmMain.cboCustomerTypeMeter.Text, s = pType) Then
+                QBGetVal(CustomerRet.AccountNumber, sAccnt, False)
+                GetCustomFieldsForObject(CustomerRet, sLink, MeterBillingMgr.frmMain.cboCFCustMeterLink.Text)
+                pGrd.Rows.Add(CustomerRet.FullName.GetValue(), sAccnt, s, sLink)
+            End If
+        Next
+        lblMsg.Text = CustomerCollection.Count & " customers"
 Exit_Err_Renamed:
         Exit Sub
 Err_Renamed:

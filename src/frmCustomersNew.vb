@@ -551,10 +551,13 @@ DiaErr1:
                 rs2 = Join(rStrsAr, "~")
 
             Else
-                ReDim rStrsAr(lstMetersFree.SelectedItems.Count - 1)
-                ReDim rNdxSel(lstMetersFree.SelectedItems.Count - 1)
+                ' one reading: the one meter rs2, at I
+                ReDim rStrsAr(0)
+                ReDim rNdxSel(0)
+                rStrsAr(0) = rs2
+                rNdxSel(0) = I
             End If
-            lblMsg.Text = Compatibility.VB6.GetItemString(lstCustomersFree, dI) & " Customer added and linked to  Meter(s) "
+            lblMsg.Text = Compatibility.VB6.GetItemString(lstCustomersFree, lstCustomersFree.SelectedIndex) & " Customer added and linked to  Meter(s) "
 
             If rCustomersFreeCnt < 1 Then
                 lblMsg.Text = "No Free customers - Should not occur "
@@ -599,6 +602,7 @@ DiaErr1:
                             End With
 
                         Next
+                        rS = lstCustomersFree.Items(dI)
                         lstCustomersFree.Items.RemoveAt(dI)
                         MainComplete = False
                         For J = UBound(rStrsAr) To 0 Step -1
@@ -620,16 +624,9 @@ DiaErr1:
                             Next
                         End If
 
-                        If lstCustomersFree.Items.Count = 0 Then
-                            pOutReason = "Customer Free count = 0 "
-                            GoTo ExitFunc
-
-                        End If
-                        If dI < lstCustomersFree.Items.Count - 1 Then 'if we did not take the last element
-                            ' which was just removed so we want to get the next higher index in the ar whic is the same index after the array is shuffled
-                            rS = lstCustomersFree.Items(dI)
+                        If WorkStr <> "" Then ' a type chosen for the customer just linked (rS)
                             If CustomerQuerySub(rS, "", "", "0", qbCommonQBOV3.ENActiveStatus.asAll, False, True, 50, "ListID,TimeCreated,TimeModified,EditSequence,Name,FullName,IsActive,ParentRef,Sublevel,CompanyName,Salutation,FirstName,MiddleName,LastName,Suffix,BillAddress,BillAddressBlock,ShipAddress,ShipAddrBlock,PrintAs,Phone,Mobile,Pager,AltPhone,Fax,Email,Contact,AltContact,CustomerTypeRef,TermsRef,SalesRepRef,Balance,TotalBalance,SalesTaxCodeRef,ItemSalesTaxRef,SalesTaxCountry,ResaleNumber, AccountNumber, CreditLimit, PreferredPaymentMethodRef, CreditCardInfo, JobStatus, JobStartDate, JobProjectedEndDate, JobEndDate, JobDesc, JobTypeRef, Notes, IsStatementWithParent,DeliveryMethod,PriceLevelRef,DataExtRet,PreferredDeliveryMethod,DataExtentRet", Nothing, rCustomerRet, "") = True Then
-                                QBGetValFN(CustomerRet.CustomerTypeRef, CustomerType)
+                                QBGetValFN(rCustomerRet.CustomerTypeRef, CustomerType)
                                 If CustomerType = "" AndAlso WorkStr <> "" Then
                                     retB = MsgBox("Replace customer type " & CustomerType & " with " & OutCustomerType & "?", MsgBoxStyle.YesNoCancel)
                                     If retB = 2 Then GoTo ExitFunc

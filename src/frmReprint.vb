@@ -22,6 +22,16 @@ Partial Friend Class frmReprint
 
 	Private Sub DesignerExtension()
         Call PopulateListOFs()
+        Call AddHandlers()
+    End Sub
+    Private Sub AddHandlers()
+        ' Every row's picker and date box share one handler each; the handler finds the row from the control's name.
+        For Each DTP In dtpReprint
+            AddHandler DTP.ValueChanged, AddressOf dtpReprint_Change
+        Next
+        For Each TXT In txtReprintDate
+            AddHandler TXT.Validating, AddressOf txtReprintDate_Validating
+        Next
     End Sub
     Private Sub PopulateListOFs()
 
@@ -39,7 +49,7 @@ Partial Friend Class frmReprint
 		 
 	End Sub
     ''' <summary>
-    ''' This handler has no Handles clause. txtReprintDate_Validating writes in the other direction,
+    ''' Attached to every picker's ValueChanged by AddHandlers. txtReprintDate_Validating writes in the other direction,
     ''' so the two controls of a row stay in step both ways.
     ''' </summary>
     Private Sub dtpReprint_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)

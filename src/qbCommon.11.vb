@@ -64,7 +64,7 @@ Partial Module qbCommon
 
             ' Set field in BillAddress
             If Not IsNothing(pBAddrAR) Then
-                If VarType(pBAddrAR) = VariantType.Array Then
+                If IsArray(pBAddrAR) Then
                     ' The array needs at least six elements: 0 to 4 are address lines and 5 holds
                     ' city, state, postal code and country separated by tabs.
                     QBSetVal(CustomerMod.BillAddress.Addr1, pBAddrAR(0), "")
@@ -86,7 +86,7 @@ Partial Module qbCommon
             End If
 
             If Not IsNothing(pSAddrAR) Then
-                If VarType(pSAddrAR) = VariantType.Array Then
+                If IsArray(pSAddrAR) Then
                     QBSetVal(CustomerMod.ShipAddress.Addr1, pSAddrAR(0), "")
                     QBSetVal(CustomerMod.ShipAddress.Addr2, pSAddrAR(1), "")
                     QBSetVal(CustomerMod.ShipAddress.Addr3, pSAddrAR(2), "")

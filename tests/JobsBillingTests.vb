@@ -76,7 +76,8 @@ Public Class JobsBillingTests
         Assert.Contains("Garbage 3 10 30", LastInvoice("Cole, Carl"))
     End Sub
 
-    ''' <summary>J19: Reprint finds the customer's row of that day in the mail-merge archive and writes it to the mail-merge file.</summary>
+    ''' <summary>J19: Reprint finds the customer's row of the day typed in the mail-merge archive and writes it to the mail-merge file;
+    ''' a bad date is reported.</summary>
     <Fact>
     Public Sub Reprint_FromArchive()
         JobsEnv.Ready()
@@ -87,7 +88,10 @@ Public Class JobsBillingTests
         rp.Logical_Forms_load("")
         rp.txtReprintName(0).Text = "COLE*"
         rp.cboReprintNameIs(0).Text = "Customer Full Name"
-        rp.dtpReprint(0).Value = #12/01/2026#
+        rp.txtReprintDate(0).Text = "13/45/2026"
+        Assert.Equal({"MeterBillingMgr: Not a valid date"}, JobsEnv.Dialogs("OK", Sub() rp.ValidateChildren()))
+        rp.txtReprintDate(0).Text = "12/01/2026"
+        rp.ValidateChildren()
         JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(rp, "cmdGo_Click"))
         Assert.Equal("File Ready for printing", rp.lblMsg.Text)
         Dim lines = File.ReadAllLines(Replace(FormMain.lblTxnFFn.Text, "\", "/"))

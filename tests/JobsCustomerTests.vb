@@ -44,16 +44,20 @@ Public Class JobsCustomerTests
         Next
     End Sub
 
-    ''' <summary>J24: Add links the chosen meter to the chosen customer: each names the other in the link field.</summary>
+    ''' <summary>J24: Add links the chosen meter (not the first free one) to the chosen customer: each names the other in the
+    ''' link field, the meter gets the customer's address, and the window tells and drops that meter.</summary>
     <Fact>
     Public Sub LinkMeters_WritesLinkFields()
         MeterSettings()
         FormCustomerNew.Logical_Form_Load()
         FormCustomerNew.lstCustomersFree.SelectedItem = FormCustomerNew.lstCustomersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("Cole, Carl"))
-        FormCustomerNew.lstMetersFree.SelectedItem = FormCustomerNew.lstMetersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("MTR0001"))
+        FormCustomerNew.lstMetersFree.SelectedItem = FormCustomerNew.lstMetersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("MTR0003"))
         JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormCustomerNew, "cmdAdd_Click"))
-        Assert.Equal("Cole, Carl", JobsEnv.CF("MTR0001", "MeterLink"))
-        Assert.Equal("MTR0001", JobsEnv.CF("Cole, Carl", "MeterLink"))
+        Assert.Equal("Cole, Carl", JobsEnv.CF("MTR0003", "MeterLink"))
+        Assert.Equal("MTR0003", JobsEnv.CF("Cole, Carl", "MeterLink"))
+        Assert.Equal("1002 Main St", Customer("MTR0003").Element("BillAddress")?.Element("Addr1")?.Value)
+        Assert.Equal("Cole, Carl Customer added and linked to  Meter(s) MTR0003 ", FormCustomerNew.lblMsg.Text)
+        Assert.DoesNotContain("MTR0003", FormCustomerNew.lstMetersFree.Items.Cast(Of String))
     End Sub
 
     ''' <summary>J23: Close Account bills the meter's final reading, unlinks the meter and marks the customer inactive with an account-number suffix.</summary>
@@ -84,6 +88,24 @@ Public Class JobsCustomerTests
         ' the meter keeps the final reading (MMddyy) and loses its link
         Assert.Equal("560 " & Today.ToString("MMddyy"), JobsEnv.CF("MTR0002", "PrevReading"))
         Assert.Equal("", JobsEnv.CF("MTR0002", "MeterLink"))
+    End Sub
+
+    ''' <summary>J27: Get Customers fills the customer box and splits customers and meters into their grids; the link
+    ''' check shows the customer whose meter links to someone else.</summary>
+    <Fact>
+    Public Sub CustomerMetersLists_GridsAndLinkCheck()
+        MeterSettings()
+        Dim ml As frmCustomerMetersLists = MeterBillingMgr.My.MyProject.Forms.frmCustomerMetersLists
+        ml.Logical_Form_Load()
+        JobsEnv.Click(ml, "cmdGetCustomers_Click")
+        Assert.Contains("Cole, Carl", ml.cboCustomer.Items.Cast(Of String))
+        Dim names = Function(g As Windows.Forms.DataGridView) g.Rows.Cast(Of Windows.Forms.DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToList()
+        Assert.Contains("Cole, Carl", names(ml.grdCustomers))
+        Assert.DoesNotContain("MTR0001", names(ml.grdCustomers))
+        Assert.Contains("MTR0001", names(ml.grdMeters))
+        Assert.DoesNotContain("Cole, Carl", names(ml.grdMeters))
+        Dim msgs = JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(ml, "chkMeterLinkCheck_Click"))
+        Assert.Contains(msgs, Function(m) m.Contains("Baker, Bob") AndAlso m.Contains("Meter does not match (MTR0004)"))
     End Sub
 
     ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it in a CSV.</summary>

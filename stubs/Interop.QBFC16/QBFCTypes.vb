@@ -3,7 +3,7 @@
 ' The I-names are classes here (the program only declares, casts and calls them). Each public property
 ' of a QBObj type is a child element of the object in qbXML-like text and in the company file.
 ' Enum values are this stand-in's own, except where the program casts or compares a number
-' (ENResponseType 1064/1129, ENDataExtType 6, ENListDataExtType 1, ENAssignToObject 12, ENIncludeColumn, ENTxnTypeFilter) or
+' (ENResponseType 1064/1082/1129, ENDataExtType 6, ENListDataExtType 1, ENAssignToObject 12, ENIncludeColumn, ENTxnTypeFilter) or
 ' passes its own enum (ENActiveStatus, ENMatchCriterion, and ENTxnType = the program's ENTxnDelType values).
 Namespace Interop.QBFC16
 
@@ -36,7 +36,7 @@ Namespace Interop.QBFC16
     Public Enum ENORInvoiceLineRet : orilrInvoiceLineRet = 0 : orilrInvoiceLineGroupRet = 1 : End Enum
     Public Enum ENResponseType
         rtHostQueryRs = 1 : rtCompanyQueryRs = 2 : rtPreferencesQueryRs = 3 : rtCustomerQueryRs = 4 : rtCustomerAddRs = 5 : rtCustomerModRs = 6
-        rtCustomerTypeQueryRs = 7 : rtCustomerMsgQueryRs = 8 : rtTemplateQueryRs = 9 : rtClassQueryRs = 10 : rtAccountQueryRs = 11 : rtItemQueryRs = 12
+        rtCustomerTypeQueryRs = 7 : rtCustomerMsgQueryRs = 8 : rtTemplateQueryRs = 9 : rtClassQueryRs = 10 : rtAccountQueryRs = 1082 : rtItemQueryRs = 12
         rtInvoiceAddRs = 13 : rtInvoiceQueryRs = 14 : rtReceivePaymentQueryRs = 15 : rtDataExtDefQueryRs = 16 : rtDataExtDefAddRs = 17 : rtDataExtAddRs = 18
         rtDataExtModRs = 19 : rtDataExtDelRs = 20 : rtTxnDelRs = 21 : rtListDelRs = 22 : rtListDisplayAddRs = 23 : rtListDisplayModRs = 24
         rtTxnDisplayModRs = 25 : rtSalesOrderAddRs = 26 : rtSalesReceiptAddRs = 27 : rtEstimateAddRs = 28

@@ -450,9 +450,9 @@ Done:
             ' pOutFnLO is filled only while OAuthProfileFn is non-empty, and otherwise stays
             ' Nothing.
             If qbCommonQBOV3.OAuthProfileFn <> "" Then
-               ax = Split(wL(i - 1), "\")
+               ax = Split(wL(i - 1), IO.Path.DirectorySeparatorChar)
                If wL(i - 1) <> "" Then
-                  ax = Split(wL(i - 1), "\")
+                  ax = Split(wL(i - 1), IO.Path.DirectorySeparatorChar)
                   sx = ax.Last
                   iDel = sx.Length - wS.Length
                   If pOutFnLO Is Nothing Then pOutFnLO = New List(Of String)

@@ -24,6 +24,7 @@ Partial Friend Class frmMain
 	Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
 	Public WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuQBOpen As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuQBOEAddCompany As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuQBFiles As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuQBClose As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
@@ -151,6 +152,7 @@ Partial Friend Class frmMain
 		Me.mnuFile = Mnu(Nothing, "mnuFile", "&File", "")
 		Me.mnuQBOpen = Mnu(mnuFile, "mnuQBOpen", "Open/Connect QuickBooks", "")
 		Me.mnuQBConnectDist = Mnu(mnuFile, "mnuQBConnectDist", "QuickBooks Online connection", "")
+		Me.mnuQBOEAddCompany = Mnu(mnuFile, "mnuQBOEAddCompany", "Add QuickBooks Online company", "")
 		Me.mnuQBFiles = Mnu(mnuFile, "mnuQBFiles", "Company files / IIF folders", "")
 		Me.mnuQBClose = Mnu(mnuFile, "mnuQBClose", "Close QuickBooks connection", "")
 		Me.mnuQBClose.Visible = False

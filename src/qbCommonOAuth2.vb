@@ -879,11 +879,11 @@ WrapUp:
         ' CompanyNames.dat holds the company list, one name per line, and is rewritten below.
         TheFFN = ProdPath & "CompanyNames.dat"
         ' With no remembered names, the list is rebuilt from the profile files in ProdPath that
-        ' match OAuthProfileFnPattern, and its last slot is set to this company.
+        ' match OAuthProfileFnPattern, and this company is added when it is not among them.
         If QBCompanySelectedFromFormLO Is Nothing OrElse QBCompanySelectedFromFormLO.Count = 0 Then
             fnDebug("QBOE Add Company Get Files From Directory ", 5, False, True, True, False, False, False, 3000000)
-            sAR = GetFilesFromDirectory(ProdPath, OAuthProfileFnPattern, SearchOption.TopDirectoryOnly, New List(Of String)(sAR2), pOutReason).ToArray
-            QBCompanySelectedFromFormLO = New List(Of String)(sAR2)
+            sAR = GetFilesFromDirectory(ProdPath, OAuthProfileFnPattern, SearchOption.TopDirectoryOnly, QBCompanySelectedFromFormLO, pOutReason).ToArray
+            If QBCompanySelectedFromFormLO Is Nothing Then QBCompanySelectedFromFormLO = New List(Of String)
             If sAR Is Nothing Then
                 QBCompanySelectedFromFormLO = New List(Of String)
             Else
@@ -893,7 +893,7 @@ WrapUp:
             If QBCompanySelectedFromFormLO.Count = 0 Then
                 QBCompanySelectedFromFormLO = New List(Of String)
             End If
-            QBCompanySelectedFromFormLO(QBCompanySelectedFromFormLO.Count - 1) = QBCompanyName
+            If QBCompanySelectedFromFormLO.IndexOf(QBCompanyName) < 0 Then QBCompanySelectedFromFormLO.Add(QBCompanyName)
             FormMain.cboCompanyCurr.Items.Clear()
             For Each s In QBCompanySelectedFromFormLO
                 If s <> "" Then

@@ -11,10 +11,7 @@ Public Class JobsOnlineTests
     Public Sub OnlineEdition_SignIn()
         JobsEnv.BillingSettings()
         Try
-            FormMain.chkOnlineEdition.Checked = True
-            qbCommon.QBClose() ' no desktop company: the online one alone
-            FormQBConnectDist.Logical_Form_Load(False, False, False, False, "", "")
-            JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormQBConnectDist, "manageConnection_Click"), Nothing, "OAuthPopupIENew")
+            SignIn()
             Assert.Equal("Online Water Co", QBCompanyName)
             Assert.True(File.Exists(ProdPath & "MeterBillingMgrUser.dat"))
             Assert.Empty(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormMain, "mnuQBOpen_Click"))) ' File > Open/Connect once connected: the lists
@@ -23,14 +20,51 @@ Public Class JobsOnlineTests
             Dim inv As XElement = XDocument.Load(Path.Combine(TestEnv.WF, "QBOCompany.xml")).Descendants("Invoice").Last()
             Assert.Equal({"8", "640"}, {inv.Element("CustomerRef").Value, inv.Element("TotalAmt").Value})
         Finally
-            ' back to the desktop company the other jobs use
-            FormQBConnectDist.Timer1.Enabled = False
-            FormMain.chkOnlineEdition.Checked = False
-            qbCommon.QBClose()
-            JobsEnv.Dialogs("Yes", Sub()
-                                       QBOpen("", "")
-                                       FormMain.QBInit("")
-                                   End Sub)
+            Desktop()
         End Try
+    End Sub
+
+    ''' <summary>J7: File > Add QuickBooks Online company is refused below Diamond; at Diamond (set here) the open company's
+    ''' profile is saved and listed, and picking it in the company list opens the company with that profile.</summary>
+    <Fact>
+    Public Sub OnlineAddCompany_SavedAndPicked()
+        JobsEnv.BillingSettings()
+        Dim pv As Short = thisPV
+        Dim fn As String = ProdPath & "Online Water Co_" & OAuthProfileFn
+        Try
+            SignIn()
+            Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormMain, "mnuQBOEAddCompany_Click")), Function(m) m.Contains("Not supported by this edition"))
+            Assert.False(File.Exists(fn))
+            thisPV = 9
+            JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(FormMain, "mnuQBOEAddCompany_Click"))
+            Assert.True(File.Exists(fn))
+            Assert.Contains("Online Water Co", File.ReadAllText(ProdPath & "CompanyNames.dat"))
+            qbCommonQBOV3.QBClose() : _ippRealmOAuthProfile = Nothing : QBCompanyName = ""
+            FormMain.cboCompanyCurr.SelectedIndex = FormMain.cboCompanyCurr.Items.IndexOf("Online Water Co")
+            JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormMain, "cboCompanyCurr_SelectionChangeCommitted"))
+            Assert.Equal({"Online Water Co", "True"}, {QBCompanyName, CStr(qbCommon.QBOpened)})
+        Finally
+            thisPV = pv
+            Desktop()
+        End Try
+    End Sub
+
+    ''' <summary>The online edition, no desktop company; Connect signs in through the broker.</summary>
+    Private Shared Sub SignIn()
+        FormMain.chkOnlineEdition.Checked = True
+        qbCommon.QBClose() ' no desktop company: the online one alone
+        FormQBConnectDist.Logical_Form_Load(False, False, False, False, "", "")
+        JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormQBConnectDist, "manageConnection_Click"), Nothing, "OAuthPopupIENew")
+    End Sub
+
+    ''' <summary>Back to the desktop company the other jobs use.</summary>
+    Private Shared Sub Desktop()
+        FormQBConnectDist.Timer1.Enabled = False
+        FormMain.chkOnlineEdition.Checked = False
+        qbCommon.QBClose()
+        JobsEnv.Dialogs("Yes", Sub()
+                                   QBOpen("", "")
+                                   FormMain.QBInit("")
+                               End Sub)
     End Sub
 End Class

@@ -29,8 +29,50 @@ Friend Class frmReports
         Me.Hide()
     End Sub
 
+    ''' <summary>
+    ''' Asks the accounting program for the custom transaction detail report from the start to the
+    ''' end date and to display it (the columns ticked under Columns, else the report routine's
+    ''' own); a range without transactions is told in a message.
+    ''' </summary>
     Private Sub cmdCreateReport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCreateReport.Click
-
+        Dim ColumnsAR() As Interop.QBFC16.ENIncludeColumn = Nothing
+        Dim ReportRet As Interop.QBFC16.IReportRet
+        Dim t As Short
+        Dim n As Integer
+        Dim reason As String
+        Try
+            fnDebug("frm Report cmdCreateReport_Click Entered ", 5, False, True, True, False, False, False, 3000000)
+            ' A ticked column names its include-column value without the prefix, e.g. "Amount" for icAmount.
+            If lstOptsReports.CheckedItems.Count > 0 Then
+                ReDim ColumnsAR(lstOptsReports.CheckedItems.Count - 1)
+                For t = 0 To lstOptsReports.CheckedItems.Count - 1
+                    ColumnsAR(t) = [Enum].Parse(GetType(Interop.QBFC16.ENIncludeColumn), "ic" & Replace(lstOptsReports.CheckedItems(t).ToString, " ", ""), True)
+                Next
+            End If
+            lblMsg.Text = "Creating report" : lblMsg.Refresh()
+            ' The type list and the columns go as Nothing when there are none: the routine's "" defaults are no arrays.
+            If Not CustomDetailReportQuerySub("", "", "", "", dtpStartDate.Value.Date, dtpEndDate.Value.Date, "", "", "", "", Nothing, "", True, 0, True, ColumnsAR) Then
+                lblMsg.Text = "Report not created"
+                Exit Sub
+            End If
+            ReportRet = ResponseMsgSet.ResponseList.GetAt(0).Detail
+            n = 0
+            If Not ReportRet.ReportData Is Nothing Then
+                For t = 0 To ReportRet.ReportData.ORReportDataList.Count - 1
+                    If Not ReportRet.ReportData.ORReportDataList.GetAt(t).DataRow Is Nothing Then n = n + 1
+                Next
+            End If
+            If n = 0 Then
+                lblMsg.Text = "No transactions from " & dtpStartDate.Text & " to " & dtpEndDate.Text
+                MsgBox(lblMsg.Text, MsgBoxStyle.Information, "MeterBillingMgr")
+            Else
+                lblMsg.Text = "Report shown in " & AccntAp & ": " & n & " transaction lines"
+            End If
+        Catch ex As Exception
+            reason = "Create Report Err=" & Err.Number & " " & ex.Message
+            lblMsg.Text = reason
+            DoErrorsNoReturn(reason, "Critical" & vbTab & vbTab & reason)
+        End Try
     End Sub
 
     Private Sub cmdQuit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdQuit.Click

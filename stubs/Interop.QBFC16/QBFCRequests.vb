@@ -1,5 +1,6 @@
 ' Stand-in for the desktop accounting program behind the QBFC16 SDK: how each request the program sends
 ' is answered from, and stored into, the company file (see QBFCCompany.vb for the file and the codes).
+' A report asked to be displayed (DisplayReport) is written as plain text beside the company file: X.qbw.report.txt.
 Imports System.Xml.Linq
 
 Namespace Interop.QBFC16
@@ -473,8 +474,20 @@ Namespace Interop.QBFC16
                 New XElement("ColDataList", cols.Select(Function(c, i) If(c = "Amount", New XElement("ColData", New XElement("colID", i + 1),
                     New XElement("value", QBX.ToText(Round2(sum))), New XElement("dataType", "AMTTYPE")), Nothing))))))
             rep.Add(New XElement("ReportData", data))
+            If Val1(x, "DisplayReport") = "true" Then WriteReport(rep, cols, rows, sum)
             Return QBX.FromX(Of IReportRet)(rep)
         End Function
+
+        ''' <summary>The report the program is asked to display, as plain text (tab-separated columns) in X.qbw.report.txt beside the company file.</summary>
+        Private Sub WriteReport(rep As XElement, cols As List(Of String), rows As List(Of Dictionary(Of String, String)), sum As Double)
+            Dim lines As New List(Of String) From {V(rep, "ReportTitle"), V(rep, "ReportSubtitle"), String.Join(vbTab, cols)}
+            For Each row As Dictionary(Of String, String) In rows
+                lines.Add(String.Join(vbTab, cols.Select(Function(c) If(row.ContainsKey(c), If(row(c), ""), ""))))
+            Next
+            If rows.Count = 0 Then lines.Add("(no transactions)")
+            lines.Add(String.Join(vbTab, cols.Select(Function(c, i) If(c = "Amount", QBX.ToText(Round2(sum)), If(i = 0, "TOTAL", "")))))
+            IO.File.WriteAllLines(QBWFile & ".report.txt", lines)
+        End Sub
 #End Region
 
     End Class

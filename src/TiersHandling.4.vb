@@ -595,7 +595,7 @@ NoT1B:
             cfColNdx = 0
             cfLineNdx += 1
             CFLineData = CFLineData & FormMain.cboCFItemPrecision.Text & vbTab & sServicePrice & "|"
-            If bQBsupportLineDEs And Not DoingFinalInvoice Then
+            If bQBsupportLineDEs And Not DoingFinalInvoice And DoingXLS Then ' the row of a readings spreadsheet; a reading typed in has none
                 CFLineDataARNotUsed = New String(20) {}
                 ' The column count is capped one below the upper bound of ColNames. For example,
                 ' 30 used columns with a bound of 26 reads up to ColNames(25).

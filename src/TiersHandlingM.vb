@@ -352,9 +352,10 @@ Partial Module TiersHandling
                     SetCFs("")
                     ReDim CFLineDataARNotUsed(20)
                     ' Line custom fields are read only when line data extensions are supported and
-                    ' this is not a final invoice.
+                    ' this is not a final invoice, from the row of a readings spreadsheet (a reading
+                    ' typed in has none).
                     If qbCommon.bQBsupportLineDEs Then
-                        If DoingFinalInvoice Then
+                        If DoingFinalInvoice OrElse Not DoingXLS Then
                         Else
                             ReDim CFLineDataARNotUsed(20)
                             ' The read spans column A to the column letter for the sheet's used

@@ -33,6 +33,20 @@ Public Class JobsBillingTests
         Assert.Equal("1250 120126", JobsEnv.CF("Adams, Ann", "PrevReading"))
     End Sub
 
+    ''' <summary>J39: Create Report asks for the transaction detail of the window's dates, displayed (the stand-in's report file); an empty range says so.</summary>
+    <Fact>
+    Public Sub Report_TransactionDetailOfDates()
+        Run("Readings.csv")
+        Dim rp As frmReports = MeterBillingMgr.My.MyProject.Forms.frmReports
+        rp.Logical_Form_Load("")
+        rp.dtpStartDate.Value = Today : rp.dtpEndDate.Value = Today
+        JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(rp, "cmdCreateReport_Click"))
+        Dim lines = File.ReadAllLines(Path.Combine(TestEnv.WF, "QBFC16Company.qbw.report.txt"))
+        Assert.Contains(lines, Function(l) l.StartsWith("Invoice" & vbTab) AndAlso l.Contains(vbTab & "Adams, Ann" & vbTab & "Water Usage" & vbTab & "625" & vbTab))
+        rp.dtpStartDate.Value = #1/1/2001# : rp.dtpEndDate.Value = #1/31/2001#
+        Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(rp, "cmdCreateReport_Click")), Function(m) m.Contains("No transactions from"))
+    End Sub
+
     ''' <summary>J15: with a sewer-rate field and the month columns set, the run stores the row's customer's sewer rate.</summary>
     <Fact>
     Public Sub BillingRun_StoresSewerRate()

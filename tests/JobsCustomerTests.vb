@@ -86,6 +86,28 @@ Public Class JobsCustomerTests
         Assert.Equal("", JobsEnv.CF("MTR0002", "MeterLink"))
     End Sub
 
+    ''' <summary>J41: Reading entry shows the picked customer's previous reading and the usage, refuses a reading that is not a number, bills a number and stores it.</summary>
+    <Fact>
+    Public Sub ReadingEntry_BillsOneReading()
+        JobsEnv.BillingSettings()
+        Dim en As frmEntry = MeterBillingMgr.My.MyProject.Forms.frmEntry
+        Dim prev As Double
+        JobsEnv.Dialogs("OK", Sub() en.Show())
+        Try
+            en.cboCustomers.SelectedItem = "Cole, Carl"
+            prev = Val(en.txtReadingPrev.Text)
+            en.txtReadingNew.Text = "abc"
+            Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(en, "cmdCreateInvoice_Click")), Function(m) m.Contains("is not a number"))
+            en.txtReadingNew.Text = CStr(prev + 100)
+            Assert.Equal("100", en.txtUsage.Text)
+            JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(en, "cmdCreateInvoice_Click"))
+        Finally
+            en.Hide()
+        End Try
+        Assert.Equal({"Water Base   15", "Water Usage 100 2.5 250"}, JobsBillingTests.LastInvoice("Cole, Carl"))
+        Assert.Equal((prev + 100) & " " & Today.ToString("MMddyy"), JobsEnv.CF("Cole, Carl", "PrevReading"))
+    End Sub
+
     ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it in a CSV.</summary>
     <Fact>
     Public Sub CustomFields_DefineChangeReport()

@@ -37,7 +37,7 @@ Friend Class frmReports
     Private Sub cmdCreateReport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCreateReport.Click
         Dim ColumnsAR() As Interop.QBFC16.ENIncludeColumn = Nothing
         Dim ReportRet As Interop.QBFC16.IReportRet
-        Dim t As Short
+        Dim t As Integer
         Dim n As Integer
         Dim reason As String
         Try

@@ -482,7 +482,7 @@ Partial Module TiersHandling
                             ' and returns False.
                             If t > 0 Then
                                 If D < D2 AndAlso D <> 0 Then
-                                    Msg = "Tier usage < previous Row=" & Row & ", Usage=" & Flds(MaxNdx + tNdx) & vbCrLf & "in file " & pFFN
+                                    Msg = "Tier usage < previous Row=" & Row & ", Usage=" & Flds(MaxNdx + tNdx + 1) & vbCrLf & "in file " & pFFN
                                     DoErrorsNoReturn(Msg, "ERROR" & vbTab & Msg & vbTab & Row & vbTab & vbTab & Msg, "Hit YES to continue, NO to terminate, Cancel to Stop ", MsgBoxStyle.YesNoCancel, 7, False, False, 0, 0,
                                                      Nothing, False, Nothing,
                                                      1, False, False)

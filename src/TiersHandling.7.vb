@@ -127,7 +127,7 @@ Partial Module TiersHandling
     ''' negative): current less previous reading, carried over the meter's maximum digits when the
     ''' meter rolled over, times the meter multiplier. pReportOnly only returns it in pOutQtyDbl.
     ''' Otherwise it also sets QtyDbl/QtyStr, sQtyOrig and QtyAfterMultDbl/Str (through DoRoundings,
-    ''' which applies the usage units). A non-reading bills the minimum (usage 0) when the main
+    ''' which applies the usage units and the Rounding of the reading's usage row). A non-reading bills the minimum (usage 0) when the main
     ''' window's "non-reading is minimum" option is on, else returns False so the reading is
     ''' skipped.
     ''' </summary>
@@ -179,7 +179,7 @@ Partial Module TiersHandling
             QtyStr = CStr(QtyDbl)
             QtyAfterMultDbl = UsageDbl
             QtyAfterMultStr = CStr(QtyAfterMultDbl)
-            DoRoundings(QtyAfterMultDbl, LessAllowedDbl, QtyAfterMultStr, -3, pOutReason)
+            DoRoundings(QtyAfterMultDbl, LessAllowedDbl, QtyAfterMultStr, ThisReadingAsPerSettingsNdx, pOutReason) ' the reading's usage row of the customer type (its Rounding)
             pOutQtyDbl = QtyAfterMultDbl
             Return True
         Catch ex As Exception

@@ -256,6 +256,7 @@ CustFound:
                                     CurrReadingStrByCustNdxAR(ThisReadingPerCustNdx) = txtFinalReading(ThisReadingAsPerSettingsNdx).Text              'current initial txt field setting is prev date, but this is to be the initialization for all final readings
                                     CurrReadingOrigStrByCustNdxAR(ThisReadingPerCustNdx) = CurrReadingStrByCustNdxAR(ThisReadingPerCustNdx)
                                     CurrReadingDblByCustNdxAR(ThisReadingPerCustNdx) = Val(CurrReadingStrByCustNdxAR(ThisReadingPerCustNdx))
+                                    CurrReadingDateStrByCustNdxAR(ThisReadingPerCustNdx) = Format(dtpReadingFinal.Value, "MM/dd/yyyy") ' the final bill's service date
                                     If ThisUtilNdx > -1 Then UtilCurReadingAR(ThisUtilNdx, ThisReadingPerCustNdx) = CurrReadingStrByCustNdxAR(ThisReadingPerCustNdx) 'we dont need this
                                     TheName = CustomerName
                                     ' DoingFinalInvoice is raised only around

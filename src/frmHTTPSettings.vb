@@ -245,7 +245,7 @@ ErrorHandler:
         ' The async choice comes from chkHTTPAsync; any reason from GetWebFile comes back in
         ' pOutReason.
         If WebCommon.GetWebFile(pURL, TheFFN, sUser, sPw, chkHTTPAsync.Checked, True, False, "", pOutReason) = False Then
-            n = n
+            GoTo HTTPDoDownload_XIT
         Else
             n = n
         End If

@@ -113,6 +113,7 @@ Partial Friend Class frmReprint
         ' The array has 101 slots (0 to 100). When IndxMM reaches 101, it grows to 201 slots.
         ' Sixteen rows never get that far.
         Dim ReprintRecList(100) As String
+        FileClose(5) ' a customer close's ProcessInit leaves the next run's mail-merge file open on 5
         FileOpen(5, frmMain.lblTxnFFn.Text, OpenMode.Output)
         MailMergeHouseKeeper("")
 

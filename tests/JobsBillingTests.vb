@@ -31,6 +31,22 @@ Public Class JobsBillingTests
         Assert.Equal("1 invoices created, 0 failed", FormMain.lblMsg.Text)
         Assert.Equal({"Water Base   15", "Water Usage 250 2.5 625"}, LastInvoice("Adams, Ann"))
         Assert.Equal("1250 120126", JobsEnv.CF("Adams, Ann", "PrevReading"))
+        ' the results window's row carries the invoice's reference, total and date
+        Dim inv As XElement = JobsEnv.Co().Root.Elements("InvoiceRet").Last()
+        Dim row = FormInputResults.lvwTrans.Items.Cast(Of Windows.Forms.ListViewItem).Last()
+        Assert.Equal({inv.Element("RefNumber").Value, "640.00", CDate(inv.Element("TxnDate").Value).ToString("yyyy-MM-dd")}, {row.SubItems(2).Text, row.SubItems(3).Text, row.SubItems(4).Text})
+    End Sub
+
+    ''' <summary>J22: the session's log keeps every run's rows, and a row written between runs (log closed) goes into it too.</summary>
+    <Fact>
+    Public Sub BillingRuns_KeepTheSessionsLog()
+        Run("Readings.csv")
+        Dim first As String = File.ReadAllText(TheErrFFN.Replace("\", "/"))
+        WriteLog("ERROR" & vbTab & vbTab & "x" & vbTab & "between runs")
+        Run("Readings.csv")
+        Dim all As String = File.ReadAllText(TheErrFFN.Replace("\", "/"))
+        Assert.StartsWith(first, all)
+        Assert.Contains("between runs", all)
     End Sub
 
     ''' <summary>J15: with a sewer-rate field and the month columns set, the run stores the row's customer's sewer rate.</summary>

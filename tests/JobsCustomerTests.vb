@@ -72,17 +72,27 @@ Public Class JobsCustomerTests
         JobsEnv.Dialogs("OK", Sub() cc.Show())
         cc.lstCustomers.SelectedItem = cc.lstCustomers.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("Dunn, Dora"))
         cc.txtFinalReading(0).Text = "560"
+        cc.dtpReadingFinal.Value = #12/10/2026#
+        ' with the mail-merge file on: the final bill writes no mail-merge row (no run opened the file) and no error
+        FormMain.chkWriteTxnFile(1).Checked = True
+        Dim logAt As Long = New FileInfo(TheErrFFN.Replace("\", "/")).Length
         Try
             JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(cc, "cmdCloseAccount_Click"))
         Finally
             cc.Hide()
             FormMain.chks(chksUseMeterCustomerEn).Checked = False
+            FormMain.chkWriteTxnFile(1).Checked = False
+            CloseErrLog()
         End Try
+        Assert.DoesNotContain("Err=", File.ReadAllText(TheErrFFN.Replace("\", "/")).Substring(CInt(logAt)))
         Dim dunn As XElement = JobsEnv.Co().Root.Elements("CustomerRet").First(Function(c) c.Element("ListID").Value = "30-4")
         Assert.Equal({"false", "1004-01"}, {dunn.Element("IsActive").Value, dunn.Element("AccountNumber").Value})
         Assert.Equal({"Water Base   15", "Water Usage 60 2.5 150"}, JobsBillingTests.LastInvoice("Dunn, Dora"))
+        ' the final reading's date is the bill's service date
+        Dim lines = JobsEnv.Co().Root.Elements("InvoiceRet").Last().Descendants("InvoiceLineRet")
+        Assert.All(lines, Sub(l) Assert.Equal("2026-12-10", l.Element("ServiceDate")?.Value))
         ' the meter keeps the final reading (MMddyy) and loses its link
-        Assert.Equal("560 " & Today.ToString("MMddyy"), JobsEnv.CF("MTR0002", "PrevReading"))
+        Assert.Equal("560 121026", JobsEnv.CF("MTR0002", "PrevReading"))
         Assert.Equal("", JobsEnv.CF("MTR0002", "MeterLink"))
     End Sub
 

@@ -49,6 +49,18 @@ Public Class RoundingsTests
         ThisCustTypeNdx = 0
     End Sub
 
+    ''' <summary>A run's usage (DoQuantity) takes the Rounding of its reading's usage row on the customer type's page.</summary>
+    <Fact>
+    Public Sub DoQuantity_RoundsAsTheReadingsUsageRowSays()
+        FormMain.cboUsageUnits.Text = "100"
+        FormMain.Controls.Find("_cboUsageRounding1_0", True)(0).Text = "Ceiling"
+        ThisCustTypeNdx = 0 : ThisReadingAsPerSettingsNdx = 0 : ThisReadingPerCustNdx = 0 : MultiplierDbl = 0
+        CurrReadingStrByCustNdxAR(0) = "3550" : CurrReadingOrigStrByCustNdxAR(0) = "" : CurrReadingDblByCustNdxAR(0) = 3550 : PrevReadingDblAR(0) = 1000
+        Dim q As Double
+        Assert.True(FormMain.DoQuantity("1001", q))
+        Assert.Equal(26.0, q)
+    End Sub
+
     Private Sub Precision(pOpt As System.Windows.Forms.RadioButton)
         TestEnv.Ready()
         ThisCustTypeNdx = 0

@@ -59,12 +59,12 @@ Public Function DoErrors(ByRef Msg2user As String,
 
       Dim myIsMsg As Boolean = True                           '10/10/12 always write a message in case toggled??
 
-      ' A closed log (before any run or between runs) is opened to add to the session's log, and processing carries on.
+      ' A closed log only produces a warning here, and processing carries on.
       If ErrLogOpened Then
       Else
         WhereAt = "Error log closed and msg =" & Msg2File
         fnDebug(WhereAt)
-        OpenErrLog("APPEND", True, True, "")
+        MsgBox("Error log closed and msg =" & Msg2user)
         nUB = nUB
       End If
 

@@ -200,8 +200,8 @@ BadRowPassed:
     End Sub
 
     ''' <summary>
-    ''' Appends a time-stamped line to file number 122, the session's log (opened here when it is
-    ''' not open), and counts the row by its severity prefix.
+    ''' Appends a time-stamped line to file number 122, which must already be open, and counts the
+    ''' row by its severity prefix.
     ''' </summary>
     Sub WriteErr(ByRef pMsg As String, Optional ByRef pReDo As Boolean = False, Optional ByVal pCount As Boolean = True)
         Dim DoEl As Integer
@@ -214,8 +214,6 @@ BadRowPassed:
         ' Embedded newlines become tabs so each entry stays on one line of the log.
         str = Replace(pMsg, NL, vbTab)
 
-        ' Before any run (or between runs) the session's log is opened to add to it, as WriteLog does.
-        If Not ErrLogOpened Then OpenErrLog("APPEND", True, True, "")
         PrintLine(122, Format(Now, "yyyy-MM-dd HH:mm:ss") & vbTab & str)
 
         ' Callers set pReDo when the counts were already incremented for this row, so only the

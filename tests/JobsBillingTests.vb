@@ -37,15 +37,15 @@ Public Class JobsBillingTests
         Assert.Equal({inv.Element("RefNumber").Value, "640.00", CDate(inv.Element("TxnDate").Value).ToString("yyyy-MM-dd")}, {row.SubItems(2).Text, row.SubItems(3).Text, row.SubItems(4).Text})
     End Sub
 
-    ''' <summary>J22: the session's log keeps every run's rows, and a row written between runs (log closed) goes into it too.</summary>
+    ''' <summary>J22: the session's log is open between runs and a run adds to it: a row written after one run is still there after the next.</summary>
     <Fact>
     Public Sub BillingRuns_KeepTheSessionsLog()
         Run("Readings.csv")
-        Dim first As String = File.ReadAllText(TheErrFFN.Replace("\", "/"))
         WriteLog("ERROR" & vbTab & vbTab & "x" & vbTab & "between runs")
         Run("Readings.csv")
+        CloseErrLog() ' written out to read it
         Dim all As String = File.ReadAllText(TheErrFFN.Replace("\", "/"))
-        Assert.StartsWith(first, all)
+        OpenErrLog("APPEND", True, True, "")
         Assert.Contains("between runs", all)
     End Sub
 

@@ -75,16 +75,15 @@ Public Class JobsCustomerTests
         cc.dtpReadingFinal.Value = #12/10/2026#
         ' with the mail-merge file on: the final bill writes no mail-merge row (no run opened the file) and no error
         FormMain.chkWriteTxnFile(1).Checked = True
-        Dim logAt As Long = New FileInfo(TheErrFFN.Replace("\", "/")).Length
+        Dim msgs As List(Of String) = Nothing
         Try
-            JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(cc, "cmdCloseAccount_Click"))
+            msgs = JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(cc, "cmdCloseAccount_Click"))
         Finally
             cc.Hide()
             FormMain.chks(chksUseMeterCustomerEn).Checked = False
             FormMain.chkWriteTxnFile(1).Checked = False
-            CloseErrLog()
         End Try
-        Assert.DoesNotContain("Err=", File.ReadAllText(TheErrFFN.Replace("\", "/")).Substring(CInt(logAt)))
+        Assert.DoesNotContain(msgs, Function(m) m.Contains("Err="))
         Dim dunn As XElement = JobsEnv.Co().Root.Elements("CustomerRet").First(Function(c) c.Element("ListID").Value = "30-4")
         Assert.Equal({"false", "1004-01"}, {dunn.Element("IsActive").Value, dunn.Element("AccountNumber").Value})
         Assert.Equal({"Water Base   15", "Water Usage 60 2.5 150"}, JobsBillingTests.LastInvoice("Dunn, Dora"))

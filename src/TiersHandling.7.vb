@@ -127,9 +127,9 @@ Partial Module TiersHandling
     ''' negative): current less previous reading, carried over the meter's maximum digits when the
     ''' meter rolled over, times the meter multiplier. pReportOnly only returns it in pOutQtyDbl.
     ''' Otherwise it also sets QtyDbl/QtyStr, sQtyOrig and QtyAfterMultDbl/Str (through DoRoundings,
-    ''' which applies the usage units and the Rounding of the reading's usage row). A non-reading bills the minimum (usage 0) when the main
-    ''' window's "non-reading is minimum" option is on, else returns False so the reading is
-    ''' skipped.
+    ''' which applies the usage units and the Rounding of the reading's usage row). A non-reading
+    ''' bills the minimum (usage 0) when the main window's "non-reading is minimum" option is on,
+    ''' else returns False so the reading is skipped.
     ''' </summary>
     Public Function DoQuantity(ByRef pCustomerID As String, Optional ByRef pOutQtyDbl As Double = -9, Optional ByVal pReportOnly As Boolean = False, Optional ByVal pReadingNdx As Short = -3, Optional ByRef pOutReason As String = "") As Boolean
         Dim n As Short

@@ -38,10 +38,10 @@ Module AlternativeCustTypeCustomFlds
         ' col0: CustNum, col1: PrinCompID, col 2:customerType, col3: 1stCustFld
         Dim aListOfSignificantCustFlds As New List(Of String)
         Dim ii As Integer
-        ' Header columns 3 through 3 + MaxCustomerCFs - 1 name the custom fields, so the header
-        ' needs at least that many columns; for example, with MaxCustomerCFs = 5, columns 3 to 7
-        ' are read. Blank names are dropped and the rest are uppercased, so matching ignores case.
-        For ii = 3 To 3 + QBCommonBoth.MaxCustomerCFs - 1
+        ' Header columns 3 through 3 + MaxCustomerCFs - 1 (or the header's last column) name the
+        ' custom fields; for example, with MaxCustomerCFs = 5, columns 3 to 7 are read. Blank names
+        ' are dropped and the rest are uppercased, so matching ignores case.
+        For ii = 3 To Math.Min(3 + QBCommonBoth.MaxCustomerCFs - 1, UBound(genOcc))
             If genOcc(ii) <> "" Then aListOfSignificantCustFlds.Add(genOcc(ii).ToUpper)
         Next
         Dim arrayCustFlds() As String = aListOfSignificantCustFlds.ToArray
@@ -54,14 +54,14 @@ Module AlternativeCustTypeCustomFlds
         Dim foundBO As Boolean
         For Row = 1 To fileBuf.Length - 1
             genOcc = Parser2StringArray(fileBuf(Row), ",", True, pOutReason)
-            If genOcc.Length > 0 Then
+            If genOcc IsNot Nothing AndAlso genOcc.Length > 0 Then
                 lookForCustName = genOcc(0)
                 lookForCustPCPCName = genOcc(1)
 
-                ' An index of zero or less means the customer was not found. The row is logged and
+                ' A negative index means the customer was not found. The row is logged and
                 ' skipped, and that customer's arrays are left untouched.
                 Ndx = GetCustomerNdx(lookForCustName, lookForCustPCPCName, pOutReason)
-                If Ndx <= 0 Then
+                If Ndx < 0 Then
                     If lgCustList.Count < 30 Then lgCustList.Add(lookForCustName & "/" & lookForCustPCPCName & " Customer ")
                 Else
                     ' Column 2 replaces the customer type outright, even when it is blank.
@@ -69,25 +69,23 @@ Module AlternativeCustTypeCustomFlds
                     ' now put the customFlds into the array here
                     For Occ = 3 To 3 + arrayCustFlds.Length - 1
 
-                        ' Each custom-field slot of this customer is checked by name against the
-                        ' header list. Slot names are stored per customer in the second dimension
-                        ' of the names array.
+                        ' Column Occ's value goes to this customer's custom-field slot named as
+                        ' header column Occ. Slot names are stored per customer in the second
+                        ' dimension of the names array.
+                        foundBO = False
+                        lastCustomFld = arrayCustFlds(Occ - 3)
                         For fld = 0 To CustomerCustomFldNamesAR.GetUpperBound(0)
-                            foundBO = False
                             lookForCustFldName = UCase(CustomerCustomFldNamesAR(fld, Ndx))
-                            For Each lastCustomFld In aListOfSignificantCustFlds
-                                ' is it interesting
-                                If lookForCustFldName = lastCustomFld Then
-                                    CustomerCustomFldValuesAR(fld, Ndx) = genOcc(Occ)
-                                    foundBO = True
-                                    Exit For
-                                End If
-                            Next
-                            ' A slot whose name is absent from the header is logged under the same
-                            ' 30-entry cap as unmatched customers.
-                            If Not foundBO Then If lgCustList.Count < 30 Then lgCustList.Add(lookForCustName & "/" & lookForCustPCPCName & " " & lookForCustFldName & " Custom Field ")
-
+                            ' is it interesting
+                            If lookForCustFldName = lastCustomFld Then
+                                CustomerCustomFldValuesAR(fld, Ndx) = genOcc(Occ)
+                                foundBO = True
+                                Exit For
+                            End If
                         Next
+                        ' A header field the customer has no slot for is logged under the same
+                        ' 30-entry cap as unmatched customers.
+                        If Not foundBO Then If lgCustList.Count < 30 Then lgCustList.Add(lookForCustName & "/" & lookForCustPCPCName & " " & lastCustomFld & " Custom Field ")
                     Next
                 End If
             End If

@@ -81,7 +81,11 @@ Module QBCache
         ' table grows by 100 only when CustNdx has reached its upper bound.
         CheckCustomerBounds(False, CustNdx + 100)
         Dim iFile As Int16 = FreeFile()
-        FileOpen(iFile, ItemsCacheFFn, OpenMode.Input)
+        ' The customers cache (DoCustomersCacheWriteIIF) is read after the items cache, when there is one.
+        CustomersCacheFFn = QBCachePth & CustomersCacheFN
+        For Each inFFn As String In {ItemsCacheFFn, CustomersCacheFFn}
+        If My.Computer.FileSystem.FileExists(inFFn) = False Then Continue For
+        FileOpen(iFile, inFFn, OpenMode.Input)
         Do While EOF(iFile) = False
             rs1 = LineInput(iFile) : recRow += 1
             Flds = Split(rs1, vbTab) : iFlds = UBound(Flds)
@@ -126,6 +130,7 @@ Module QBCache
             End If
         Loop
         FileClose(iFile)
+        Next
         BuildListARsFromCache = True : Exit Function
 ' Error 70 is the runtime's permission-denied error, treated here as a locked file. If retB is 2,
 ' the value of MsgBoxResult.Cancel, the label shows Items Cache disabled and the function returns

@@ -181,10 +181,12 @@ Partial Module TiersHandling
                             Next
                         End If
                         ' If the index is still negative, the item is queried from the accounting
-                        ' system and added to the item arrays. Msg is set to the not-found text
-                        ' either way.
+                        ' system and added to the item arrays, as the settings' Item Lookup says:
+                        ' Item Query Always (0), Never (1), or If Bypass (2: only when the initial
+                        ' item query is bypassed, the list coming from the cache). Msg is set to
+                        ' the not-found text either way.
                         If ThisItemNdx < 0 Then
-                            If ItemQuerySub(Item, 0, "", "", "", "", True, 100, 0, "", QBItemRetNot, Nothing, Nothing, Nothing, QBItemRet, Nothing, "", Nothing, "") Then
+                            If (FormSettings.optItemQuery(0).Checked OrElse (FormSettings.optItemQuery(2).Checked AndAlso FormSettings.chkBypassItemQuery.Checked)) AndAlso ItemQuerySub(Item, 0, "", "", "", "", True, 100, 0, "", QBItemRetNot, Nothing, Nothing, Nothing, QBItemRet, Nothing, "", Nothing, "") Then
                                 Add2ItemAR(QBItemRet, QBItemRetNot, -4)
                             End If
                             Msg = "Item below not found in " & AccntAp

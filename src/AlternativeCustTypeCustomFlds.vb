@@ -83,9 +83,9 @@ Module AlternativeCustTypeCustomFlds
                                 Exit For
                             End If
                         Next
-                        ' A header field the customer has no slot for is logged under the same
-                        ' 30-entry cap as unmatched customers.
-                        If Not foundBO Then If lgCustList.Count < 30 Then lgCustList.Add(lookForCustName & "/" & lookForCustPCPCName & " " & lastCustomFld & " Custom Field ")
+                        ' A value for a header field the customer has no slot for is logged under
+                        ' the same 30-entry cap as unmatched customers.
+                        If Not foundBO AndAlso genOcc(Occ) <> "" Then If lgCustList.Count < 30 Then lgCustList.Add(lookForCustName & "/" & lookForCustPCPCName & " " & lastCustomFld & " Custom Field ")
                     Next
                 End If
             End If

@@ -213,6 +213,8 @@ Partial Friend Class frmCustomFlds
 	''' Runs the custom field report with a fixed set of arguments.
 	''' </summary>
 	Private Sub cmdReport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdReport.Click
+		' The customers as the company holds them now, so a field changed since they were loaded shows its new value.
+		FormMain.SetUpCustomers("")
 		DoCustomFldReport(True, "Request", False, True, "", "")
 	End Sub
 

@@ -80,8 +80,6 @@ Partial Friend Class frmCustomFlds
         ' Keeps at least one reading slot so the per-row arrays below get a valid size.
         If ReadingsNoOf = 0 Then ReadingsNoOf = 1
 
-        ' The customers as the company holds them now, so a field changed since they were loaded shows its new value.
-        FormMain.SetUpCustomers("")
         If CustomerCollection Is Nothing Then CustomerCollection = New Collection
         Dim LastDateRead As String
         LastDateRead = ""

@@ -86,7 +86,8 @@ Public Class JobsCustomerTests
         Assert.Equal("", JobsEnv.CF("MTR0002", "MeterLink"))
     End Sub
 
-    ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it in a CSV.</summary>
+    ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it, as the company holds
+    ''' it now, in a CSV; the start made its report too (settings: Startup and Closedown).</summary>
     <Fact>
     Public Sub CustomFields_DefineChangeReport()
         MeterSettings()
@@ -105,6 +106,47 @@ Public Class JobsCustomerTests
         Dim before = Directory.GetFiles(ProdPath.Replace("\", "/"), "LorveTorCustomersMeters*.csv")
         JobsEnv.Dialogs("No", Sub() JobsEnv.Click(cf, "cmdReport_Click"))
         Dim report As String = Directory.GetFiles(ProdPath.Replace("\", "/"), "LorveTorCustomersMeters*.csv").Except(before).Single()
-        Assert.Contains(File.ReadAllLines(report), Function(l) l.Contains("Cole, Carl"))
+        Assert.Contains(File.ReadAllLines(report), Function(l) l.Contains("Cole, Carl") AndAlso l.Contains(",2050,120526,"))
+        Assert.NotEmpty(Directory.GetFiles(ProdPath.Replace("\", "/"), "LorveTorCustomersMetersStartup_*.csv"))
+    End Sub
+
+    ''' <summary>J30: CustomerAlternatives.csv goes over the customers as they load: type and each field by its column's name; a row
+    ''' naming no customer is reported.</summary>
+    <Fact>
+    Public Sub AlternateData_LoadedIntoCustomers()
+        MeterSettings()
+        Dim alt As String = ProdPath.Replace("\", "/") & CustomerAltFn, msgs As List(Of String)
+        File.WriteAllText(alt, "CustNum,PrinCompID,CustomerType,PrevReading,SpecialQty" & vbCrLf & """Adams, Ann"",,Commercial,1100 120126," & vbCrLf &
+                          """Cole, Carl"",,Commercial,2222 120126,7" & vbCrLf & "Nobody,,Commercial,," & vbCrLf)
+        Try
+            msgs = JobsEnv.Dialogs("Yes", Sub() FormMain.SetUpCustomers(""))
+        Finally
+            File.Delete(alt)
+        End Try
+        Assert.Contains(msgs, Function(m) m.Contains("Nobody/ Customer"))
+        Dim a As Integer = GetCustomerNdx("Adams, Ann"), c As Integer = GetCustomerNdx("Cole, Carl")
+        Dim cf = Function(n As Integer, f As String) Enumerable.Range(0, CustomerCustomFldNamesAR.GetLength(0)).Where(Function(i) CustomerCustomFldNamesAR(i, n) = f).Select(Function(i) CustomerCustomFldValuesAR(i, n)).FirstOrDefault()
+        Assert.Equal({"Commercial", "1100 120126", "Commercial", "2222 120126", "7"}, {CustomerTypeAR(a), cf(a, "PREVREADING"), CustomerTypeAR(c), cf(c, "PREVREADING"), cf(c, "SPECIALQTY")})
+    End Sub
+
+    ''' <summary>J31: the lists the start queried are in the cache; with "Bypass Initial Item/Customer Query" QBInit takes them from it,
+    ''' and without, the query fills it again.</summary>
+    <Fact>
+    Public Sub ListCache_BypassReadsCache()
+        JobsEnv.Ready()
+        Dim cache As String = ProdPath.Replace("\", "/") & "Cache/"
+        Assert.Contains("CUST" & vbTab & "Adams, Ann" & vbTab & "30-1", File.ReadAllLines(cache & CustomersCacheFN))
+        File.AppendAllText(cache & ItemsCacheFN, "INVITEM" & vbTab & "Cached Fee" & vbTab & "20-99" & vbTab & "SERV" & vbCrLf)
+        File.AppendAllText(cache & CustomersCacheFN, "CUST" & vbTab & "Cached, Carol" & vbTab & "30-99" & vbCrLf)
+        FormSettings.chkBypassItemQuery.Checked = True : FormSettings.chkBypassCustomerQuery.Checked = True
+        Try
+            JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))
+            Assert.Contains("Cached Fee", ItemXFNAR.Take(ItemXNdx))
+            Assert.Contains("Cached, Carol", CustomerFNAR.Take(CustNdx))
+        Finally
+            FormSettings.chkBypassItemQuery.Checked = False : FormSettings.chkBypassCustomerQuery.Checked = False
+            JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))
+        End Try
+        Assert.DoesNotContain("Cached Fee", File.ReadAllText(cache & ItemsCacheFN))
     End Sub
 End Class

@@ -188,6 +188,7 @@ Partial Module TiersHandling
                         If ThisItemNdx < 0 Then
                             If (FormSettings.optItemQuery(0).Checked OrElse (FormSettings.optItemQuery(2).Checked AndAlso FormSettings.chkBypassItemQuery.Checked)) AndAlso ItemQuerySub(Item, 0, "", "", "", "", True, 100, 0, "", QBItemRetNot, Nothing, Nothing, Nothing, QBItemRet, Nothing, "", Nothing, "") Then
                                 Add2ItemAR(QBItemRet, QBItemRetNot, -4)
+                                ListID = CustomerListID ' Add2ItemAR leaves the item's ListID there; the invoice lines name the customer by it
                             End If
                             Msg = "Item below not found in " & AccntAp
                         End If

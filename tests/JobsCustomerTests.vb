@@ -143,6 +143,7 @@ Public Class JobsCustomerTests
             JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))
             Assert.Contains("Cached Fee", ItemXFNAR.Take(ItemXNdx))
             Assert.Contains("Cached, Carol", CustomerFNAR.Take(CustNdx))
+            Assert.Null(CustomerCollection) ' no customers but the cache's
         Finally
             FormSettings.chkBypassItemQuery.Checked = False : FormSettings.chkBypassCustomerQuery.Checked = False
             JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))

@@ -24,6 +24,7 @@ Partial Friend Class frmMain
 	Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
 	Public WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuQBOpen As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuQBOEAddCompany As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuQBFiles As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuQBClose As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
@@ -33,6 +34,7 @@ Partial Friend Class frmMain
 	Public WithEvents mnuCustomFlds As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuSpecialBilling As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuHTTPSettings As System.Windows.Forms.ToolStripMenuItem
+	Public WithEvents mnuSettingsBase As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuInternal As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuCustomers As System.Windows.Forms.ToolStripMenuItem
 	Public WithEvents mnuCustomersNew As System.Windows.Forms.ToolStripMenuItem
@@ -151,6 +153,7 @@ Partial Friend Class frmMain
 		Me.mnuFile = Mnu(Nothing, "mnuFile", "&File", "")
 		Me.mnuQBOpen = Mnu(mnuFile, "mnuQBOpen", "Open/Connect QuickBooks", "")
 		Me.mnuQBConnectDist = Mnu(mnuFile, "mnuQBConnectDist", "QuickBooks Online connection", "")
+		Me.mnuQBOEAddCompany = Mnu(mnuFile, "mnuQBOEAddCompany", "Add QuickBooks Online company", "")
 		Me.mnuQBFiles = Mnu(mnuFile, "mnuQBFiles", "Company files / IIF folders", "")
 		Me.mnuQBClose = Mnu(mnuFile, "mnuQBClose", "Close QuickBooks connection", "")
 		Me.mnuQBClose.Visible = False
@@ -161,6 +164,7 @@ Partial Friend Class frmMain
 		Me.mnuCustomFlds = Mnu(mnuSettingsTop, "mnuCustomFlds", "Custom fields", "")
 		Me.mnuSpecialBilling = Mnu(mnuSettingsTop, "mnuSpecialBilling", "Special billing", "")
 		Me.mnuHTTPSettings = Mnu(mnuSettingsTop, "mnuHTTPSettings", "Web download", "")
+		Me.mnuSettingsBase = Mnu(mnuSettingsTop, "mnuSettingsBase", "Connection settings", "")
 		Me.mnuInternal = Mnu(mnuSettingsTop, "mnuInternal", "Internal", "internal use")
 		Me.mnuCustomers = Mnu(Nothing, "mnuCustomers", "&Customers", "")
 		Me.mnuCustomersNew = Mnu(mnuCustomers, "mnuCustomersNew", "New customer / link meters", "")

@@ -31,6 +31,36 @@ Public Class JobsBillingTests
         Assert.Equal("1 invoices created, 0 failed", FormMain.lblMsg.Text)
         Assert.Equal({"Water Base   15", "Water Usage 250 2.5 625"}, LastInvoice("Adams, Ann"))
         Assert.Equal("1250 120126", JobsEnv.CF("Adams, Ann", "PrevReading"))
+        ' the results window's row carries the invoice's reference, total and date
+        Dim inv As XElement = JobsEnv.Co().Root.Elements("InvoiceRet").Last()
+        Dim row = FormInputResults.lvwTrans.Items.Cast(Of Windows.Forms.ListViewItem).Last()
+        Assert.Equal({inv.Element("RefNumber").Value, "640.00", CDate(inv.Element("TxnDate").Value).ToString("yyyy-MM-dd")}, {row.SubItems(2).Text, row.SubItems(3).Text, row.SubItems(4).Text})
+    End Sub
+
+    ''' <summary>J22: the session's log is open between runs and a run adds to it: a row written after one run is still there after the next.</summary>
+    <Fact>
+    Public Sub BillingRuns_KeepTheSessionsLog()
+        Run("Readings.csv")
+        WriteLog("ERROR" & vbTab & vbTab & "x" & vbTab & "between runs")
+        Run("Readings.csv")
+        CloseErrLog() ' written out to read it
+        Dim all As String = File.ReadAllText(TheErrFFN.Replace("\", "/"))
+        OpenErrLog("APPEND", True, True, "")
+        Assert.Contains("between runs", all)
+    End Sub
+
+    ''' <summary>J39: Create Report asks for the transaction detail of the window's dates, displayed (the stand-in's report file); an empty range says so.</summary>
+    <Fact>
+    Public Sub Report_TransactionDetailOfDates()
+        Run("Readings.csv")
+        Dim rp As frmReports = MeterBillingMgr.My.MyProject.Forms.frmReports
+        rp.Logical_Form_Load("")
+        rp.dtpStartDate.Value = Today : rp.dtpEndDate.Value = Today
+        JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(rp, "cmdCreateReport_Click"))
+        Dim lines = File.ReadAllLines(Path.Combine(TestEnv.WF, "QBFC16Company.qbw.report.txt"))
+        Assert.Contains(lines, Function(l) l.StartsWith("Invoice" & vbTab) AndAlso l.Contains(vbTab & "Adams, Ann" & vbTab & "Water Usage" & vbTab & "625" & vbTab))
+        rp.dtpStartDate.Value = #1/1/2001# : rp.dtpEndDate.Value = #1/31/2001#
+        Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(rp, "cmdCreateReport_Click")), Function(m) m.Contains("No transactions from"))
     End Sub
 
     ''' <summary>The invoices of pCustomer in the company.</summary>
@@ -57,7 +87,10 @@ Public Class JobsBillingTests
         End Try
         Assert.Equal("1 invoices created, 1 failed", FormMain.lblMsg.Text)
         Assert.Equal(before, Invoices("Cole, Carl"))
-        Assert.Contains("Cole, Carl" & vbTab & "BAD reading abc", File.ReadAllText(Replace(TheErrFFN, "\", "/")))
+        CloseErrLog() ' written out to read it
+        Dim all As String = File.ReadAllText(TheErrFFN.Replace("\", "/"))
+        OpenErrLog("APPEND", True, True, "")
+        Assert.Contains("Cole, Carl" & vbTab & "BAD reading abc", all)
         Assert.Contains("Garbage 2 10 20", LastInvoice("Adams, Ann"))
     End Sub
 
@@ -117,7 +150,8 @@ Public Class JobsBillingTests
         Assert.Contains("Garbage 3 10 30", LastInvoice("Cole, Carl"))
     End Sub
 
-    ''' <summary>J19: Reprint finds the customer's row of that day in the mail-merge archive and writes it to the mail-merge file.</summary>
+    ''' <summary>J19: Reprint finds the customer's row of the day typed in the mail-merge archive and writes it to the mail-merge file;
+    ''' a bad date is reported.</summary>
     <Fact>
     Public Sub Reprint_FromArchive()
         JobsEnv.Ready()
@@ -128,7 +162,10 @@ Public Class JobsBillingTests
         rp.Logical_Forms_load("")
         rp.txtReprintName(0).Text = "COLE*"
         rp.cboReprintNameIs(0).Text = "Customer Full Name"
-        rp.dtpReprint(0).Value = #12/01/2026#
+        rp.txtReprintDate(0).Text = "13/45/2026"
+        Assert.Equal({"MeterBillingMgr: Not a valid date"}, JobsEnv.Dialogs("OK", Sub() rp.ValidateChildren()))
+        rp.txtReprintDate(0).Text = "12/01/2026"
+        rp.ValidateChildren()
         JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(rp, "cmdGo_Click"))
         Assert.Equal("File Ready for printing", rp.lblMsg.Text)
         Dim lines = File.ReadAllLines(Replace(FormMain.lblTxnFFn.Text, "\", "/"))

@@ -44,16 +44,20 @@ Public Class JobsCustomerTests
         Next
     End Sub
 
-    ''' <summary>J24: Add links the chosen meter to the chosen customer: each names the other in the link field.</summary>
+    ''' <summary>J24: Add links the chosen meter (not the first free one) to the chosen customer: each names the other in the
+    ''' link field, the meter gets the customer's address, and the window tells and drops that meter.</summary>
     <Fact>
     Public Sub LinkMeters_WritesLinkFields()
         MeterSettings()
         FormCustomerNew.Logical_Form_Load()
         FormCustomerNew.lstCustomersFree.SelectedItem = FormCustomerNew.lstCustomersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("Cole, Carl"))
-        FormCustomerNew.lstMetersFree.SelectedItem = FormCustomerNew.lstMetersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("MTR0001"))
+        FormCustomerNew.lstMetersFree.SelectedItem = FormCustomerNew.lstMetersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("MTR0003"))
         JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormCustomerNew, "cmdAdd_Click"))
-        Assert.Equal("Cole, Carl", JobsEnv.CF("MTR0001", "MeterLink"))
-        Assert.Equal("MTR0001", JobsEnv.CF("Cole, Carl", "MeterLink"))
+        Assert.Equal("Cole, Carl", JobsEnv.CF("MTR0003", "MeterLink"))
+        Assert.Equal("MTR0003", JobsEnv.CF("Cole, Carl", "MeterLink"))
+        Assert.Equal("1002 Main St", Customer("MTR0003").Element("BillAddress")?.Element("Addr1")?.Value)
+        Assert.Equal("Cole, Carl Customer added and linked to  Meter(s) MTR0003 ", FormCustomerNew.lblMsg.Text)
+        Assert.DoesNotContain("MTR0003", FormCustomerNew.lstMetersFree.Items.Cast(Of String))
     End Sub
 
     ''' <summary>J23: Close Account bills the meter's final reading, unlinks the meter and marks the customer inactive with an account-number suffix.</summary>
@@ -72,21 +76,71 @@ Public Class JobsCustomerTests
         JobsEnv.Dialogs("OK", Sub() cc.Show())
         cc.lstCustomers.SelectedItem = cc.lstCustomers.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("Dunn, Dora"))
         cc.txtFinalReading(0).Text = "560"
+        cc.dtpReadingFinal.Value = #12/10/2026#
+        ' with the mail-merge file on: the final bill writes no mail-merge row (no run opened the file) and no error
+        FormMain.chkWriteTxnFile(1).Checked = True
+        Dim msgs As List(Of String) = Nothing
         Try
-            JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(cc, "cmdCloseAccount_Click"))
+            msgs = JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(cc, "cmdCloseAccount_Click"))
         Finally
             cc.Hide()
             FormMain.chks(chksUseMeterCustomerEn).Checked = False
+            FormMain.chkWriteTxnFile(1).Checked = False
         End Try
+        Assert.DoesNotContain(msgs, Function(m) m.Contains("Err="))
         Dim dunn As XElement = JobsEnv.Co().Root.Elements("CustomerRet").First(Function(c) c.Element("ListID").Value = "30-4")
         Assert.Equal({"false", "1004-01"}, {dunn.Element("IsActive").Value, dunn.Element("AccountNumber").Value})
         Assert.Equal({"Water Base   15", "Water Usage 60 2.5 150"}, JobsBillingTests.LastInvoice("Dunn, Dora"))
+        ' the final reading's date is the bill's service date
+        Dim lines = JobsEnv.Co().Root.Elements("InvoiceRet").Last().Descendants("InvoiceLineRet")
+        Assert.All(lines, Sub(l) Assert.Equal("2026-12-10", l.Element("ServiceDate")?.Value))
         ' the meter keeps the final reading (MMddyy) and loses its link
-        Assert.Equal("560 " & Today.ToString("MMddyy"), JobsEnv.CF("MTR0002", "PrevReading"))
+        Assert.Equal("560 121026", JobsEnv.CF("MTR0002", "PrevReading"))
         Assert.Equal("", JobsEnv.CF("MTR0002", "MeterLink"))
     End Sub
 
-    ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it in a CSV.</summary>
+    ''' <summary>J27: Get Customers fills the customer box and splits customers and meters into their grids; the link
+    ''' check shows the customer whose meter links to someone else.</summary>
+    <Fact>
+    Public Sub CustomerMetersLists_GridsAndLinkCheck()
+        MeterSettings()
+        Dim ml As frmCustomerMetersLists = MeterBillingMgr.My.MyProject.Forms.frmCustomerMetersLists
+        ml.Logical_Form_Load()
+        JobsEnv.Click(ml, "cmdGetCustomers_Click")
+        Assert.Contains("Cole, Carl", ml.cboCustomer.Items.Cast(Of String))
+        Dim names = Function(g As Windows.Forms.DataGridView) g.Rows.Cast(Of Windows.Forms.DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToList()
+        Assert.Contains("Cole, Carl", names(ml.grdCustomers))
+        Assert.DoesNotContain("MTR0001", names(ml.grdCustomers))
+        Assert.Contains("MTR0001", names(ml.grdMeters))
+        Assert.DoesNotContain("Cole, Carl", names(ml.grdMeters))
+        Dim msgs = JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(ml, "chkMeterLinkCheck_Click"))
+        Assert.Contains(msgs, Function(m) m.Contains("Baker, Bob") AndAlso m.Contains("Meter does not match (MTR0004)"))
+    End Sub
+
+    ''' <summary>J41: Reading entry shows the picked customer's previous reading and the usage, refuses a reading that is not a number, bills a number and stores it.</summary>
+    <Fact>
+    Public Sub ReadingEntry_BillsOneReading()
+        JobsEnv.BillingSettings()
+        Dim en As frmEntry = MeterBillingMgr.My.MyProject.Forms.frmEntry
+        Dim prev As Double
+        JobsEnv.Dialogs("OK", Sub() en.Show())
+        Try
+            en.cboCustomers.SelectedItem = "Cole, Carl"
+            prev = Val(en.txtReadingPrev.Text)
+            en.txtReadingNew.Text = "abc"
+            Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(en, "cmdCreateInvoice_Click")), Function(m) m.Contains("is not a number"))
+            en.txtReadingNew.Text = CStr(prev + 100)
+            Assert.Equal("100", en.txtUsage.Text)
+            JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(en, "cmdCreateInvoice_Click"))
+        Finally
+            en.Hide()
+        End Try
+        Assert.Equal({"Water Base   15", "Water Usage 100 2.5 250"}, JobsBillingTests.LastInvoice("Cole, Carl"))
+        Assert.Equal((prev + 100) & " " & Today.ToString("MMddyy"), JobsEnv.CF("Cole, Carl", "PrevReading"))
+    End Sub
+
+    ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it, as the company holds
+    ''' it now, in a CSV; the start made its report too (settings: Startup and Closedown).</summary>
     <Fact>
     Public Sub CustomFields_DefineChangeReport()
         MeterSettings()
@@ -105,6 +159,48 @@ Public Class JobsCustomerTests
         Dim before = Directory.GetFiles(ProdPath.Replace("\", "/"), "LorveTorCustomersMeters*.csv")
         JobsEnv.Dialogs("No", Sub() JobsEnv.Click(cf, "cmdReport_Click"))
         Dim report As String = Directory.GetFiles(ProdPath.Replace("\", "/"), "LorveTorCustomersMeters*.csv").Except(before).Single()
-        Assert.Contains(File.ReadAllLines(report), Function(l) l.Contains("Cole, Carl"))
+        Assert.Contains(File.ReadAllLines(report), Function(l) l.Contains("Cole, Carl") AndAlso l.Contains(",2050,120526,"))
+        Assert.NotEmpty(Directory.GetFiles(ProdPath.Replace("\", "/"), "LorveTorCustomersMetersStartup_*.csv"))
+    End Sub
+
+    ''' <summary>J30: CustomerAlternatives.csv goes over the customers as they load: type and each field by its column's name; a row
+    ''' naming no customer is reported.</summary>
+    <Fact>
+    Public Sub AlternateData_LoadedIntoCustomers()
+        MeterSettings()
+        Dim alt As String = ProdPath.Replace("\", "/") & CustomerAltFn, msgs As List(Of String)
+        File.WriteAllText(alt, "CustNum,PrinCompID,CustomerType,PrevReading,SpecialQty" & vbCrLf & """Adams, Ann"",,Commercial,1100 120126," & vbCrLf &
+                          """Cole, Carl"",,Commercial,2222 120126,7" & vbCrLf & "Nobody,,Commercial,," & vbCrLf)
+        Try
+            msgs = JobsEnv.Dialogs("Yes", Sub() FormMain.SetUpCustomers(""))
+        Finally
+            File.Delete(alt)
+        End Try
+        Assert.Contains(msgs, Function(m) m.Contains("Nobody/ Customer"))
+        Dim a As Integer = GetCustomerNdx("Adams, Ann"), c As Integer = GetCustomerNdx("Cole, Carl")
+        Dim cf = Function(n As Integer, f As String) Enumerable.Range(0, CustomerCustomFldNamesAR.GetLength(0)).Where(Function(i) CustomerCustomFldNamesAR(i, n) = f).Select(Function(i) CustomerCustomFldValuesAR(i, n)).FirstOrDefault()
+        Assert.Equal({"Commercial", "1100 120126", "Commercial", "2222 120126", "7"}, {CustomerTypeAR(a), cf(a, "PREVREADING"), CustomerTypeAR(c), cf(c, "PREVREADING"), cf(c, "SPECIALQTY")})
+    End Sub
+
+    ''' <summary>J31: the lists the start queried are in the cache; with "Bypass Initial Item/Customer Query" QBInit takes them from it,
+    ''' and without, the query fills it again.</summary>
+    <Fact>
+    Public Sub ListCache_BypassReadsCache()
+        JobsEnv.Ready()
+        Dim cache As String = ProdPath.Replace("\", "/") & "Cache/"
+        Assert.Contains("CUST" & vbTab & "Adams, Ann" & vbTab & "30-1", File.ReadAllLines(cache & CustomersCacheFN))
+        File.AppendAllText(cache & ItemsCacheFN, "INVITEM" & vbTab & "Cached Fee" & vbTab & "20-99" & vbTab & "SERV" & vbCrLf)
+        File.AppendAllText(cache & CustomersCacheFN, "CUST" & vbTab & "Cached, Carol" & vbTab & "30-99" & vbCrLf)
+        FormSettings.chkBypassItemQuery.Checked = True : FormSettings.chkBypassCustomerQuery.Checked = True
+        Try
+            JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))
+            Assert.Contains("Cached Fee", ItemXFNAR.Take(ItemXNdx))
+            Assert.Contains("Cached, Carol", CustomerFNAR.Take(CustNdx))
+            Assert.Null(CustomerCollection) ' no customers but the cache's
+        Finally
+            FormSettings.chkBypassItemQuery.Checked = False : FormSettings.chkBypassCustomerQuery.Checked = False
+            JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))
+        End Try
+        Assert.DoesNotContain("Cached Fee", File.ReadAllText(cache & ItemsCacheFN))
     End Sub
 End Class

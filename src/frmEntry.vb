@@ -6,12 +6,12 @@
 ''' </summary>
 Public Class frmEntry
 
-    ''' <summary>The customers the program loaded (QBInit / SetUpCustomers) into the customer list.</summary>
+    ''' <summary>The customers as the company holds them now (SetUpCustomers) into the customer list.</summary>
     Private Sub frmEntry_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
         Dim reason As String = ""
         Try
-            If CustomerCollection Is Nothing Then FormMain.SetUpCustomers(reason)
+            FormMain.SetUpCustomers(reason)
             cboCustomers.Items.Clear()
             If Not CustomerFNAR Is Nothing Then
                 For i = 0 To UBound(CustomerFNAR)

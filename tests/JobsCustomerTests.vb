@@ -117,26 +117,25 @@ Public Class JobsCustomerTests
         Assert.Contains(msgs, Function(m) m.Contains("Baker, Bob") AndAlso m.Contains("Meter does not match (MTR0004)"))
     End Sub
 
-    ''' <summary>J41: Reading entry shows the picked customer's previous reading and the usage, refuses a reading that is not a number, bills a number and stores it.</summary>
+    ''' <summary>J41: Reading entry shows the picked customer's previous reading as stored now (a run stored it after reading the customers) and the usage, refuses a reading that is not a number, bills a number and stores it.</summary>
     <Fact>
     Public Sub ReadingEntry_BillsOneReading()
-        JobsEnv.BillingSettings()
+        JobsBillingTests.Run("Special.csv") ' Cole, Carl: 2000 to 2100
         Dim en As frmEntry = MeterBillingMgr.My.MyProject.Forms.frmEntry
-        Dim prev As Double
         JobsEnv.Dialogs("OK", Sub() en.Show())
         Try
             en.cboCustomers.SelectedItem = "Cole, Carl"
-            prev = Val(en.txtReadingPrev.Text)
+            Assert.Equal("2100", en.txtReadingPrev.Text)
             en.txtReadingNew.Text = "abc"
             Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(en, "cmdCreateInvoice_Click")), Function(m) m.Contains("is not a number"))
-            en.txtReadingNew.Text = CStr(prev + 100)
+            en.txtReadingNew.Text = "2200"
             Assert.Equal("100", en.txtUsage.Text)
             JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(en, "cmdCreateInvoice_Click"))
         Finally
             en.Hide()
         End Try
         Assert.Equal({"Water Base   15", "Water Usage 100 2.5 250"}, JobsBillingTests.LastInvoice("Cole, Carl"))
-        Assert.Equal((prev + 100) & " " & Today.ToString("MMddyy"), JobsEnv.CF("Cole, Carl", "PrevReading"))
+        Assert.Equal("2200 " & Today.ToString("MMddyy"), JobsEnv.CF("Cole, Carl", "PrevReading"))
     End Sub
 
     ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it, as the company holds

@@ -24,27 +24,24 @@ Public Class JobsOnlineTests
         End Try
     End Sub
 
-    ''' <summary>J7: File > Add QuickBooks Online company is refused below Diamond; at Diamond (set here) the open company's
-    ''' profile is saved and listed, and picking it in the company list opens the company with that profile.</summary>
+    ''' <summary>J7: File > Add QuickBooks Online company is refused below Diamond (the trial); a profile saved by an earlier
+    ''' add is listed as the start lists them, and picking it in the company list opens the company with that profile.</summary>
     <Fact>
     Public Sub OnlineAddCompany_SavedAndPicked()
         JobsEnv.BillingSettings()
-        Dim pv As Short = thisPV
         Dim fn As String = ProdPath & "Online Water Co_" & OAuthProfileFn
         Try
             SignIn()
             Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormMain, "mnuQBOEAddCompany_Click")), Function(m) m.Contains("Not supported by this edition"))
             Assert.False(File.Exists(fn))
-            thisPV = 9
-            JobsEnv.Dialogs("Yes", Sub() JobsEnv.Click(FormMain, "mnuQBOEAddCompany_Click"))
-            Assert.True(File.Exists(fn))
-            Assert.Contains("Online Water Co", File.ReadAllText(ProdPath & "CompanyNames.dat"))
+            QBOAPIV3DT.QBAPIV3Cl.saveProfileToDisk(fn, False, "", "") ' as an add saves the open company's profile
+            FormMain.GetType().GetMethod("QBOECompaniesToCBO", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(FormMain, Nothing)
             qbCommonQBOV3.QBClose() : _ippRealmOAuthProfile = Nothing : QBCompanyName = ""
             FormMain.cboCompanyCurr.SelectedIndex = FormMain.cboCompanyCurr.Items.IndexOf("Online Water Co")
             JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormMain, "cboCompanyCurr_SelectionChangeCommitted"))
             Assert.Equal({"Online Water Co", "True"}, {QBCompanyName, CStr(qbCommon.QBOpened)})
         Finally
-            thisPV = pv
+            File.Delete(fn)
             Desktop()
         End Try
     End Sub

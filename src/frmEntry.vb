@@ -116,7 +116,7 @@ Public Class frmEntry
             DoErrorsNoReturn(reason, "Critical" & vbTab & vbTab & name & vbTab & reason)
         Finally
             If FormMain.chkWriteTxnFile(1).Checked Then FileClose(5)
-            CloseErrLog()
+            CloseErrLog() : OpenErrLog("APPEND", True, True, reason) ' the invoice's rows written out; the session's log stays open, as after a run
         End Try
     End Sub
 End Class

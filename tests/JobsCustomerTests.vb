@@ -117,7 +117,7 @@ Public Class JobsCustomerTests
         Assert.Contains(msgs, Function(m) m.Contains("Baker, Bob") AndAlso m.Contains("Meter does not match (MTR0004)"))
     End Sub
 
-    ''' <summary>J41: Reading entry shows the picked customer's previous reading and the usage, refuses a reading that is not a number, bills a number and stores it.</summary>
+    ''' <summary>J41: Reading entry shows the picked customer's previous reading and the usage, refuses a reading that is not a number, bills a number and stores it; the session's log stays open.</summary>
     <Fact>
     Public Sub ReadingEntry_BillsOneReading()
         JobsEnv.BillingSettings()
@@ -137,6 +137,7 @@ Public Class JobsCustomerTests
         End Try
         Assert.Equal({"Water Base   15", "Water Usage 100 2.5 250"}, JobsBillingTests.LastInvoice("Cole, Carl"))
         Assert.Equal((prev + 100) & " " & Today.ToString("MMddyy"), JobsEnv.CF("Cole, Carl", "PrevReading"))
+        Assert.True(ErrLogOpened)
     End Sub
 
     ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it, as the company holds

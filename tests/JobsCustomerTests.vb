@@ -117,7 +117,7 @@ Public Class JobsCustomerTests
         Assert.Contains(msgs, Function(m) m.Contains("Baker, Bob") AndAlso m.Contains("Meter does not match (MTR0004)"))
     End Sub
 
-    ''' <summary>J41: Reading entry shows the picked customer's previous reading as stored now (a run stored it after reading the customers) and the usage, refuses a reading that is not a number, bills a number and stores it.</summary>
+    ''' <summary>J41: Reading entry shows the picked customer's previous reading as stored now (a run stored it after reading the customers) and the usage, refuses a reading that is not a number, bills a number and stores it; the session's log stays open.</summary>
     <Fact>
     Public Sub ReadingEntry_BillsOneReading()
         JobsBillingTests.Run("Special.csv") ' Cole, Carl: 2000 to 2100
@@ -136,6 +136,7 @@ Public Class JobsCustomerTests
         End Try
         Assert.Equal({"Water Base   15", "Water Usage 100 2.5 250"}, JobsBillingTests.LastInvoice("Cole, Carl"))
         Assert.Equal("2200 " & Today.ToString("MMddyy"), JobsEnv.CF("Cole, Carl", "PrevReading"))
+        Assert.True(ErrLogOpened)
     End Sub
 
     ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it, as the company holds

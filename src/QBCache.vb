@@ -63,10 +63,10 @@ Module QBCache
         ' Every load starts with fresh label and column-map arrays, so labels from an earlier load
         ' do not carry into this one.
         ReDim IIFCFNamesAR(IIFCnamesMax), sNdxAR(200), tNdxAR(200), IIFNamesAR(200)
-        ' The items cache path is the Cache folder under ProdPath, followed by QBCompFile and then
-        ' ItemsCacheFN.
+        ' The items cache path is the Cache folder under ProdPath followed by ItemsCacheFN, as
+        ' DoItemsCacheWriteIIF writes it.
         CommonHeaderHouseKeeperIIF() : recRow = 0 : QBCachePth = ProdPath & "Cache\"
-        ItemsCacheFFn = QBCachePth & QBCompFile & ItemsCacheFN
+        ItemsCacheFFn = QBCachePth & ItemsCacheFN
         If My.Computer.FileSystem.DirectoryExists(QBCachePth) = False Then MkDir(QBCachePth)
         ' A missing cache returns False before the item and customer tables are touched, so they
         ' keep whatever they already hold.

@@ -182,8 +182,8 @@ Public Class JobsCustomerTests
         Assert.Equal({"Commercial", "1100 120126", "Commercial", "2222 120126", "7"}, {CustomerTypeAR(a), cf(a, "PREVREADING"), CustomerTypeAR(c), cf(c, "PREVREADING"), cf(c, "SPECIALQTY")})
     End Sub
 
-    ''' <summary>J31: the lists the start queried are in the cache; with "Bypass Initial Item/Customer Query" QBInit takes them from it,
-    ''' and without, the query fills it again.</summary>
+    ''' <summary>J31: the lists the start queried are in the cache; with "Bypass Initial Item/Customer Query" QBInit takes them from it
+    ''' (a company opened by name too), and without, the query fills it again.</summary>
     <Fact>
     Public Sub ListCache_BypassReadsCache()
         JobsEnv.Ready()
@@ -192,13 +192,14 @@ Public Class JobsCustomerTests
         File.AppendAllText(cache & ItemsCacheFN, "INVITEM" & vbTab & "Cached Fee" & vbTab & "20-99" & vbTab & "SERV" & vbCrLf)
         File.AppendAllText(cache & CustomersCacheFN, "CUST" & vbTab & "Cached, Carol" & vbTab & "30-99" & vbCrLf)
         FormSettings.chkBypassItemQuery.Checked = True : FormSettings.chkBypassCustomerQuery.Checked = True
+        QBCompFile = Path.Combine(TestEnv.WF, "Water.qbw") ' the company file named on the main window
         Try
             JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))
             Assert.Contains("Cached Fee", ItemXFNAR.Take(ItemXNdx))
             Assert.Contains("Cached, Carol", CustomerFNAR.Take(CustNdx))
             Assert.Null(CustomerCollection) ' no customers but the cache's
         Finally
-            FormSettings.chkBypassItemQuery.Checked = False : FormSettings.chkBypassCustomerQuery.Checked = False
+            FormSettings.chkBypassItemQuery.Checked = False : FormSettings.chkBypassCustomerQuery.Checked = False : QBCompFile = ""
             JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))
         End Try
         Assert.DoesNotContain("Cached Fee", File.ReadAllText(cache & ItemsCacheFN))

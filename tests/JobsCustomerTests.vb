@@ -189,6 +189,7 @@ Public Class JobsCustomerTests
         JobsEnv.Ready()
         Dim cache As String = ProdPath.Replace("\", "/") & "Cache/"
         Assert.Contains("CUST" & vbTab & "Adams, Ann" & vbTab & "30-1", File.ReadAllLines(cache & CustomersCacheFN))
+        Assert.Contains("INVITEM" & vbTab & "Water Usage" & vbTab & "20-1" & vbTab & "SERV" & vbTab & "2.5" & vbTab & vbTab & "Water usage", File.ReadAllLines(cache & ItemsCacheFN))
         File.AppendAllText(cache & ItemsCacheFN, "INVITEM" & vbTab & "Cached Fee" & vbTab & "20-99" & vbTab & "SERV" & vbCrLf)
         File.AppendAllText(cache & CustomersCacheFN, "CUST" & vbTab & "Cached, Carol" & vbTab & "30-99" & vbCrLf)
         FormSettings.chkBypassItemQuery.Checked = True : FormSettings.chkBypassCustomerQuery.Checked = True

@@ -19,11 +19,14 @@ Public Class JobsStartTests
         Assert.Equal(7, thisPV)
     End Sub
 
-    ''' <summary>J5: the start loads the company's lists: the main window's A/R account lists offer its receivables account.</summary>
+    ''' <summary>J5: the start loads the company's lists: the main window's A/R account lists offer its receivables account,
+    ''' and not its income account.</summary>
     <Fact>
     Public Sub Start_LoadsARAccounts()
         JobsEnv.Ready()
-        Assert.Contains("Accounts Receivable", FormMain.cboAccntAR(0).Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        Dim accounts = FormMain.cboAccntAR(0).Items.Cast(Of Object).Select(Function(o) o.ToString())
+        Assert.Contains("Accounts Receivable", accounts)
+        Assert.DoesNotContain("Water Sales", accounts)
     End Sub
 
     ''' <summary>J2: past the trial and its grace days the licence check fails and the run controls are disabled.</summary>

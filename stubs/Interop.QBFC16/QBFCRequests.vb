@@ -286,8 +286,8 @@ Namespace Interop.QBFC16
                 If desc IsNot Nothing Then l.Add(New XElement("Desc", desc))
                 Dim qtyS As String = V(la, "Quantity"), rateS As String = Val1(la, "Rate"), pctS As String = Val1(la, "RatePercent"), amtS As String = V(la, "Amount")
                 If rateS Is Nothing AndAlso pctS Is Nothing AndAlso amtS Is Nothing Then
-                    rateS = ItemField(item, "ORSalesPurchase/SalesOrPurchase/Price", "ORSalesPurchase/SalesAndPurchase/SalesPrice", "SalesPrice")
-                    If rateS Is Nothing Then pctS = ItemField(item, "ORSalesPurchase/SalesOrPurchase/PricePercent")
+                    rateS = ItemField(item, "ORSalesPurchase/SalesOrPurchase/ORPrice/Price", "ORSalesPurchase/SalesAndPurchase/SalesPrice", "SalesPrice")
+                    If rateS Is Nothing Then pctS = ItemField(item, "ORSalesPurchase/SalesOrPurchase/ORPrice/PricePercent")
                 End If
                 Dim amt As Double
                 If amtS IsNot Nothing Then

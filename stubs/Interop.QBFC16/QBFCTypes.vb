@@ -440,9 +440,13 @@ Namespace Interop.QBFC16
         Public Property AccountType As QBVal(Of ENAccountType)
     End Class
     Public Class IAccountRetList : Inherits QBList(Of IAccountRet) : End Class
+    Public Class IORPrice : Inherits QBObj
+        Public Property Price As QBDbl
+        Public Property PricePercent As QBDbl
+    End Class
     Public Class ISalesOrPurchase : Inherits QBObj
         Public Property Desc As QBStr
-        Public Property Price As QBDbl
+        Public Property ORPrice As IORPrice
     End Class
     Public Class ISalesAndPurchase : Inherits QBObj
         Public Property SalesDesc As QBStr
@@ -454,17 +458,9 @@ Namespace Interop.QBFC16
         Public Property SalesOrPurchase As ISalesOrPurchase
         Public Property SalesAndPurchase As ISalesAndPurchase
     End Class
-    ''' <summary>Fields of items of every kind; each kind keeps those it has.</summary>
+    ''' <summary>Fields of items of every kind. Each kind below has only its own further fields, so that reading one it
+    ''' lacks fails late-bound, as the program expects (Add2ItemAR, qbCommon.10.vb, skips it under On Error Resume Next).</summary>
     Public Class QBItemRet : Inherits QBListRet
-        Public Property SalesTaxCodeRef As IQBBaseRef
-        Public Property ORSalesPurchase As IORSalesPurchase
-        Public Property ItemDesc As QBStr
-        Public Property SalesDesc As QBStr
-        Public Property SalesPrice As QBDbl
-        Public Property PurchaseDesc As QBStr
-        Public Property PurchaseCost As QBDbl
-        Public Property QuantityOnHand As QBDbl
-        Public Property TaxRate As QBDbl
         Public Property DataExtRetList As IDataExtRetList
         ''' <summary>The kind of item, from its class (read late-bound by ItemQuerySub).</summary>
         Public ReadOnly Property Type As QBVal(Of ENORItemRet)
@@ -475,18 +471,40 @@ Namespace Interop.QBFC16
             End Get
         End Property
     End Class
-    Public Class IItemServiceRet : Inherits QBItemRet : End Class
-    Public Class IItemInventoryRet : Inherits QBItemRet : End Class
-    Public Class IItemNonInventoryRet : Inherits QBItemRet : End Class
-    Public Class IItemOtherChargeRet : Inherits QBItemRet : End Class
-    Public Class IItemSubtotalRet : Inherits QBItemRet : End Class
-    Public Class IItemGroupRet : Inherits QBItemRet : End Class
-    Public Class IItemSalesTaxRet : Inherits QBItemRet : End Class
-    Public Class IItemSalesTaxGroupRet : Inherits QBItemRet : End Class
-    Public Class IItemDiscountRet : Inherits QBItemRet : End Class
-    Public Class IItemPaymentRet : Inherits QBItemRet : End Class
-    Public Class IItemInventoryAssemblyRet : Inherits QBItemRet : End Class
-    Public Class IItemFixedAssetRet : Inherits QBItemRet : End Class
+    ''' <summary>Service, non-inventory and other-charge items: a sales-or-purchase block.</summary>
+    Public Class QBItemSalesPurchaseRet : Inherits QBItemRet
+        Public Property SalesTaxCodeRef As IQBBaseRef
+        Public Property ORSalesPurchase As IORSalesPurchase
+    End Class
+    ''' <summary>Inventory, inventory assembly and fixed-asset items: sales and purchase fields of their own.</summary>
+    Public Class QBItemStockRet : Inherits QBItemRet
+        Public Property SalesTaxCodeRef As IQBBaseRef
+        Public Property SalesDesc As QBStr
+        Public Property SalesPrice As QBDbl
+        Public Property PurchaseDesc As QBStr
+        Public Property PurchaseCost As QBDbl
+        Public Property QuantityOnHand As QBDbl
+    End Class
+    ''' <summary>Subtotal, group, discount, payment and sales-tax items: a description only.</summary>
+    Public Class QBItemDescRet : Inherits QBItemRet
+        Public Property ItemDesc As QBStr
+    End Class
+    Public Class IItemServiceRet : Inherits QBItemSalesPurchaseRet : End Class
+    Public Class IItemInventoryRet : Inherits QBItemStockRet : End Class
+    Public Class IItemNonInventoryRet : Inherits QBItemSalesPurchaseRet : End Class
+    Public Class IItemOtherChargeRet : Inherits QBItemSalesPurchaseRet : End Class
+    Public Class IItemSubtotalRet : Inherits QBItemDescRet : End Class
+    Public Class IItemGroupRet : Inherits QBItemDescRet : End Class
+    Public Class IItemSalesTaxRet : Inherits QBItemDescRet
+        Public Property TaxRate As QBDbl
+    End Class
+    Public Class IItemSalesTaxGroupRet : Inherits QBItemDescRet : End Class
+    Public Class IItemDiscountRet : Inherits QBItemDescRet
+        Public Property SalesTaxCodeRef As IQBBaseRef
+    End Class
+    Public Class IItemPaymentRet : Inherits QBItemDescRet : End Class
+    Public Class IItemInventoryAssemblyRet : Inherits QBItemStockRet : End Class
+    Public Class IItemFixedAssetRet : Inherits QBItemStockRet : End Class
     Public Class IItemSalesTaxRetList : Inherits QBList(Of IItemSalesTaxRet) : End Class
     Public Class IORItemRet : Inherits QBObj
         Public Property ItemServiceRet As IItemServiceRet

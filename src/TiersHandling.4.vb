@@ -161,6 +161,7 @@ Partial Module TiersHandling
                 If sTheBaseItem <> "" Then
                     Item = sTheBaseItem
                     CFLineData = ""
+                    Desc = "" ' each line carries its own item's description
                     ItemTaxable = False
                     Dim Ndx As Integer
                     If Not TierTaxItemBolAR(ThisTierNdx) Then
@@ -219,6 +220,7 @@ Partial Module TiersHandling
                                 If HowPaySalesTax > -1 And bCustTaxable Then
                                     If ItemXSalesTaxCodeAR(ThisItemNdx) <> DefaultNonTaxableSalesTaxCode Then
                                         dTaxableAmtSoFar += BaseAmt
+                                        ItemPrevTaxableBol = True
                                     End If
                                 End If
                             End If
@@ -388,7 +390,7 @@ FixAmt3:
                                     End If
 
                                     If Desc = "" Then
-                                        If SetItemBaseDesc(ThisItemNdx, pOutReason) Then
+                                        If SetItemBaseDesc(TierBaseItemXPtrAR(ThisTierNdx), pOutReason) Then
                                             l = l
                                         End If
                                     End If
@@ -407,6 +409,7 @@ FixAmt3:
                                         ' lines starts from zero.
                                         CFLineData = ""
                                         dTaxableAmtSoFar = 0.0
+                                        ItemPrevTaxableBol = False
                                         iLinesSoFar = 0
                                         ' The returned string is discarded. The call is made to
                                         ' refresh BaseQtyDbl, which is then added to both

@@ -496,6 +496,7 @@ Partial Module TiersHandling
                             If bCustTaxable Then
                                 If ThisItemNdx > -1 AndAlso Not ItemXSalesTaxCodeAR(ThisItemNdx) = qbCommon.DefaultNonTaxableSalesTaxCode Then
                                     dTaxableAmtSoFar += Val(AmtStr)
+                                    ItemPrevTaxableBol = True
                                 End If
                             End If
                         End If

@@ -150,6 +150,18 @@ Public Class JobsBillingTests
         Assert.Contains("Garbage 3 10 30", LastInvoice("Cole, Carl"))
     End Sub
 
+    ''' <summary>J11: a rate-table row marked "Is Tax Item" bills its amount after a taxable line, for a taxable customer only;
+    ''' each base line carries its own item's description.</summary>
+    <Fact>
+    Public Sub BillingRun_TaxRowAndLineDescriptions()
+        Run("Tax.csv", "TiersTax.csv")
+        Assert.Equal("2 invoices created, 0 failed", FormMain.lblMsg.Text)
+        Assert.Equal({"Water Base   15", "Water Usage 100 2.5 250", "Meter Box   3", "Utility Tax   1.25"}, LastInvoice("Baker, Bob"))
+        Dim descs = JobsEnv.Co().Root.Elements("InvoiceRet").Last().Descendants("InvoiceLineRet").Select(Function(l) l.Element("Desc").Value)
+        Assert.Equal({"Water base charge", "Water usage", "Meter box rental", "Utility tax"}, descs)
+        Assert.DoesNotContain(LastInvoice("Adams, Ann"), Function(l) l.StartsWith("Utility Tax"))
+    End Sub
+
     ''' <summary>J19: Reprint finds the customer's row of the day typed in the mail-merge archive and writes it to the mail-merge file;
     ''' a bad date is reported.</summary>
     <Fact>

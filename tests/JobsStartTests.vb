@@ -20,13 +20,14 @@ Public Class JobsStartTests
     End Sub
 
     ''' <summary>J5: the start loads the company's lists: the main window's A/R account lists offer its receivables account,
-    ''' and not its income account.</summary>
+    ''' and not its income or payables account.</summary>
     <Fact>
     Public Sub Start_LoadsARAccounts()
         JobsEnv.Ready()
         Dim accounts = FormMain.cboAccntAR(0).Items.Cast(Of Object).Select(Function(o) o.ToString())
         Assert.Contains("Accounts Receivable", accounts)
         Assert.DoesNotContain("Water Sales", accounts)
+        Assert.DoesNotContain("Accounts Payable", accounts)
     End Sub
 
     ''' <summary>J2: past the trial and its grace days the licence check fails and the run controls are disabled.</summary>

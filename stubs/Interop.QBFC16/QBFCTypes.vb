@@ -27,7 +27,10 @@ Namespace Interop.QBFC16
     Public Enum ENPaySalesTax : pstMonthly = 0 : pstQuarterly = 1 : pstAnnually = 2 : End Enum
     Public Enum ENFirstMonthFiscalYear : fmfyJanuary = 0 : fmfyFebruary : fmfyMarch : fmfyApril : fmfyMay : fmfyJune : fmfyJuly : fmfyAugust : fmfySeptember : fmfyOctober : fmfyNovember : fmfyDecember : End Enum
     Public Enum ENFirstMonthIncomeTaxYear : fmityJanuary = 0 : fmityFebruary : fmityMarch : fmityApril : fmityMay : fmityJune : fmityJuly : fmityAugust : fmitySeptember : fmityOctober : fmityNovember : fmityDecember : End Enum
-    Public Enum ENAccountType : atAccountsReceivable = 0 : atBank = 1 : atIncome = 2 : atExpense = 3 : End Enum
+    Public Enum ENAccountType ' every type an account record carries
+        atAccountsPayable = 0 : atAccountsReceivable = 1 : atBank = 2 : atCostOfGoodsSold = 3 : atCreditCard = 4 : atEquity = 5 : atExpense = 6 : atFixedAsset = 7
+        atIncome = 8 : atLongTermLiability = 9 : atNonPosting = 10 : atOtherAsset = 11 : atOtherCurrentAsset = 12 : atOtherCurrentLiability = 13 : atOtherExpense = 14 : atOtherIncome = 15
+    End Enum
     Public Enum ENORItemRet
         orirItemServiceRet = 0 : orirItemInventoryRet = 1 : orirItemNonInventoryRet = 2 : orirItemOtherChargeRet = 3
         orirItemSubtotalRet = 4 : orirItemGroupRet = 5 : orirItemSalesTaxRet = 6 : orirItemSalesTaxGroupRet = 7

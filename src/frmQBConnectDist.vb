@@ -172,7 +172,7 @@ getout:
                     GoTo getout
                 End If
             End If
-            If _ippRealmOAuthProfile Is Nothing Then
+            If _ippRealmOAuthProfile Is Nothing OrElse _ippRealmOAuthProfile.accessToken = "" Then ' none, or the empty one a failed sign-in or a disconnect leaves
                 WhereAT = "LFL set manage connection "
                 If setManageConnectionToConnect(pOutReason) = False Then iNop = iNop
 

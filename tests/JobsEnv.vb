@@ -105,7 +105,7 @@ Friend Module JobsEnv
         pForm.GetType().GetMethod(pName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(pForm, {pForm, EventArgs.Empty})
     End Sub
 
-    ''' <summary>Runs pAction answering each message box with pButton, typing pInput into an input box and closing any other modal window but pLeaveOpen; returns "title: text" of each box and "[name]" of each window.</summary>
+    ''' <summary>Runs pAction answering each message box with pButton, typing pInput into an input box and closing any other modal window but those named in pLeaveOpen (comma-separated); returns "title: text" of each box and "[name]" of each window.</summary>
     Friend Function Dialogs(pButton As String, pAction As Action, Optional pInput As String = Nothing, Optional pLeaveOpen As String = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Dim tm As New Timer With {.Interval = 50}
@@ -117,7 +117,7 @@ Friend Module JobsEnv
                                         texts.Add(f.Text & ": " & If(fi Is Nothing, "", CStr(fi.GetValue(f))))
                                         Dim b As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(c) c.Text.Replace("&", "") = pButton)
                                         If b IsNot Nothing Then b.PerformClick() Else f.Close()
-                                    ElseIf f.Modal AndAlso (pLeaveOpen Is Nothing OrElse f.Name <> pLeaveOpen) Then
+                                    ElseIf f.Modal AndAlso (pLeaveOpen Is Nothing OrElse Not pLeaveOpen.Split(","c).Contains(f.Name)) Then
                                         texts.Add("[" & f.Name & "]")
                                         Dim tb As TextBox = f.Controls.OfType(Of TextBox).FirstOrDefault()
                                         If pInput IsNot Nothing AndAlso tb IsNot Nothing Then

@@ -15,6 +15,7 @@ Public Class JobsOnlineTests
             Assert.Equal("Online Water Co", QBCompanyName)
             Assert.True(File.Exists(ProdPath & "MeterBillingMgrUser.dat"))
             Assert.Empty(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormMain, "mnuQBOpen_Click"))) ' File > Open/Connect once connected: the lists
+            Assert.Equal("Online Water Co", FormMain.cboCompanyCurr.Text) ' and the Company box
             Assert.Equal("6", ItemXListIDAR(0)) ' the online company's items
             JobsBillingTests.Run("Readings.csv") ' the run reads the online customer and adds the invoice there
             Dim inv As XElement = XDocument.Load(Path.Combine(TestEnv.WF, "QBOCompany.xml")).Descendants("Invoice").Last()
@@ -46,6 +47,36 @@ Public Class JobsOnlineTests
         End Try
     End Sub
 
+    ''' <summary>J6: after a sign-in that failed (the broker down), File > QuickBooks Online connection opens the window, and its
+    ''' Connect signs in through the broker; the company's name is then in the Company box.</summary>
+    <Fact>
+    Public Sub OnlineConnectMenu_ConnectsAfterFailedSignIn()
+        JobsEnv.BillingSettings()
+        Try
+            FormMain.chkOnlineEdition.Checked = True
+            qbCommon.QBClose() : qbCommonQBOV3.QBClose() ' a start with no saved sign-in
+            _ippRealmOAuthProfile = Nothing : Oauth2user = "" : Oauth2Profiles = Nothing
+            File.Delete(ProdPath & "MeterBillingMgrUser.dat") : File.Delete(ProdPath & OAuthProfileFn)
+            Dim url As String = qbCommonOAuth2.OAuth2URL.Replace("oauth2login/", "") ' the getter adds the path
+            qbCommonOAuth2.OAuth2URL = "http://127.0.0.1:1/" ' the broker is down: Connect fails
+            FormQBConnectDist.Logical_Form_Load(False, False, False, False, "", "")
+            Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormQBConnectDist, "manageConnection_Click"), Nothing, "OAuthPopupIENew"), Function(m) m.Contains("Loggin error"))
+            qbCommonOAuth2.OAuth2URL = url
+            Assert.False(qbCommon.QBOpened)
+            Dim connect As New Windows.Forms.Timer With {.Interval = 100} ' Connect in the window once it is up
+            AddHandler connect.Tick, Sub()
+                                         If Not FormQBConnectDist.Visible Then Return
+                                         connect.Stop()
+                                         JobsEnv.Click(FormQBConnectDist, "manageConnection_Click")
+                                     End Sub
+            connect.Start()
+            JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormMain, "mnuQBConnectDist_Click"), Nothing, "frmQBConnectDist,OAuthPopupIENew")
+            Assert.Equal({"Online Water Co", "Online Water Co"}, {QBCompanyName, FormMain.cboCompanyCurr.Text})
+        Finally
+            Desktop()
+        End Try
+    End Sub
+
     ''' <summary>The online edition, no desktop company; Connect signs in through the broker.</summary>
     Private Shared Sub SignIn()
         FormMain.chkOnlineEdition.Checked = True
@@ -58,6 +89,7 @@ Public Class JobsOnlineTests
     Private Shared Sub Desktop()
         FormQBConnectDist.Timer1.Enabled = False
         FormMain.chkOnlineEdition.Checked = False
+        FormMain.cboCompanyCurr.Text = ""
         qbCommon.QBClose()
         JobsEnv.Dialogs("Yes", Sub()
                                    QBOpen("", "")

@@ -301,7 +301,7 @@ FixAmt3:
                             End If
                         End If
                     Else
-                        ' A tax tier is billed only when the item before it was taxable, sales tax
+                        ' A tax tier is billed only after a taxable line since the last tax line, sales tax
                         ' is handled and the customer is taxable. Any other combination adds
                         ' nothing and still returns True.
                         If TierTaxItemBolAR(ThisTierNdx) And ItemPrevTaxableBol Then

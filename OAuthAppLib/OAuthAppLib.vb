@@ -33,7 +33,8 @@ Namespace OAuthAppLib
     ''' Runs one sign-in through the broker: Start sends the request for the app's sign-in page
     ''' (pBaseURL &amp; "OAuthApp" &amp; app number &amp; ".aspx") on a worker thread and follows the
     ''' broker's redirects until it lands on its completion page (OAuthComplete.aspx?...); Complete is
-    ''' then raised with that URL. The event comes from the worker thread (the form Invokes).
+    ''' then raised with that URL, through the SynchronizationContext of the thread that called Start
+    ''' (the main thread, where the sign-in form is made) when it has one, else from the worker thread.
     ''' pProdPath and pUseBrowser are taken for the callers' signature; the exchange needs no browser.
     ''' </summary>
     Public Class OAuthToLoginProcess
@@ -42,6 +43,7 @@ Namespace OAuthAppLib
         Private mTimeOutMs As Integer
         Private mBaseURL As String
         Private mThread As Thread
+        Private mContext As SynchronizationContext
 
         Public Sub New(pAppNo As Short, pTimeOutMs As Integer, pProdPath As String, Optional pUseBrowser As String = " ", Optional pBaseURL As String = "")
             mAppNo = pAppNo
@@ -64,6 +66,7 @@ Namespace OAuthAppLib
                 Return False
             End If
             Try
+                mContext = SynchronizationContext.Current
                 mThread = New Thread(AddressOf RunLogin)
                 mThread.IsBackground = True
                 mThread.Start()
@@ -96,8 +99,12 @@ Namespace OAuthAppLib
             Catch ex As Exception
                 lArgs.OutReason = "Sign-in failed: " & ex.Message
             End Try
-            ' The handler Invokes on the sign-in form; until that form has its window the Invoke throws,
-            ' so the event is raised again for a few seconds.
+            If mContext IsNot Nothing Then
+                mContext.Post(Sub(pState) RaiseEvent Complete(Me, lArgs), Nothing)
+                Return
+            End If
+            ' From the worker, the handler Invokes on the sign-in form; until that form has its window
+            ' the Invoke throws, so the event is raised again for a few seconds.
             For lTry As Integer = 1 To 25
                 Try
                     RaiseEvent Complete(Me, lArgs)

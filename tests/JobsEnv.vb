@@ -105,7 +105,7 @@ Friend Module JobsEnv
         pForm.GetType().GetMethod(pName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(pForm, {pForm, EventArgs.Empty})
     End Sub
 
-    ''' <summary>Runs pAction answering each message box with pButton, typing pInput into an input box and closing any other modal window but those named in pLeaveOpen (comma-separated); returns "title: text" of each box and "[name]" of each window.</summary>
+    ''' <summary>Runs pAction answering each message box with pButton, typing pInput into an input box and closing any other modal window but those named in pLeaveOpen (comma-separated); returns "title: text" of each box (led by "(another thread) " when the box is not the main thread's) and "[name]" of each window.</summary>
     Friend Function Dialogs(pButton As String, pAction As Action, Optional pInput As String = Nothing, Optional pLeaveOpen As String = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Dim tm As New Timer With {.Interval = 50}
@@ -114,7 +114,7 @@ Friend Module JobsEnv
                                     If Not f.Visible OrElse f.IsDisposed Then Continue For
                                     If f.GetType().Name.Contains("MessageBox") Then
                                         Dim fi As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                        texts.Add(f.Text & ": " & If(fi Is Nothing, "", CStr(fi.GetValue(f))))
+                                        texts.Add(If(f.InvokeRequired, "(another thread) ", "") & f.Text & ": " & If(fi Is Nothing, "", CStr(fi.GetValue(f))))
                                         Dim b As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(c) c.Text.Replace("&", "") = pButton)
                                         If b IsNot Nothing Then b.PerformClick() Else f.Close()
                                     ElseIf f.Modal AndAlso (pLeaveOpen Is Nothing OrElse Not pLeaveOpen.Split(","c).Contains(f.Name)) Then

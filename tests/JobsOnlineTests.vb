@@ -60,7 +60,7 @@ Public Class JobsOnlineTests
             Dim url As String = qbCommonOAuth2.OAuth2URL.Replace("oauth2login/", "") ' the getter adds the path
             qbCommonOAuth2.OAuth2URL = "http://127.0.0.1:1/" ' the broker is down: Connect fails
             FormQBConnectDist.Logical_Form_Load(False, False, False, False, "", "")
-            Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormQBConnectDist, "manageConnection_Click"), Nothing, "OAuthPopupIENew"), Function(m) m.Contains("Loggin error"))
+            Assert.Contains(JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormQBConnectDist, "manageConnection_Click"), Nothing, "OAuthPopupIENew"), Function(m) m.StartsWith("MeterBillingMgr") AndAlso m.Contains("Loggin error")) ' the main thread's box
             qbCommonOAuth2.OAuth2URL = url
             Assert.False(qbCommon.QBOpened)
             Dim connect As New Windows.Forms.Timer With {.Interval = 100} ' Connect in the window once it is up

@@ -20,6 +20,7 @@ Public Class JobsOnlineTests
             JobsBillingTests.Run("Readings.csv") ' the run reads the online customer and adds the invoice there
             Dim inv As XElement = XDocument.Load(Path.Combine(TestEnv.WF, "QBOCompany.xml")).Descendants("Invoice").Last()
             Assert.Equal({"8", "640"}, {inv.Element("CustomerRef").Value, inv.Element("TotalAmt").Value})
+            Assert.All(inv.Descendants("SalesItemLineDetail"), Sub(l) Assert.StartsWith("2026-12-01", l.Element("ServiceDate")?.Value)) ' the reading's date on every line
         Finally
             Desktop()
         End Try

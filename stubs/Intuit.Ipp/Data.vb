@@ -219,6 +219,8 @@ Namespace Intuit.Ipp.Data
         Public Property Qty As Decimal
         Public Property UnitPrice As Decimal
         Public Property ServiceDate As Date
+        ''' <summary>ServiceDate is sent (and stored) only when this is True.</summary>
+        <XmlIgnore> Public Property ServiceDateSpecified As Boolean
         Public Property TaxCodeRef As ReferenceType
     End Class
     Public Class AccountBasedExpenseLineDetail

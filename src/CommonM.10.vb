@@ -83,6 +83,7 @@ Try
                         ' characters 5 and 6 (01), the day is the last two (04) and the year is
                         ' the first four, giving 01/04/2015 for CDate.
                         pDte = Mid(sFld, 5, 2) & "/" & Right(sFld, 2) & "/" & Left(sFld, 4)  '02/10/2014
+                        If Not IsDate(pDte) Then Continue For
                         ' Whole days between today and the file date, stored in a Short.
                         dt = (Today.ToOADate - CDate(pDte).ToOADate)
                         ' The test is strictly greater: with pDays = 7, a file dated 8 days ago is
@@ -417,6 +418,13 @@ Mid_Search:
             i = w
 MidLoop:
         Next
+        If Len(s1) > 0 And Right(s1, 1) = pDLM And Not bInDoubleQuotes Then
+            If pOkToRedim And sEnd > UBound(pFlds) Then
+                ReDim Preserve pFlds(sEnd + 10)
+            End If
+            pFlds(sEnd) = ""
+            sEnd = sEnd + 1
+        End If
         ' With pStartNo = 1 and three fields, sEnd ends at 4, so iFlds = 3 and pOutIFlds = 4.
         iFlds = sEnd - 1
         pOutIFlds = sEnd
@@ -448,10 +456,10 @@ Err_Hand:
     Public Function ParseIt(ByRef pS As Object, ByRef pFlds As Object, ByRef pDLM As Object, Optional ByRef pOkToRedim As Boolean = True, Optional ByRef pRedimInit As Object = 30, Optional ByRef pTrim As Boolean = True, Optional ByRef pStartNo As Object = 0) As Boolean
         On Error GoTo Err_Hand
 
-        ' Only the text, array, delimiter, redim flag and start index are passed on, so ParseCSV's
-        ' own default size of 30 and trimming apply. The field count is returned only through
+        ' The text, array, delimiter, redim flag, initial size, trim flag and start index are
+        ' passed on. The field count is returned only through
         ' iFlds.
-        ParseIt = ParseCSV(pS, pFlds, pDLM, pOkToRedim, , , pStartNo)
+        ParseIt = ParseCSV(pS, pFlds, pDLM, pOkToRedim, pRedimInit, pTrim, pStartNo)
 
         Exit Function
 Err_Hand:

@@ -209,6 +209,7 @@ ENDIT:
         Dim [iS] As Integer
         Dim dS As Double
         pOutReason = "" : CheckNumerics = False
+        On Error GoTo EndErr
         ' The blank test runs before trimming, so a string of spaces is not blank; it fails later
         ' as "Not numeric".
         If pS = "" Then CheckNumerics = pBlankOK : If Not pBlankOK Then pOutReason = "Is Blank" : GoTo ENDIT Else GoTo ENDIT
@@ -333,7 +334,7 @@ EndErr:
         ' "2019-10-08" becomes "10/08/2019". Any other hyphen position leaves the token unchanged.
         i = InStr(sWork, "-")
         If i > 0 Then
-            If i = 5 Then
+            If i = 5 AndAlso UBound(Split(sWork, "-")) >= 2 Then
                 sAR = Split(sWork, "-")
                 ub = UBound(sAR)
                 sDay = Trim(sAR(0))
@@ -355,7 +356,7 @@ EndErr:
                         Exit For
                     End If
                 Next
-                If iMonth > -1 Then
+                If iMonth > -1 AndAlso InStr(pFrom, ",") > 0 Then
                     sMonth = Format(iMonth, "00")
 
                     sAR = Split(pFrom, ",")
@@ -366,7 +367,7 @@ EndErr:
                         Next 'i
                     End If
 
-                    If Len(sAR(1)) = 0 Then
+                    If Len(sAR(1)) = 2 Then
                         sAR(1) = "20" & sAR(1)
                     End If
                     i = InStr(pFrom, " ")

@@ -454,7 +454,7 @@ Done:
                If wL(i - 1) <> "" Then
                   ax = Split(wL(i - 1), IO.Path.DirectorySeparatorChar)
                   sx = ax.Last
-                  iDel = sx.Length - wS.Length
+                  iDel = Math.Max(0, sx.Length - wS.Length)
                   If pOutFnLO Is Nothing Then pOutFnLO = New List(Of String)
                   pOutFnLO.Add(Trim(Left(sx, iDel)))
                End If

@@ -93,9 +93,9 @@ fcheck: 'check existence of directory (path)
 
                     ' The suffix is cut by length from the end, extension included: acct_p1 (7
                     ' chars) minus _p1 (3) keeps Left 4 = acct. A name shorter than the suffix
-                    ' gives a negative length, which Left rejects, and control lands in the Catch
-                    ' below.
+                    ' cannot carry it and is kept whole.
                     lenDot = fNew.Length - FnDropProfileSuffix.Length
+                    If lenDot < 0 Then lenDot = fNew.Length
                     pOutFNAR(C - 1) = Trim(Left(fNew, lenDot)) 'remove suffix OAuth profile fn.
 
                 End If

@@ -273,7 +273,7 @@ L0:
                     aFFn = aFFn & My.Application.Info.AssemblyName & ".exe"
                     ' Removes the binaries and backups the directory copy brought along, so the
                     ' shared folder keeps only data.
-                    Kill(ProdPath & ".exe")
+                    Kill(ProdPath & "*.exe")
                     Kill(ProdPath & "*.bak")
                     Kill(ProdPath & "*.dll")
                     Kill(ProdPath & "*.ocx")
@@ -352,11 +352,11 @@ L6:
         s2 = Format(d, "00")
         Y = Val(iDatearS(2))
         ' Example: year part 17 gives big=2017 and Y=17. Year part 2017 gives big=2017 and Y=17.
-        If Y < 2000 Then
+        If Y < 100 Then
             big = Y + 2000
         Else
             big = Y
-            Y = Y - 2000
+            Y = Y Mod 100
         End If
         s1 = Format(Y, "00")
         s3 = Format(big, "0000")

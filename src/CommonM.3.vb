@@ -147,7 +147,7 @@ Partial Module CommonM
                     ' With no DebugPath nothing can be opened. The line is kept in DataCache and
                     ' control skips to GoOneKnockOut, so it is written by the first later call
                     ' that manages to open the file.
-                    DataCache = DataCache + LocalID 'save it to see what's wrong and data won't be written this run
+                    DataCache = DataCache + LocalID & NL 'save it to see what's wrong and data won't be written this run
                     GoTo GoOneKnockOut
                 End If
             End If
@@ -203,7 +203,7 @@ Partial Module CommonM
         If DebugRetryCnt > 0 Then s = s & " ---DebugRetryCnt=" & DebugRetryCnt
         If pReset Then s = s & "---DEBUGRESET---"
 
-        PrintLine(111, LocalID)
+        PrintLine(111, LocalID & s)
         DebugCntWritten = DebugCntWritten + 1
 
         If MainComplete Then 'from maindebugger-

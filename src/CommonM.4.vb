@@ -231,11 +231,11 @@ ReadTheINI:
             If Left(HoldFileName, 1) = ";" Then
                 If Left(HoldFileName, 5) = iniVerCon Then
                     ' INIVer takes the text after the first five characters, while IniVerNo is
-                    ' built from ThisVer by padding each dot-separated part to four digits; "2.10"
+                    ' built from INIVer by padding each dot-separated part to four digits; "2.10"
                     ' gives "00020010".
                     INIVer = Trim(Mid(HoldFileName, 6))
                     'v2 version stored as 1.2.3.5. Convert to 0001000200030005
-                    sAR = Split(ThisVer, ".")
+                    sAR = Split(INIVer, ".")
                     KWNdx = UBound(sAR)
                     TestFileWks = ""
                     If KWNdx > -1 Then
@@ -348,7 +348,7 @@ MakeupPhase:
                             CtlNdx = CtlNdx
                         End If
                         UKeyVal = UCase(KeyVal)
-                        KeyValHold = Mid(HoldFileNameTest, CtlNdx + 1)
+                        KeyValHold = Mid(LTrim(HoldFileNameTest), CtlNdx + 1)
 
                         'value
                         KeyWordArray = ""
@@ -364,6 +364,7 @@ MakeupPhase:
                             KWNdx = InStr(CtlNdx + 1, KeyWord, "]")
                             If KWNdx = 0 Then
                                 Msg = "Invalid Control KeySubName Ini=" & HoldFileName & ", rec#=" & RecNdx
+                                DoErrorsNoReturn(Msg, "Critical" & vbTab & Msg, MsgYesNo, MsgBoxStyle.YesNo, 7, False, False, 0, 0, Nothing, False, Nothing, 1, False, False)
                                 GoTo NextCTLCheck1
                             End If
                             KeyWordArray = Trim(Mid(KeyWord, CtlNdx + 1, KWNdx - CtlNdx - 1))
@@ -378,6 +379,7 @@ MakeupPhase:
                             LenKeyWord = KWNdx
                             If KWNdx = 0 Then
                                 Msg = "Invalid Control Array Ini=" & HoldFileName & ", rec#=" & RecNdx
+                                DoErrorsNoReturn(Msg, "Critical" & vbTab & Msg, MsgYesNo, MsgBoxStyle.YesNo, 7, False, False, 0, 0, Nothing, False, Nothing, 1, False, False)
                                 GoTo NextCTLCheck1
                             End If
                             CtlArrayName = Mid(KeyWordSubName, CtlNdx + 1, KWNdx - CtlNdx - 1)
@@ -425,8 +427,9 @@ MakeupPhase:
                                 GoTo NextCTLCheck1
                             End If
                             ' With a filter present and the counter already zero or below, it is
-                            ' pushed negative, and the exit checks end the scan after this record.
+                            ' pushed negative, this record is skipped, and the exit checks end the scan.
                             SecV2Ndx = SecV2Ndx - 1
+                            GoTo NextCTLCheck1
                         End If
 SecurityOK:
                         If HoldFileNameTest.StartsWith("txtStoreName(0)") Then
@@ -613,6 +616,7 @@ SecurityOK:
                                             If CBO.DropDownStyle = ComboBoxStyle.Simple OrElse CBO.DropDownStyle = ComboBoxStyle.DropDown Then
                                                 CBO.Items.Add(KeyVal)
                                                 CBO.SelectedIndex = CBO.Items.Count - 1
+                                                GoTo NextCTLCheck1
                                             Else
                                                 RepErrCnt = RepErrCnt + 1
                                                 If RepErrCnt < 20 Then
@@ -620,9 +624,8 @@ SecurityOK:
                                                 End If
                                             End If
                                         End If
-                                        ' Lists with fewer than two items, and every
-                                        ' DropDown-style combo, then get the value appended and
-                                        ' selected; DropDown combos receive the untrimmed value.
+                                        ' Lists with fewer than two items that were not added to
+                                        ' above then get the value appended and selected.
                                         If CBO.Items.Count < 2 OrElse CBO.DropDownStyle = ComboBoxStyle.DropDown Then      'if drop down does not have value, add it. Helps with using ini in different pc's
                                             If CBO.DropDownStyle = ComboBoxStyle.DropDown Then
                                                 CBO.Items.Add(KeyValHold)
@@ -642,7 +645,7 @@ SecurityOK:
                                     If My.Computer.FileSystem.DirectoryExists(KeyVal) Then
                                         DirLst.Path = KeyVal
                                     Else
-                                        NotFoundOtherStr = NotFoundOtherStr & HoldFileName & NL
+                                        NotFoundOtherStr = NotFoundOtherStr & HoldFileNameTest & NL
                                     End If
                                     GoTo NextCTLCheck1
                                 ElseIf TypeOf Ctl Is Microsoft.VisualBasic.Compatibility.VB6.FileListBox Then
@@ -684,18 +687,18 @@ SecurityOK:
                                                     CtlNdx = CtlNdx
                                                 End If
                                             Next
-                                        End If
-                                    Else
-                                        CtlNdx = Val(KeyWordArray)
-                                        On Error Resume Next
-                                        CLST.SetItemChecked(CtlNdx, CBool(KeyVal))
-                                        Ern = Err.Number
-                                        Erd = Err.Description
-                                        On Error GoTo Err_
-                                        ' A failed SetItemChecked, for example an index beyond the
-                                        ' item count, is logged rather than raised.
-                                        If Ern Then
-                                            fnDebug("Readini Error " & CurForm.Name & " Err=" & Ern & " " & Erd & " " & CTLName & " " & HoldFileNameTest, 5, False, True, True, False, False, False, 3000000)
+                                        Else
+                                            CtlNdx = Val(KeyWordArray)
+                                            On Error Resume Next
+                                            CLST.SetItemChecked(CtlNdx, CBool(KeyVal))
+                                            Ern = Err.Number
+                                            Erd = Err.Description
+                                            On Error GoTo Err_
+                                            ' A failed SetItemChecked, for example an index beyond the
+                                            ' item count, is logged rather than raised.
+                                            If Ern Then
+                                                fnDebug("Readini Error " & CurForm.Name & " Err=" & Ern & " " & Erd & " " & CTLName & " " & HoldFileNameTest, 5, False, True, True, False, False, False, 3000000)
+                                            End If
                                         End If
                                     End If
                                     GoTo NextCTLCheck1
@@ -734,13 +737,13 @@ SecurityOK:
                                     GoTo NextCTLCheck1
                                 ElseIf TypeOf Ctl Is DateTimePicker Then
                                     DTP = Ctl
-                                    'a time picker value holding a date and time keeps only the part before the space
+                                    'a time picker value holding a date and time keeps only the part after the space
                                     If DTP.Format = DateTimePickerFormat.Time Then
                                         CtlNdx = InStr(KeyVal, "/")
                                         KWNdx = InStr(KeyVal, ":")
                                         If CtlNdx > 0 And KWNdx > 0 Then
                                             CtlNdx = InStr(KeyVal, " ")
-                                            KeyVal = Trim(Left(KeyVal, CtlNdx - 1))
+                                            KeyVal = Trim(Mid(KeyVal, CtlNdx + 1))
                                         Else
                                             If CtlNdx > 0 And KWNdx = 0 Then
                                                 GoTo NextCTLCheck1
@@ -749,9 +752,8 @@ SecurityOK:
                                     End If
 
                                     If KeyVal <> "" Then
-                                        ' A non-empty value that is not a date makes CDate raise,
-                                        ' so control passes to Err_, which reports the error and
-                                        ' returns False without applying the remaining records.
+                                        ' A non-empty value that is not a date is listed as
+                                        ' invalid and the picker keeps its previous value.
                                         If IsDate(KeyVal) Then
                                             DTP.Text = CDate(KeyVal)
                                             DT = CDate(KeyVal)
@@ -767,7 +769,7 @@ SecurityOK:
                                                 DTP.Value = CDate(KeyVal)
                                             End If
                                         Else
-                                            DTP.Value = CDate(KeyVal)
+                                            NotValueFoundStr = NotValueFoundStr & KeyVal & ", screen=" & FormNameSuffix & " Record#=" & w & " record=" & HoldFileNameTest & " Invalid date" & ControlChars.CrLf
                                         End If
                                     End If
                                     GoTo NextCTLCheck1

@@ -260,8 +260,8 @@ Public Function DoErrors(ByRef Msg2user As String,
               FrmName = TheFrm.SSTab1.TabPages(i).Text
               If UBound(Arr1) > 3 Then FrmName = Arr1(4)
               With TheFrm
-                ' This row receives the raw pDoingTrns argument rather than MyTrns.
-                If Not .DoViewAddOther(Arr1(0), MyCompanyName, MyRef, TheAmt, TheDateStrOurFormat, pDoingTrns, vbTab & vbTab & vbTab & vbTab & vbTab & pMsg) Then n = n
+                ' This row receives the caption computed above, the fifth field when there is one.
+                If Not .DoViewAddOther(Arr1(0), MyCompanyName, MyRef, TheAmt, TheDateStrOurFormat, FrmName, vbTab & vbTab & vbTab & vbTab & vbTab & pMsg) Then n = n
               End With
             Case 4
               With TheFrm

@@ -144,11 +144,11 @@ Partial Module CommonM
                                 If i > 1 Then
                                     C = i - 1
                                     For AddCode = C To 1 Step -1
-                                        If Mid(str, i, 1) = " " Then Exit For
+                                        If Mid(str, AddCode, 1) = " " Then Exit For
                                     Next
                                 End If
                                 If (i > AddCode) AndAlso Not (i = 0) AndAlso Not (AddCode = 0) Then
-                                    T = Trim(Mid(str, AddCode, i - i))
+                                    T = Trim(Mid(str, AddCode, i - AddCode + 1))
                                 ElseIf i > 0 Then
                                     ' Example: with str = "TERMS ADDED", InStr gives 7, the walk
                                     ' stops at i = 5, and Left(str, 5) makes T = "TERMS".
@@ -258,7 +258,7 @@ isOk:
     ''' </summary>
     Function OldFixVal(ByRef pAmt As Object) As Object
 
-        Dim neg As Short
+        Dim neg As Double
         Dim amts As String
 
         OldFixVal = 0

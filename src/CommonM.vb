@@ -228,7 +228,7 @@ Partial Module CommonM
     Public Const Slash As String = "\"
     '
     Public Const Colon As String = ":"
-    Public Const SemiColon As String = ":"
+    Public Const SemiColon As String = ";"
     Public Const Comma As String = ","
     ' this is character in ascii file that is indic end of line
     Public Const Tilde As String = "~"

@@ -68,7 +68,7 @@ Module ExcelStuffM
 
     ''' <summary>
     ''' Closes WB, WB2 and WB3 with the caller's pSave flag, closes each wbAR workbook without
-    ''' saving, then quits Excel so the next openSS starts from nothing.
+    ''' saving, then quits Excel when openSS started it, so the next openSS starts from nothing.
     ''' </summary>
     Public Sub closeSS(Optional ByRef pSave As Boolean = False, Optional ByVal pOutReason As String = "")
 
@@ -126,7 +126,7 @@ Module ExcelStuffM
             End If
 
             If Not ExcelApp Is Nothing Then
-                ExcelApp.Quit()
+                If ssDoCloseSave Then ExcelApp.Quit()
                 ExcelApp = Nothing
             End If
 
@@ -146,7 +146,7 @@ Module ExcelStuffM
             ' Runs even after an exception part way through, so an Excel started by openSS is
             ' still quit when a workbook close fails.
             If Not ExcelApp Is Nothing Then
-                ExcelApp.Quit()
+                If ssDoCloseSave Then ExcelApp.Quit()
                 ExcelApp = Nothing
             End If
         End Try
@@ -160,6 +160,7 @@ Module ExcelStuffM
         On Error GoTo L3
         retB = 0
         pOutReason = ""
+        Dim HadSession As Boolean = ssOpened
 
         Dim Ary() As String
         Dim WasNumeric As Boolean
@@ -177,7 +178,7 @@ Module ExcelStuffM
 
         ' Changed to allow opeing and not updating a file that was Not forced to open as Read only
         If ssOpened Then
-
+            If UBound(Split(pFFn, "\")) = 0 Then pFFn = ProdPath & pFFn
         Else
             ExcelHouseKeeper()
             ssDoCloseSave = True
@@ -274,9 +275,9 @@ Module ExcelStuffM
         UsedCols = -3
         UsedRows = -3
         If Not pWS Is Nothing Then
-            UsedCols = pWS.UsedRange.Rows.Count
+            UsedCols = pWS.UsedRange.Columns.Count
             If UsedCols > UBound(ColNames) Then UsedCols = UBound(ColNames)
-            UsedCols = pWS.UsedRange.Rows.Count
+            UsedRows = pWS.UsedRange.Rows.Count
         End If
 
         ' Recorded only on this fresh-open path; the attach path returns through L2 without
@@ -313,8 +314,9 @@ L3:
                 & " sheet=" & pSheet
         End If
         pOutReason = Replace(Msg, vbCrLf, " ")
-        ' Closes whatever was partly opened before the operator is asked whether to continue.
-        closeSS()
+        ' When this call started the session, closes whatever was partly opened before the
+        ' operator is asked whether to continue.
+        If Not HadSession Then closeSS()
         DoErrorsNoReturn(Msg, Msg & vbTab & "Critical", "Hit YES to continue, NO to terminate", vbYesNo, 7)
         Resume L2
 
@@ -382,9 +384,12 @@ L3:
             openSS(pFn, WB, WS, pSheet, True)
         Else
             WB = ExcelApp.Workbooks.Open(pFn, True)
-            ' pSheet is passed as text here, so Sheets looks the sheet up by name rather than by
-            ' position.
-            WS = WB.Sheets(pSheet)  ' reverse engennier and get the workbook
+            ' A numeric pSheet selects by position; any other text selects by sheet name.
+            If IsNumeric(pSheet) = True Then
+                WS = WB.Sheets(CShort(Val(pSheet)))
+            Else
+                WS = WB.Sheets(pSheet)  ' reverse engennier and get the workbook
+            End If
             fMain = Nothing
         End If
     End Sub

@@ -10,7 +10,7 @@ Module InternarProcesses
     ''' rows whose status is not "3", or that are hidden, have their meter column cleared.
     ''' </summary>
     Public Sub IIFProcessing()
-        Stop
+        If System.Diagnostics.Debugger.IsAttached Then Stop
         Dim curCust As String, ValStr As String, i As Integer _
         , fld As String, ar As String, aRStr As String, jobst As String, HID As String _
         , Fcol(0 To 17) As Short, meters As Short, actA As Short _
@@ -71,7 +71,7 @@ Module InternarProcesses
                         ' When a new customer row arrives, the count gathered from the previous
                         ' customer's jobs is checked; any answer but Yes (6) ends the loop,
                         ' leaving the output with the rows written so far.
-                        If actA <> 1 Then
+                        If actA <> 1 And curCust <> "" Then
                             If actA > 1 Then
 
                                 WriteLog("WARNING" & vbTab & InCnt & vbTab & curCust & vbTab & "Customer has " & actA & " active jobs Cust=" & curCust, False, False, "", "", "", "", "", "", "")
@@ -82,7 +82,7 @@ Module InternarProcesses
 
                                 retB = MsgBox("Customer has no active jobs Cust=" & curCust, MsgBoxStyle.YesNo)
                             End If
-                            If retB <> 6 Then Exit Do
+                            If retB <> 6 Then curCust = "" : Exit Do
                         End If
 
                         ' The count restarts and curCust takes this customer's name, so the next
@@ -153,6 +153,15 @@ nextline:
 NewXXline:
                 PrintLine(4, InLine)
             Loop
+            If actA <> 1 And curCust <> "" Then
+                If actA > 1 Then
+                    WriteLog("WARNING" & vbTab & InCnt & vbTab & curCust & vbTab & "Customer has " & actA & " active jobs Cust=" & curCust, False, False, "", "", "", "", "", "", "")
+                    retB = MsgBox("Customer has " & actA & " active jobs Cust=" & curCust)
+                Else
+                    WriteLog("WARNING" & vbTab & InCnt & vbTab & curCust & vbTab & "Customer has no active jobs Cust=" & curCust, False, False, "", "", "", "", "", "", "")
+                    retB = MsgBox("Customer has no active jobs Cust=" & curCust)
+                End If
+            End If
         End If
 
         FileClose(1, 4)

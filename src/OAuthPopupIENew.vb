@@ -169,6 +169,7 @@ Public Class OAuthPopupIENew
             CommonM.fnDebug(lMsg, 5, False, True, True, False, False, False, 3000000)
             If email = "" Then
                 pOutReason = "Blank email"
+                qbCommonOAuth2.Oauth2user = ""
             Else
 
                 ' Decrypt reports its own problems through pOutReason. An exception thrown here
@@ -204,6 +205,14 @@ Public Class OAuthPopupIENew
         ' was found and the final DialogResult.
         CommonM.fnDebug("Update Main Form Exit " & lNoUser & ", Reason=" & pOutReason & " DiagResult=" & Me.DialogResult, 5, False, True, True, False, False, False, 3000000)
 
+    End Sub
+
+    Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+        Try
+            oauthBrowser.Quit()
+        Catch ex As Exception
+        End Try
+        MyBase.OnFormClosed(e)
     End Sub
 
 End Class

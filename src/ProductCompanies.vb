@@ -355,9 +355,12 @@ ae:
                     pOutReason = "Max Companies Reached"
                 End If
             ElseIf pName <> "" AndAlso pFFn <> "" Then
-                ' With both values given, only the whole entry is compared with the name, which
-                ' matches entries stored by the add path that hold the name alone.
-                GetCompanyNdx = QBCompanySelectedFromFormLO.IndexOf(pName)
+                ' With both values given, the whole entry is compared with the full key, and then
+                ' with the name, which matches entries that hold the name alone.
+                GetCompanyNdx = QBCompanySelectedFromFormLO.IndexOf(pName & pCompanyNameFFnDLM & pFFn)
+                If GetCompanyNdx < 0 Then
+                    GetCompanyNdx = QBCompanySelectedFromFormLO.IndexOf(pName)
+                End If
             ElseIf pName <> "" Then
 ' A name-only search returns the first entry whose piece before the delimiter equals the name;
 ' blank slots are skipped.
@@ -379,7 +382,7 @@ ai:                     If pName = mQBCompany(0) Then
 aj:             For mNNdx = 0 To QBCompanySelectedFromFormLO.Count - 1
                     mTemp = QBCompanySelectedFromFormLO(mNNdx)
                     mQBCompany = mTemp.Split(pCompanyNameFFnDLM)
-ak:                 If pFFn = mQBCompany(1) Then
+ak:                 If mQBCompany.Length > 1 AndAlso pFFn = mQBCompany(1) Then
                         GetCompanyNdx = mNNdx
                         GoTo Done
                     End If

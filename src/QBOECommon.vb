@@ -125,6 +125,7 @@ ErrHandler:
                 CoI = CoI
             Else
                 QBOECurrentName = QBCompanyName
+                QBOECurrentNdx = -332 ' set to error code
                 If QBOECurrentConnTkt <> "" Then
 
                     QBOECurrentNdx = -332 ' set to error code
@@ -184,7 +185,7 @@ ErrHandler:
                     ' With exactly one company, its name becomes the combo text. The CoCnt < 2
                     ' test below then returns False without prompting or opening anything.
                     If CoCnt = 1 Then
-                        .cboCompanyCurr.Items.Add(QBOECompRegistryAR(QBOECompNameEN, 0))
+                        If Not .cboCompanyCurr.Items.Contains(QBOECompRegistryAR(QBOECompNameEN, 0)) Then .cboCompanyCurr.Items.Add(QBOECompRegistryAR(QBOECompNameEN, 0))
                         .cboCompanyCurr.Text = QBOECompRegistryAR(QBOECompNameEN, 0)
                         CoI = CoI
                     End If
@@ -353,7 +354,7 @@ ErrHandler:
         i = qbCompCnt
         If i < 1 Then i = 1
         ReDim Preserve QBOECompRegistryAR(0 To 2, 0 To i - 1)
-        QBCompanySelectedFromFormLO = New List(Of String)
+        If QBCompanySelectedFromFormLO Is Nothing Then QBCompanySelectedFromFormLO = New List(Of String)
         retB = True
         pOutCompsCnt = qbCompCnt
         Return retB
@@ -640,12 +641,13 @@ ErrHandler:
         Dim AppName As String
 
         AppName = pAppName
+        DeleteqbOERegistryEntries = True
         fnDebug("Delete qbOE Registry Entries Entered " & pAppName, 5, False, True, True, False, False, False, 3000000)
         If Not regDelete_A_Key(HKEY_CURRENT_USER, QBOEKeyCon, pAppName) Then _
-        MsgBox("Failed to delete requested HKEY_CURRENT_USER key!",
+        DeleteqbOERegistryEntries = False : MsgBox("Failed to delete requested HKEY_CURRENT_USER key!",
         vbExclamation, "Registry Key Delete")
         If Not regDelete_A_Key(HKEY_LOCAL_MACHINE, QBOEKeyCon, pAppName) Then _
-        MsgBox("Failed to delete requested HKEY_LOCAL_MACHINE key!    ", vbExclamation, "Registry Key Delete")
+        DeleteqbOERegistryEntries = False : MsgBox("Failed to delete requested HKEY_LOCAL_MACHINE key!    ", vbExclamation, "Registry Key Delete")
         fnDebug("Delete qbOE Registry Entries Exit ", 5, False, True, True, False, False, False, 3000000)
 
     End Function

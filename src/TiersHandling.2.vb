@@ -132,12 +132,13 @@ Partial Module TiersHandling
 
                 ElseIf TheFType = "txt" Then
                     ' Text rows are split on tabs into NxtFlds and shifted up by one. This gives
-                    ' them the same 1-based numbering as spreadsheet rows.
-                    FileOpen(1, pFFN, OpenMode.Input, OpenAccess.Read, OpenShare.Shared, -1)
+                    ' them the same 1-based numbering as spreadsheet rows; the file's end ends the rows.
+                    If EOF(1) Then Exit For
                     s = LineInput(1)
                     InCnt = 1
                     ParseIt(s, NxtFlds, vbTab, True, 30, True, 0)
-                    ReDim Flds(iFlds + 1)
+                    iFlds = iFlds + 1 ' ParseIt from index 0 leaves the last index; rows count their fields
+                    ReDim Flds(iFlds)
                     For I = 0 To iFlds - 1
                         Flds(I + 1) = Trim(NxtFlds(I))
                     Next I
@@ -170,7 +171,7 @@ Partial Module TiersHandling
                     ' cell just to its right.
                     For I = 1 To UBound(Flds)
                         If UCase(Flds(I)) = UCase("TierItemPrefix=") Then
-                            TierItemPrefix = Flds(I + 1)
+                            If I < UBound(Flds) Then TierItemPrefix = Flds(I + 1)
                             Exit For
                         End If
                     Next I
@@ -415,7 +416,7 @@ Partial Module TiersHandling
                         For V = TierColsAR(8) To iFlds Step tInc
                             TierBaseNdx = (V - TierColsAR(8)) / tInc
                             sT = UCase(TiersHdrAR(V))
-                            If Not (Flds(V) <> "" AndAlso MaxNdx < TierBaseAmtDblAR.GetLength(1) AndAlso (sT = "AMT" OrElse sT = "ALLOWED" OrElse sT = "ITEM BASE")) OrElse sT.StartsWith("EXCESS") Then
+                            If Not (Flds(V) <> "" AndAlso TierBaseNdx < TierBaseAmtDblAR.GetLength(0) AndAlso (sT = "AMT" OrElse sT = "ALLOWED" OrElse sT = "ITEM BASE")) OrElse sT.StartsWith("EXCESS") Then
                                 Exit For
                             End If
 
@@ -489,7 +490,7 @@ Partial Module TiersHandling
                                     If retB = vbCancel Then
                                         lblMsgCurr.Text = Msg
                                         SetCtls(True, Nothing)
-                                        Exit Function
+                                        GoTo ExitTag1
                                     End If
                                 End If
                             End If
@@ -536,7 +537,7 @@ Partial Module TiersHandling
                                                    Nothing, False, Nothing, 1, False)
                             If retB = vbCancel Then
                                 lblMsgCurr.Text = "Canceled (FRALT07584)"
-                                Exit Function
+                                GoTo ExitTag1
                             End If
                         End If
 101:
@@ -632,6 +633,7 @@ ExitTag1:
         If WB IsNot Nothing Then
             CloseSSBook(WB, False, "")
         End If
+        If TheFType = "txt" Then FileClose(1)
 
         ' After a successful load, the last write time of TierFFn is saved in TierModifiedDate.
         If ReturnBol Then

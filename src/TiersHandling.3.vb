@@ -242,9 +242,8 @@ Partial Module TiersHandling
 
                 IntEnd = LintMaxNew + pIncrVal
 
-                ' Growth is tested against TierUtilAR's bound and TierMax, not against these base
-                ' tables' own bounds.
-                If (LintMaxNew >= UBound(TierUtilAR) OrElse pResize) Then
+                ' Growth is tested against these base tables' own tier bound and TierMax.
+                If (LintMaxNew >= UBound(TierBaseAmtDblAR, 2) OrElse pResize) Then
 
                     If pResize Then
                         IntEnd = LintMaxNew
@@ -252,7 +251,7 @@ Partial Module TiersHandling
                         IntEnd = LintMaxNew + pIncrVal
                     End If
 
-                    If TierMax > UBound(TierUtilAR) Then
+                    If TierMax > UBound(TierBaseAmtDblAR, 2) Then
 
                         ' ReDim Preserve keeps the first dimension at ArrNdxMax. If that differs
                         ' from the existing first bound, the call fails and is handled in the

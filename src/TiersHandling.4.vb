@@ -168,7 +168,8 @@ Partial Module TiersHandling
                         pOutQtyStr = ""
                         ' The item is looked up by an exact match first. If that fails, a
                         ' case-insensitive scan runs over the first ItemXNdx entries. ThisItemNdx
-                        ' is changed only when a match is found.
+                        ' is cleared first and set only when a match is found.
+                        ThisItemNdx = -1
                         Ndx = Array.IndexOf(ItemXFNAR, Item)
                         sItem = UCase(Item)
                         If Ndx > -1 Then
@@ -188,7 +189,7 @@ Partial Module TiersHandling
                         ' the not-found text either way.
                         If ThisItemNdx < 0 Then
                             If (FormSettings.optItemQuery(0).Checked OrElse (FormSettings.optItemQuery(2).Checked AndAlso FormSettings.chkBypassItemQuery.Checked)) AndAlso ItemQuerySub(Item, 0, "", "", "", "", True, 100, 0, "", QBItemRetNot, Nothing, Nothing, Nothing, QBItemRet, Nothing, "", Nothing, "") Then
-                                Add2ItemAR(QBItemRet, QBItemRetNot, -4)
+                                Add2ItemAR(QBItemRet, QBItemRetNot, ThisItemNdx)
                                 ListID = CustomerListID ' Add2ItemAR leaves the item's ListID there; the invoice lines name the customer by it
                             End If
                             Msg = "Item below not found in " & AccntAp
@@ -415,8 +416,10 @@ FixAmt3:
                                         ' refresh BaseQtyDbl, which is then added to both
                                         ' per-utility totals.
                                         sItem = GetTierBaseAmtStr(ThisTierNdx, pCustomerID, BaseQtyDbl, 0, False, pOutReason)
-                                        AmtPerNewTypeDblAR(ThisUtilNdx) += BaseQtyDbl
-                                        AmtUsagePerNewTypeDblAR(ThisUtilNdx) += BaseQtyDbl
+                                        If ThisUtilNdx > -1 Then
+                                            AmtPerNewTypeDblAR(ThisUtilNdx) += BaseQtyDbl
+                                            AmtUsagePerNewTypeDblAR(ThisUtilNdx) += BaseQtyDbl
+                                        End If
                                         If Not FormMain.DoStuffByUtil(Item, "", AmtStr,
                                                     ItemXPriceAR(ThisItemNdx), ItemXDescAR(ThisItemNdx), False) Then
                                             l = l
@@ -445,7 +448,7 @@ NoSP:
             RowPtr = RowPtr
             ' The first letter of the tier's placement setting, upper-cased, picks one of the
             ' rules below. The rules test for "T" and "B".
-            Dim ChkBase = UCase(Left(TierPlacementAR(pTrPtr), 1))
+            Dim ChkBase = If(pTrPtr < 0, "", UCase(Left(TierPlacementAR(pTrPtr), 1)))
             fnDebug("Do The Table Row Add Line Item base= usage=" & sCB1Item & " item=" & Item _
                 & " ThisReadingAsPerSettingsNdx=" & ThisReadingAsPerSettingsNdx _
                 & " mUtilSplitPtr=" & mUtilSplitPtr _
@@ -541,10 +544,10 @@ NoT1B:
                 If Item <> "" AndAlso Item.StartsWith("CF=") Then
                     sItem = UCase(Item.Substring(3))
                     sReading = ""
+                    pOutQtyStr = "1"
                     For RowPtr = 0 To CustomerRet.DataExtRetList.Count - 1
                         DataExtRet = CustomerRet.DataExtRetList.GetAt(RowPtr)
                         WhereAT = "DTTR, Cust 2, custidndx=" & CustIdNdx & ", DeNdx=" & RowPtr
-                        pOutQtyStr = "1"
                         If UCase(DataExtRet.DataExtName.GetValue) = sItem Then
                             sReading = DataExtRet.DataExtValue.GetValue
                             sAR = Split(sReading, ";")
@@ -647,7 +650,7 @@ NoT1B:
                 sInvDesc = NoOfLines * Val(AmtStr)
             End If
             If DoingMasterJobBilling Then
-                If Desc = "" And ThisItemNdx > 0 Then
+                If Desc = "" And ThisItemNdx > -1 Then
                     Desc = ItemXDescAR(ThisItemNdx)
                 End If
                 Desc = Desc & " " & CustType

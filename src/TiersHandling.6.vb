@@ -87,9 +87,9 @@ Partial Module TiersHandling
                 lRateUnit = TierUsage2DDblAR(lTierUseNdx, pRow)
                 If lTierUseNdx > 0 Then lRateUnit = TierUsage2DDblAR(lTierUseNdx, pRow) - TierUsage2DDblAR(lTierUseNdx - 1, pRow)
                 lTierOnlyOnce = TierUsage2DDblAR(lTierUseNdx, pRow)
-                lNoOffsetUsage = lQty - TierUsage2DDblAR(lTierUseNdx, pRow)
+                lNoOffsetUsage = pQty - TierUsage2DDblAR(lTierUseNdx, pRow)
                 lQtyUsedDbl = TierBaseUsageDblAR(TierBaseTierInRowNdx, pRow) 'Should be used
-                ' Non-inclusive: the tier takes the rest once the remaining quantity is at or
+                ' Non-inclusive: the tier takes the rest once the whole quantity is at or
                 ' below its cumulative limit. Inclusive: the tier takes the rest once the quantity
                 ' fits the tier width, or when the next tier's limit is zero. In both cases a zero
                 ' limit always takes the rest.
@@ -107,10 +107,10 @@ Partial Module TiersHandling
                 ' Quantity that does not fit goes to the middle-tier branch, which charges the
                 ' whole tier.
                 If Not lUseRate Then GoTo AformulaMiddle
-                ' When the box is checked, the allowed usage is subtracted here every time;
+                ' When the box is checked, the allowed usage is not subtracted here;
                 ' otherwise it is subtracted only while no middle tier has been charged.
                 If FormSettings.chkTierDontDeductAllowe.Checked Then
-                    lQty = lQty - lQtyUsedDbl
+                    'Allowed usage is not deducted
                 Else
                     If lNoOfTiers = 0 Then
                         'Should only show the actual amount allowed in the whole first tier not the tested amt
@@ -151,11 +151,11 @@ AformulaMiddle:
                     lTierQty = lQty
                 End If
                 lTotAmt = lTierQty * (TierRates2DDblAR(lTierUseNdx, pRow) / lUnits)
-                ' The running quantity drops by the tier width divided by lUnits, while the charge
-                ' above uses the undivided width; with lUnits 1 the two agree.
+                ' The running quantity drops by the same undivided tier width that the charge
+                ' above uses.
                 D2 = lTierOnlyOnce
                 If lTierUseNdx > 0 Then
-                    D2 = (TierUsage2DDblAR(lTierUseNdx, pRow) - TierUsage2DDblAR(lTierUseNdx - 1, pRow)) / lUnits
+                    D2 = (TierUsage2DDblAR(lTierUseNdx, pRow) - TierUsage2DDblAR(lTierUseNdx - 1, pRow))
                 End If
                 lQty -= D2
 
@@ -205,9 +205,9 @@ Tot:
                 End Select
             Next
 
-            ' Trims the array to lNoOfTiers+1 entries. lNoOfTiers counts only middle tiers, so in
-            ' an ascending walk this keeps every visited tier, including the final one.
-            ReDim Preserve pBreakDownAR(lNoOfTiers)
+            ' In an ascending walk, trims the array to lNoOfTiers+1 entries. lNoOfTiers counts only
+            ' middle tiers, so this keeps every visited tier, including the final one.
+            If lLoops = 1 Then ReDim Preserve pBreakDownAR(lNoOfTiers)
 
             ' Average unit price rounded to 2 places, e.g. 350 / 250 = 1.4.
             pOutPrice = Math.Round(lTotTierUsed / pQty, 2)
@@ -309,7 +309,7 @@ exitFunction:
             lRateUnit = TierUsage2DDblAR(lTierUseNdx, pRow)
             If lTierUseNdx > 0 Then lRateUnit = TierUsage2DDblAR(lTierUseNdx, pRow) - TierUsage2DDblAR(lTierUseNdx - 1, pRow)
             lTierOnlyOnce = TierUsage2DDblAR(lTierUseNdx, pRow)
-            lNoOffsetUsage = lQty - TierUsage2DDblAR(lTierUseNdx, pRow)
+            lNoOffsetUsage = pQty - TierUsage2DDblAR(lTierUseNdx, pRow)
             lQtyUsedDbl = TierBaseUsageDblAR(TierBaseTierInRowNdx, pRow) 'Should be used
             If FormSettings.chkTierQtyIsNOTInclusive.Checked Then
                 lUseRate = lNoOffsetUsage <= 0 OrElse
@@ -367,7 +367,7 @@ AformulaMiddle:
             lTotAmt = lTierQty * (TierRates2DDblAR(lTierUseNdx, pRow) / lUnits)
             D2 = lTierOnlyOnce
             If lTierUseNdx > 0 Then
-                D2 = (TierUsage2DDblAR(lTierUseNdx, pRow) - TierUsage2DDblAR(lTierUseNdx - 1, pRow)) / lUnits
+                D2 = (TierUsage2DDblAR(lTierUseNdx, pRow) - TierUsage2DDblAR(lTierUseNdx - 1, pRow))
             End If
             lQty -= D2
 
@@ -408,7 +408,7 @@ Tot:
             End Select
         Next
 
-        ReDim Preserve pBreakDownAR(lNoOfTiers)
+        If lLoops = 1 Then ReDim Preserve pBreakDownAR(lNoOfTiers)
 
         ' Price and optional rounding work as in CalcTiered.
         pOutPrice = Math.Round(lTotTierUsed / pQty, 2)

@@ -186,11 +186,12 @@ Partial Module TiersHandling
                 If Not DoingInitialLoadBol AndAlso PrevReadingDblAR(ThisReadingPerCustNdx) Then
                     If Not FormBS.txtErrPCB4Warning(0).Text = "" Then
                         D2 = FormBS.txtErrPCB4Warning(0).Text
-                        ' The ratio is usage over the previous reading, compared with the number
-                        ' typed in the warning box. For example, usage 500 over a previous reading
-                        ' of 100 gives 5, which warns when the box holds anything below 5.
+                        ' The ratio is usage over the previous reading, taken as a percent and
+                        ' compared with the number typed in the warning box. For example, usage 500
+                        ' over a previous reading of 100 gives 500, which warns when the box holds
+                        ' anything below 500.
                         D = QtyDbl / PrevReadingDblAR(ThisReadingPerCustNdx)
-                        If D > D2 Then
+                        If D * 100 > D2 Then
                             ' This function sets bErrPCDone but never clears it, so the prompt
                             ' shows at most once while the flag stays set.
                             If Not bErrPCDone Then
@@ -485,7 +486,7 @@ Partial Module TiersHandling
                         End If
 
                         y = "0"
-                        If FormMain.txtDecPlaces.Text > 0 Then
+                        If Val(FormMain.txtDecPlaces.Text) > 0 Then
                             y = "0." & New String("#"c, CShort(FormMain.txtDecPlaces.Text))
                         End If
                         If Not QtyStr = "" Then QtyStr = Format(D2, y)
@@ -573,13 +574,15 @@ Partial Module TiersHandling
 
                                     ' Both of these can be true
                                     If DoingTieredItems Then
-                                        ' Each tier row must hold at least 9 tab fields. Fields 8,
+                                        ' For a tier row of at least 9 tab fields, fields 8,
                                         ' 6 and 3 give the quantity, price and amount, and the
                                         ' item is numbered by tier, such as "Water 1", "Water 2".
                                         sary = Split(aX(iSP), vbTab)
-                                        ThisQtyR = FixAmt(sary(8), False, True)
-                                        ThisPriceR = FixAmt(sary(6), False, True)
-                                        ThisAmtR = FixAmt(sary(3), False, True)
+                                        If UBound(sary) >= 8 Then
+                                            ThisQtyR = FixAmt(sary(8), False, True)
+                                            ThisPriceR = FixAmt(sary(6), False, True)
+                                            ThisAmtR = FixAmt(sary(3), False, True)
+                                        End If
                                         ThisItemR = Item & DefDelim & (iSP + 1)
                                         j = j
                                     ElseIf DoingTieredDesc Then
@@ -658,7 +661,7 @@ Partial Module TiersHandling
                                     ' For master job billing, the description gains the customer
                                     ' type. For QBOE it also gains the readings from slot 0.
                                     If DoingMasterJobBilling Then ' 6/12/2015
-                                        If LogLineDescStr = "" Then LogLineDescStr = ItemXDescAR(ThisItemNdx)
+                                        If LogLineDescStr = "" AndAlso ThisItemNdx > -1 Then LogLineDescStr = ItemXDescAR(ThisItemNdx)
                                         If DoingQBOE Then
                                             LogLineDescStr = LogLineDescStr & " " & CustType & " Current reading=" & CurrReadingStrByCustNdxAR(0) & ", Previous Reading=" & PrevReadingDblAR(0)
                                         Else
@@ -759,11 +762,14 @@ Partial Module TiersHandling
                 End If
 
                 ' Copies this reading's current and previous history into the per-utility arrays.
-                ' This runs whether or not an item was found, and is skipped for negative usage.
-                UtilCurReadingAR(ThisUtilNdx, ThisReadingPerCustNdx) = CurrReadingStrByCustNdxAR(ThisReadingPerCustNdx)
-                UtilCurReadingWithDateAR(ThisUtilNdx, ThisReadingPerCustNdx) = CurrReadingWithDateStrByCustNdxAR(ThisReadingPerCustNdx)
-                UtilPrevReadingAR(ThisUtilNdx, ThisReadingPerCustNdx) = PrevReadingStrAR(ThisReadingPerCustNdx)
-                UtilPrevReadingWithDateAR(ThisUtilNdx, ThisReadingPerCustNdx) = PrevReadingWithDateStrAR(ThisReadingPerCustNdx)
+                ' This runs whether or not an item was found, when a utility index is set, and is
+                ' skipped for negative usage.
+                If ThisUtilNdx > -1 Then
+                    UtilCurReadingAR(ThisUtilNdx, ThisReadingPerCustNdx) = CurrReadingStrByCustNdxAR(ThisReadingPerCustNdx)
+                    UtilCurReadingWithDateAR(ThisUtilNdx, ThisReadingPerCustNdx) = CurrReadingWithDateStrByCustNdxAR(ThisReadingPerCustNdx)
+                    UtilPrevReadingAR(ThisUtilNdx, ThisReadingPerCustNdx) = PrevReadingStrAR(ThisReadingPerCustNdx)
+                    UtilPrevReadingWithDateAR(ThisUtilNdx, ThisReadingPerCustNdx) = PrevReadingWithDateStrAR(ThisReadingPerCustNdx)
+                End If
 TierEachLine:
             End If
 

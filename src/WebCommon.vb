@@ -21,7 +21,7 @@ Module WebCommon
         Dim BKFFn As String = ""
         Dim ExtFrFFn As String = ""
         Dim myURI As Uri
-        Dim myWebClient As Net.WebClient
+        Dim myWebClient As Net.WebClient = Nothing
         ' Cleared before the Try so every exit path, including failures, leaves no data from an
         ' earlier call.
         pOutDownloadedData = ""
@@ -123,12 +123,14 @@ Module WebCommon
             Else
                 fnDebug(pOutReason)
             End If
+            GoTo L0
         End Try
-        ' Reached after normal completion and also after the outer Catch, so both give True. Every
-        ' GoTo L0 skips this line, and the function then returns its default False.
+        ' Reached after normal completion only. Every GoTo L0, including the one from the outer
+        ' Catch, skips this line, and the function then returns its default False.
         GetWebFile = True
 L0:
         ' All exits pass through here and log the result, the reason and the reporting flag.
+        If myWebClient IsNot Nothing AndAlso Not myWebClient.IsBusy Then myWebClient.Dispose()
         fnDebug("Get Web File Exit " & GetWebFile & " " & pOutReason & " Report Err=" & pReportErr)
         Exit Function
     End Function
@@ -143,7 +145,7 @@ L0:
         Dim BKFFn As String = ""
         Dim ExtFrFFn As String = ""
         Dim myURI As Uri
-        Dim myWebClient As Net.WebClient
+        Dim myWebClient As Net.WebClient = Nothing
 
         Try
             pOutReason = ""
@@ -221,9 +223,11 @@ L0:
             Else
                 fnDebug(pOutReason)
             End If
+            GoTo L0
         End Try
         GetWebFile_2020_11_25 = True
 L0:
+        If myWebClient IsNot Nothing AndAlso Not myWebClient.IsBusy Then myWebClient.Dispose()
         fnDebug("Get Web File Exit " & GetWebFile_2020_11_25 & " " & pOutReason & " Report Err=" & pReportErr)
         Exit Function
     End Function
@@ -306,8 +310,10 @@ L1:
         FormMain.lblMsg.Refresh()
         With frmHTTPSettings
             .ToolTip1.SetToolTip(.PB, Format((e.ProgressPercentage / 100), "00.00% complete url=") & HTTPURLRinUse)
-            .PB.Maximum = e.TotalBytesToReceive
-            .PB.Value = e.BytesReceived
+            If e.TotalBytesToReceive >= 0 AndAlso e.TotalBytesToReceive <= Integer.MaxValue Then
+                .PB.Maximum = e.TotalBytesToReceive
+                .PB.Value = e.BytesReceived
+            End If
             .PB.Refresh()
         End With
     End Sub
@@ -336,6 +342,7 @@ L1:
         If GoodFileDownload(FileBegingDownloaded, , True, rptDLErrMsg) Then
         End If
 L0:
+        If TypeOf eventSender Is Net.WebClient Then DirectCast(eventSender, Net.WebClient).Dispose()
         Exit Sub
 L1:
         Ern = Err.Number

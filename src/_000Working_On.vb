@@ -433,7 +433,7 @@ get0:
             ' A zero or negative quantity is left untouched in the thousands mode.
             If QtyDbl > 0 Then ' there were multiple entries
                 ' With rounding set to "Up", any remainder adds 1 before the division. For 2500
-                ' this gives 2501, then 2.501, which rounds to 3, plus 1 is 4.
+                ' this gives 2501, then 2.501, which rounds to 3.
                 D = QtyDbl Mod 1000
                 If FormMain.cboRoundTechnique.Text = "Up" Then
                     If D > 0 Then
@@ -441,8 +441,8 @@ get0:
                     End If
                 End If
                 ' Math.Round rounds halves to even by default, so without "Up" 2500 gives 2.5,
-                ' which becomes 2, plus 1 is 3. An exact 2000 gives 2, plus 1 is 3.
-                Dbl = Math.Round(QtyDbl / 1000, 0) + 1
+                ' which becomes 2. An exact 2000 gives 2.
+                Dbl = Math.Round(QtyDbl / 1000, 0)
                 QtyDbl = Dbl
                 QtyStr = QtyDbl.ToString("0")
             Else

@@ -794,14 +794,14 @@ L1:
                 ' settings are appended so a template can show current minus previous equals
                 ' usage. Tildes in those words become spaces.
                 If (sTar(MailMInvReading1CurEn + i) <> "" And sTar(MailMInvReading1PrevEn + i) <> "") And frmSettings.chkPutInLessEq.Checked Then
+                    If sFormatReadingsStr <> "" Then
+                        sTar(MailMInvReading1CurEn + i) = Format(Val(UtilCurReadingAR(i, 0)), sFormatReadingsStr)
+                    End If
+                    If sFormatReadingsStr <> "" Then
+                        sTar(MailMInvReading1PrevEn + i) = Format(Val(UtilPrevReadingAR(i, 0)), sFormatReadingsStr)
+                    End If
                     sTar(MailMInvReading1CurEn + i) = sTar(MailMInvReading1CurEn + i) & Replace(frmSettings.txtWordMinusSign.Text, "~", " ")
                     sTar(MailMInvReading1PrevEn + i) = sTar(MailMInvReading1PrevEn + i) & Replace(frmSettings.txtWordEqualSign.Text, "~", " ")
-                    If sFormatReadingsStr <> "" Then
-                        sTar(MailMInvReading1CurEn + i) = Format(Val(sTar(MailMInvReading1CurEn + i)), sFormatReadingsStr)
-                    End If
-                    If sFormatReadingsStr <> "" Then
-                        sTar(MailMInvReading1PrevEn + i) = Format(Val(sTar(MailMInvReading1PrevEn + i)), sFormatReadingsStr)
-                    End If
 
 
                 End If

@@ -431,6 +431,7 @@ Partial Module dravaLorMeterBillingM
         CommonM.TheFFN = CommonM.ProdPath & "ReadingNames.txt"
         If My.Computer.FileSystem.FileExists(CommonM.TheFFN) Then
             CommonM.sAR = Split(My.Computer.FileSystem.ReadAllText(CommonM.TheFFN), vbCr)
+            CommonM.sarCnt = CShort(UBound(CommonM.sAR))
             ReDim ReadingsAbvAR(CommonM.sarCnt)
             ReDim ReadingsNamesAR(CommonM.sarCnt)
             rowNdx = 0
@@ -446,15 +447,19 @@ Partial Module dravaLorMeterBillingM
                     CommonM.sAR2 = Split(line, delim)
                     CommonM.sar2Cnt = CShort(UBound(CommonM.sAR2))
                     If CommonM.sar2Cnt > 0 Then
-                        ReadingsNamesAR(rowNdx) = CommonM.sAR(0)
+                        ReadingsNamesAR(rowNdx) = CommonM.sAR2(0)
                     End If
                     If CommonM.sar2Cnt > 1 Then
-                        ReadingsAbvAR(rowNdx) = CommonM.sAR(1)
+                        ReadingsAbvAR(rowNdx) = CommonM.sAR2(1)
+                    End If
+                    If CommonM.sar2Cnt > 0 Then
+                        rowNdx += 1S
                     End If
                 End If
             Next
-            For i = 0 To CShort(UBound(VBNetUnique.UtilNamesAR))
-                VBNetUnique.UtilNamesAR(i) = Trim(VBNetUnique.UtilNamesAR(i))
+            For i = 0 To CShort(UBound(ReadingsNamesAR))
+                ReadingsNamesAR(i) = Trim(Replace(ReadingsNamesAR(i), vbLf, ""))
+                ReadingsAbvAR(i) = Trim(ReadingsAbvAR(i))
             Next
         End If
         CommonM.fnDebug("House Keeper Exit ", 5, False, True, True, False, False, False, 3000000)
@@ -648,6 +653,7 @@ L1:
                     ubnd = useNdx
                 End If
                 ReDim Preserve VBNetUnique.UtilNamesAR(ubnd)
+                ReDim Preserve VBNetUnique.UtilActualAddtlUsageDBLAR(ubnd)
                 ReDim Preserve VBNetUnique.UtilBaseUsageDBLAR(ubnd)
                 ReDim Preserve VBNetUnique.UtilBaseAmtDBLAR(ubnd)
                 ReDim Preserve VBNetUnique.UtilUsageAmtDBLAR(ubnd)
@@ -1028,7 +1034,7 @@ L0:
         If Not CFsAreExternal AndAlso pCustomerRet.DataExtRetList Is Nothing Then
             Exit Function
         End If
-        Dim extNdx As Short = CShort(pCustomerRet.DataExtRetList.Count)
+        Dim extNdx As Short
         Dim metersAR() As String
         If Not CFsAreExternal Then
             For extNdx = 0 To CShort(pCustomerRet.DataExtRetList.Count - 1)
@@ -1139,7 +1145,7 @@ L0:
                     End If
                 End If
                 If QBCommonBoth.ThisCustNdx >= 0 AndAlso Not CFsAreExternal Then
-                    For fldNdx = 0 To CShort(UBound(VBNetUnique.CustomerCustomFldValuesAR, 2))
+                    For fldNdx = 0 To CShort(UBound(VBNetUnique.CustomerCustomFldValuesAR, 1))
                         qbCommon.DataExtName = UCase(VBNetUnique.CustomerCustomFldNamesAR(fldNdx, QBCommonBoth.ThisCustNdx))
                         qbCommon.DataExtValue = VBNetUnique.CustomerCustomFldValuesAR(fldNdx, QBCommonBoth.ThisCustNdx)
                         If qbCommon.DataExtName = UCase(My.Forms.frmMain.cboCFCustMeterID(0).Text) Then

@@ -178,10 +178,10 @@ Partial Friend Class frmAbout
             iniRead = True
         End If
 
-        ' Only tab numbers from 0 to TabCount - 2 are accepted. With 4 tabs, 0 to 2 pass and 3 is
+        ' Only tab numbers from 0 to TabCount - 1 are accepted. With 4 tabs, 0 to 3 pass and 4 is
         ' rejected.
         If pTabNo >= 0 Then
-            If pTabNo < SSTab1.TabCount - 1 Then
+            If pTabNo < SSTab1.TabCount Then
                 StartTabPageNo = pTabNo
             Else
                 ' On rejection the reason goes back to the caller and is written through fnDebug.

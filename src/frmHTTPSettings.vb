@@ -71,9 +71,9 @@ Public Class frmHTTPSettings
 
         End If
 
-        ' With General and Settings left, TabCount - 1 is 1, so only pTab 0 selects a tab; any
-        ' other value keeps the current selection.
-        If pTab > -1 And pTab < ssTab1.TabCount - 1 Then ssTab1.SelectTab(pTab)
+        ' With General and Settings left, pTab 0 or 1 selects a tab; any other value keeps the
+        ' current selection.
+        If pTab > -1 And pTab < ssTab1.TabCount Then ssTab1.SelectTab(pTab)
 
 
 

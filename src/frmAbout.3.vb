@@ -37,7 +37,7 @@ Partial Friend Class frmAbout
 		End If
 
 		Me.Text = "About " & My.Application.Info.Title
-		lblVersion.Text = "Build " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.MajorRevision & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.MinorRevision
+		lblVersion.Text = "Build " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build & "." & My.Application.Info.Version.Revision
 		lblTitle.Text = My.Application.Info.Title
 		lblDescription.Text = My.Application.Info.Title
 		lblCompany.Text = My.Application.Info.CompanyName & vbNewLine & "www.LorveTor.com" & vbNewLine & "Contact: info@LorveTor.com"
@@ -163,7 +163,7 @@ Partial Friend Class frmAbout
 		SetPVEnables(Me, ToolTip1, "for testing", True, False, False, "internal use", "")
 
 		fraBase(1).Enabled = True
-		If StartTabPageNo >= 0 AndAlso StartTabPageNo < SSTab1.TabCount - 1 Then
+		If StartTabPageNo >= 0 AndAlso StartTabPageNo < SSTab1.TabCount Then
 			SSTab1.SelectTab(StartTabPageNo)
 		Else
 			SSTab1.SelectTab(0)
@@ -220,16 +220,15 @@ Error_:
 					sarCnt = UBound(sAR)
 					'sar(0)=MBM*_    Wildcard
 					'sar(1)=Ext
-					pNdx = InStr(p, "_")
+					pNdx = InStr(sAR(0), "_")
 					' A pattern with neither "_" nor "*" is left as it was.
-					If pNdx = 0 Then pNdx = InStr(p, "*")
+					If pNdx = 0 Then pNdx = InStr(sAR(0), "*")
 					If pNdx > 0 Then
 						sAR3 = "_" & GetDateTimeString(pDateStr, "") 'This is yyyyMMdd_HH or the millisecond value with preceeding underline
 						s3Cnt = InStr(2, sAR3, "_")
 						If s3Cnt > 0 Then sAR3 = Trim(Strings.Left(sAR3, s3Cnt - 1))
-						' p is reused: after the first part it holds only the prefix, so later
-						' parts look for their cut point within that prefix.
-						p = Strings.Left(p, pNdx - 1)
+						' p holds the prefix of the current part, up to its cut point.
+						p = Strings.Left(sAR(0), pNdx - 1)
 						sAR(0) = p & sAR3 & "*" 'now has name.yyyyMMdd.*.Ext
 						sAR2(sar2LP) = Join(sAR, ".")
 						DoShowFilesByDate = True
@@ -319,7 +318,7 @@ SysInfoErr:
 	Function GetKeyValue(ByRef KeyRoot As Integer, ByRef KeyName As String, ByRef SubKeyRef As String, ByRef KeyVal As String) As Boolean
 		Dim i As Integer, lrv As Integer, hKey As Integer, ValueType As Integer, TmpVal As String, KeyValSize As Integer
 
-		lrv = RegOpenKeyEx(KeyRoot, KeyName, 0, &H2003F, hKey)
+		lrv = RegOpenKeyEx(KeyRoot, KeyName, 0, &H20019, hKey)
 
 		If lrv <> 0 Then GoTo GetKeyError
 
@@ -400,9 +399,9 @@ GetKeyError: ' Cleanup After An Error Has Occured...
 		retB = MsgBox("Try to Invoke your email program?", 4)
 		If retB = 6 Then
 			retB = ShellExecute(0, vbNullString, "mailto:support@LorveTor.com", vbNullString, AaaTeXEXEPath, 1)
-			' A return of 2 from ShellExecute means the target could not be found, here no mail
-			' handler.
-			If retB = 2 Then
+			' A return of 32 or less from ShellExecute means it failed, for example when there is
+			' no mail handler.
+			If retB <= 32 Then
 				lblMsg.Text = "Failed to invoke email program "
 
 			End If
@@ -431,7 +430,7 @@ GetKeyError: ' Cleanup After An Error Has Occured...
 		If B Then
 			retB = ShellExecute(0, vbNullString, WrkStr, vbNullString, AaaTeXEXEPath, 1)
 		End If
-		If Not B OrElse retB = 2 Then
+		If Not B OrElse retB <= 32 Then
 			retB = MsgBox(WrkF & " not available. Try downloading from our web site?")
 			WrkF = "https://www.lorvetor.com/Doc/MeterBillingMgr/" & WrkF
 			retB = ShellExecute(0, vbNullString, WrkF, vbNullString, AaaTeXEXEPath, 1)

@@ -57,6 +57,7 @@ Friend Class frmAddMeter
         Dim Mask As String
         Dim strReadingAbv As String
         Dim v As ICustomerRet
+        Dim nAdded As Integer
 
 		If strCustomerType = "" Then
 			MsgBox("Meter Type Not Specified")
@@ -182,12 +183,13 @@ Friend Class frmAddMeter
                     ' returned records are kept in CustomerCollection.
                     frmCustomersNew.lstMetersFree.Items.Add(sMeterCode)
                     CustomerCollection.Add(v)
+                    nAdded = nAdded + 1
                 End If
             Next
         Next
-		' After a completed loop nLoop equals nMeterCount, so 5 meters with 2 readings each report
+		' nAdded counts only successful adds, so 5 meters with 2 readings each, all added, report
 		' "Added 10 Meters".
-		lblMsg.Text = "Added " & VB6.Format(nLoop * ReadingsNoOf, "#,##0") & " Meters"
+		lblMsg.Text = "Added " & VB6.Format(nAdded, "#,##0") & " Meters"
 	End Sub
 
 	Private Sub cmdClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClose.Click

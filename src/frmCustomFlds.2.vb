@@ -62,6 +62,7 @@ Partial Friend Class frmCustomFlds
 		'set new custom fields
 
 		Dim TCnt, TSCnt As Short
+		On Error GoTo ChangeErr
 		' A blank customer name leaves before any query is made.
 		If cboCustomer.Text = "" Then Exit Sub
 
@@ -81,6 +82,7 @@ Partial Friend Class frmCustomFlds
 					' ListID, the customer's name, the customer list type and DataExtOwner.
 					If Not qbCommon.DataExtModListSub(cboCFName(TCnt).Text, txtCFData(TCnt).Text, sListID, cboCustomer.Text, Interop.QBFC16.ENListDataExtType.ldtCustomer, DataExtOwner, True, Nothing, True, True, False, False, True, "") Then
 						TSCnt = TSCnt
+						lblMsg.Text = "Change err " & cboCFName(TCnt).Text & " " & qbCommon.StatusMessage
 					End If
 
 				End If
@@ -99,9 +101,9 @@ Partial Friend Class frmCustomFlds
 				If Not qbCommon.CustomerRet.DataExtRetList Is Nothing Then
 					'UPGRADE_WARNING: Couldn't resolve default property of object CustomerRet.DataExtRetList.Count. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 					TCnt = qbCommon.CustomerRet.DataExtRetList.Count
-					' Returned field i goes into slot i, so the customer may have no more fields
-					' than cboCFName has entries.
-					For TCnt = 0 To qbCommon.CustomerRet.DataExtRetList.Count - 1
+					' Returned field i goes into slot i, so only as many fields as cboCFName has
+					' entries are shown.
+					For TCnt = 0 To Math.Min(qbCommon.CustomerRet.DataExtRetList.Count, cboCFName.Count) - 1
 						'UPGRADE_WARNING: Couldn't resolve default property of object DataExtRet. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 						'UPGRADE_WARNING: Couldn't resolve default property of object CustomerRet.DataExtRetList.GetAt. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 						qbCommon.DataExtRet = qbCommon.CustomerRet.DataExtRetList.GetAt(TCnt)
@@ -127,6 +129,7 @@ Partial Friend Class frmCustomFlds
 		' Builds a message from the error's description and its number in hex. In testing mode it
 		' stops in the debugger and Resume retries the failing statement; otherwise the message
 		' goes to lblMsg.
+ChangeErr:
 		Ern = Err.Number
 		Erd = Err.Description
 		Msg = "Change err=" & Erd & " Hex(" & Hex(Ern) & ") " & Erd

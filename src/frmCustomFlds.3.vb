@@ -155,6 +155,7 @@ Partial Friend Class frmCustomFlds
                                 For IArr = 0 To ReadingsNoOf - 1
                                     If IArr > UBound(sARId) Then Exit For
                                     TName = sARId(IArr)
+                                    FndDirI = -23
                                     If Flds(2) = frmMain.cboCustomerTypeMeter.Text Then
                                         ' For meter-type customers, the code takes the three
                                         ' characters after the default prefix and does no
@@ -238,6 +239,7 @@ Partial Friend Class frmCustomFlds
                                             i = i
                                         End If
                                         If IArr > UBound(sARPrev) Then Exit For
+                                        sARPrev(IArr) = Trim(sARPrev(IArr))
                                         i = InStr(sARPrev(IArr), " ")
                                         If i > 0 Then
                                             Val1 = Trim(Strings.Left(sARPrev(IArr), i - 1))
@@ -368,8 +370,9 @@ bad:
         End If
         DoErrorsNoReturn(Msg, "WARNING" & vbTab & vbTab & Msg, "Hit YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, 0, 0, Nothing, False, Nothing, 1, False, False)
 
-        ' Other errors show a warning and leave through Done. The file may stay open with a
+        ' Other errors show a warning and leave through Done. The file is closed and may hold a
         ' partial report.
+        If FNum > 0 Then FileClose(FNum)
         Resume Done
 
     End Function
@@ -391,12 +394,12 @@ bad:
             l = DateDiff(DateInterval.Day, Dt1, Today)
             If DoingInitialLoadBol = False Then
                 ' Outside an initial load, non-meter customers are flagged when l is over 62. Any
-                ' date with l below 2 is flagged as future, so a reading from yesterday (l = 1) is
-                ' flagged and one from two days ago passes.
+                ' date with l below 0 is flagged as future, so readings from today or yesterday
+                ' pass.
                 If l > 62 And Flds(RptTypeEn) <> frmMain.cboCustomerTypeMeter.Text Then
                     Flds(RptCommentsEn) = Trim(Flds(RptCommentsEn) & " Prev Reading Over 62 days date=" & Sss)
                     Msg = Msg & TheName & " " & Flds(RptCommentsEn) & vbCrLf
-                ElseIf l < 2 Then
+                ElseIf l < 0 Then
                     Flds(RptCommentsEn) = Trim(Flds(RptCommentsEn) & " Prev Reading in the future  date=" & Sss)
                     Msg = Msg & TheName & " " & Flds(RptCommentsEn) & vbCrLf
                 Else

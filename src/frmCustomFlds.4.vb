@@ -127,7 +127,7 @@ Resume Next
 eBye:
         Ern = Err.Number
         Erd = Err.Description
-        Msg = "cmd Test if there err=" & Erd & " Hex(" & Hex(Ern) & ") " & Erd
+        Msg = "cmd Test if there err=" & Ern & " Hex(" & Hex(Ern) & ") " & Erd
         ' Outside testing the error text goes to lblMsg and the Sub ends without retrying.
         If MyTesting Then
 Stop
@@ -241,13 +241,13 @@ Resume
 
     ''' <summary>
     ''' Fields are cleared before any move. A step back happens only when the index is above 1 and
-    ''' below Count - 2; with a blank plus four customers (Count 5), only index 2 moves, to 1.
+    ''' below Count; with a blank plus four customers (Count 5), indexes 2 to 4 move to 1 to 3.
     ''' </summary>
     Private Sub cmdCustomerPrev_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCustomerPrev.Click
 
         ClearFlds()
         Dim z As Integer = cboCustomer.SelectedIndex
-        If z > 1 And z < (cboCustomer.Items.Count - 2) Then
+        If z > 1 And z < cboCustomer.Items.Count Then
             z -= 1
             cboCustomer.SelectedIndex = z
 
@@ -259,15 +259,15 @@ Resume
 
     End Sub
     ''' <summary>
-    ''' A step forward happens when the index is above -2 and below Count - 2; with Count 5, indexes
-    ''' -1 to 2 move to 0 to 3, and setting SelectedIndex raises the TextChanged handler that shows
+    ''' A step forward happens when the index is above -2 and below Count - 1; with Count 5, indexes
+    ''' -1 to 3 move to 0 to 4, and setting SelectedIndex raises the TextChanged handler that shows
     ''' the type.
     ''' </summary>
     Private Sub cmdCustomerNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCustomerNext.Click
 
         ClearFlds()
         Dim z As Integer = cboCustomer.SelectedIndex
-        If z > -2 And z < (cboCustomer.Items.Count - 2) Then
+        If z > -2 And z < (cboCustomer.Items.Count - 1) Then
             z += 1
             cboCustomer.SelectedIndex = z
 

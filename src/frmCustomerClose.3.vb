@@ -97,9 +97,7 @@ Partial Friend Class frmCustomerClose
                         sParentCustomerName = ""
                         sList = pCustomerRet.ListID.GetValue
                     End If
-                    If pMeterCustomerRet IsNot Nothing Then
-                        ReDim BAddrAR(16)
-                    End If
+                    ReDim BAddrAR(16)
                     iAD = 0
                     If pCustomerRet.BillAddress IsNot Nothing Then
                         qbCommon.QBSetVal(pCustomerRet.BillAddress.Addr1, BAddrAR(iAD))
@@ -174,7 +172,7 @@ Partial Friend Class frmCustomerClose
                             End If
                         Next
                     End If
-                    CreateJobDateHistory = True
+                    CreateJobDateHistory = fnRetCode
                 End If
             End If
             fnDebug("Create Job Date History Exit " & CStr(CreateJobDateHistory) & " " & pOutReason)

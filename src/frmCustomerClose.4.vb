@@ -87,11 +87,15 @@ Err_Renamed:
     End Function
 
     ''' <summary>
-    ''' lblMsg.Text is passed ByRef, so VB copies the returned reason back into the label when the
-    ''' call returns; on success the label is cleared.
+    ''' A non-empty returned reason is copied into the label when the call fails; on success the
+    ''' label is cleared.
     ''' </summary>
     Private Sub lstCustomers_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstCustomers.SelectedIndexChanged
-        If DoPopulateScreen(lblMsg.Text) = False Then Exit Sub
+        Dim sReason As String = ""
+        If DoPopulateScreen(sReason) = False Then
+            If sReason <> "" Then lblMsg.Text = sReason
+            Exit Sub
+        End If
 
         Me.lblMsg.Text = ""
 
@@ -103,7 +107,7 @@ Err_Renamed:
     ''' opens the new record for display. Each step exits with False as soon as one fails, so later
     ''' steps only run on a customer that was actually created.
     ''' </summary>
-    Private Function CloseOpenAccntCreateNewCust(ByVal pName As String, Optional ByVal pNewName As String = "-- New Customer --", Optional ByVal pOutReason As String = "") As Boolean
+    Private Function CloseOpenAccntCreateNewCust(ByVal pName As String, Optional ByVal pNewName As String = "-- New Customer --", Optional ByRef pOutReason As String = "") As Boolean
         Dim CustFullName As String
 
         Dim RetCust As ICustomerRet
@@ -344,7 +348,7 @@ Err_Renamed:
                             jj = Array.IndexOf(ReadingsSettingsAbvAR, Meter)
 
                             If jj > -1 Then
-                                If jj < AR.Length - 1 Then
+                                If AR IsNot Nothing AndAlso jj < AR.Length Then
                                     sAR = Split(AR(jj), "~")
                                     sarCnt = UBound(sAR)
 
@@ -384,8 +388,8 @@ Err_Renamed:
                             WhereAT = "DPS, MeterPtr C=" & SpecificCust & " cnt=" & ss & " Ptr=" & s & " MeterPtr=" & jj
 
                             ' Stops when the customer has fewer linked meters than configured
-                            ' reading slots.
-                            If jj > FinalRdgs.Length - 1 Then
+                            ' reading slots, or has no previous readings.
+                            If jj > FinalRdgs.Length - 1 OrElse AR Is Nothing Then
                                 ll = ll
                                 Exit For
                             End If

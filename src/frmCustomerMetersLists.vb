@@ -82,6 +82,7 @@ Friend Class frmCustomerMetersLists
                             If iCollectionPement >= iMetersCustomerPosition Then
                                 ' Each message lands in its own slot of the error array, because
                                 ' the index advances after every append.
+                                If iMeterLinkQBFCErrors > UBound(sMeterLinkCustomerQBFCErrorsArr) Then ReDim Preserve sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors)
                                 sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "Meter (" & sAR(x) & ") not found " & vbNewLine
                                 iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
                             Else
@@ -89,6 +90,7 @@ Friend Class frmCustomerMetersLists
                                 ' hence the +1 to fetch the matching meter record.
                                 aCustomerRet = cMetersCustomer(iCollectionPement + 1)
                                 If aCustomerRet.DataExtRetList Is Nothing Then
+                                    If iMeterLinkQBFCErrors > UBound(sMeterLinkCustomerQBFCErrorsArr) Then ReDim Preserve sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors)
                                     sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "no Meter custom field " & vbNewLine
                                     iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
                                 Else
@@ -105,16 +107,16 @@ Friend Class frmCustomerMetersLists
                                             ' meter linked to "Smith" while the customer is
                                             ' "Smith:Job1" counts as a mismatch.
                                             If s <> custName Then
-                                                cNotMeterCustMeterLinkErrors.Add(CustomerRet)
+                                                If cNotMeterCustMeterLinkErrors.Count = 0 OrElse cNotMeterCustMeterLinkErrors(cNotMeterCustMeterLinkErrors.Count) IsNot CustomerRet Then cNotMeterCustMeterLinkErrors.Add(CustomerRet)
+                                                If iMeterLinkQBFCErrors > UBound(sMeterLinkCustomerQBFCErrorsArr) Then ReDim Preserve sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors)
                                                 sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "Meter does not match (" & sAR(x) & ") " & vbNewLine
                                                 iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
                                             End If
-                                            ' Jumping to the label leaves all nested loops as soon
-                                            ' as one meter's back link has been compared. The
-                                            ' remaining meter names and fields of this customer
-                                            ' are not examined, and the customer is added to the
+                                            ' Leaving the field loop once this meter's back link
+                                            ' has been compared moves on to the customer's next
+                                            ' meter name, and the customer is added to the
                                             ' error collection at most once.
-                                            GoTo GetOutCust
+                                            Exit For
                                         End If
                                     Next
                                 End If
@@ -125,7 +127,7 @@ Friend Class frmCustomerMetersLists
             End If
 GetOutCust:
         Next
-        ' Reverse pass over meter records. Their link names are looked up in the same meter-name
+        ' Reverse pass over meter records. Their link names are looked up in the customer-name
         ' list. A name that is not found is passed over without a message, and a mismatch only
         ' adds the record to the collection, with no text recorded.
         For Each CustomerRet In cMetersCustomer
@@ -141,13 +143,13 @@ GetOutCust:
                         sAR = Split(DataExtValue, "~")
                         sarCnt = UBound(sAR)
                         For x = 0 To sarCnt
-                            For iCollectionPement = 0 To iMetersCustomerPosition - 1
-                                If sAR(x) = sMeterLinkCustomerChoices(iCollectionPement) Then Exit For
+                            For iCollectionPement = 0 To cMetersPosition - 1
+                                If sAR(x) = sMeterLinkCustomerArr(iCollectionPement) Then Exit For
                             Next iCollectionPement
-                            If iCollectionPement >= iMetersCustomerPosition Then
+                            If iCollectionPement >= cMetersPosition Then
                                 iCollectionPement = iCollectionPement
                             Else
-                                aCustomerRet = cMetersCustomer(iCollectionPement + 1)
+                                aCustomerRet = cMeters(iCollectionPement + 1)
                                 If aCustomerRet.DataExtRetList Is Nothing Then
                                 Else
                                     ArrCnt = aCustomerRet.DataExtRetList.Count
@@ -155,12 +157,11 @@ GetOutCust:
                                         s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtName.GetValue()
                                         If s = MeterBillingMgr.frmMain.cboCFCustMeterLink.Text Then
                                             s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtValue.GetValue()
-                                            If s <> custName Then
+                                            If Array.IndexOf(Split(s, "~"), custName) < 0 Then
                                                 cNotMeterCustMeterLinkErrors.Add(CustomerRet)
                                             End If
-                                            ' Same early exit as the forward pass: one back-link
-                                            ' comparison per meter record, then on to the next
-                                            ' record.
+                                            ' One back-link comparison per meter record, then on
+                                            ' to the next record.
                                             GoTo GetOutCustomer
                                         End If
                                     Next
@@ -172,8 +173,7 @@ GetOutCust:
             End If
 GetOutCustomer:
         Next
-        ' Total of customers and meter records gathered by both passes. Each appears at most once
-        ' because of the early exits. They are shown by name, then the messages, which name the meters.
+        ' Total of customers and meter records gathered by both passes. Each appears at most once. They are shown by name, then the messages, which name the meters.
         iMetersLinkNbrs = cNotMeterCustMeterLinkErrors.Count
         s = ""
         If iMetersLinkNbrs > 0 Then
@@ -229,7 +229,7 @@ GetOutCustomer:
             QBGetVal(CustomerRet.IsActive, s, False)
             CommonM.B = True
             If s <> "" Then CommonM.B = s
-            If s Then
+            If CommonM.B Then
                 sName = CustomerRet.FullName.GetValue()
                 cboCustomer.Items.Add(sName)
             End If
@@ -267,15 +267,14 @@ GetOutCustomer:
 Exit_Err_Renamed:
         Exit Sub
 Err_Renamed:
-        ' Shows the error number in hex next to its description in lblMsg. Resume then re-runs the
-        ' statement that raised the error. In testing mode, Stop breaks into the debugger before
-        ' that retry.
+        ' Shows the error number in hex next to its description in lblMsg, then leaves through
+        ' Exit_Err_Renamed. In testing mode, Stop breaks into the debugger first.
         Ern = Err.Number
         Erd = Err.Description
         Msg = "cmd Test if there err=" & Erd & " Hex(" & VB.Hex(Ern) & ") " & Erd
-        If MyTesting Then Stop : Resume
+        If MyTesting Then Stop
         lblMsg.Text = Msg
-        Resume
+        Resume Exit_Err_Renamed
     End Sub
     ''' <summary>
     ''' The button is hidden in the designer. Both it and the customer grid double-click handler

@@ -355,7 +355,7 @@ getout:
         cmdManageConnection.Enabled = False
         DoConnDisconn("", True, False, cboBrowser.Text, OutReason)
         cmdManageConnection.Enabled = True
-        cmdManageConnectionDisconnect.Visible = Not cmdManageConnection.Enabled
+        cmdManageConnection.Visible = Not cmdManageConnectionDisconnect.Visible
     End Sub
 
     ''' <summary>
@@ -494,6 +494,7 @@ getout:
             DoErrorsNoReturn(pOutReason, "Critical" & vbTab & InCntWorkingOn & vbTab & dravaLorMeterBillingM.TheName & vbTab & pOutReason)
         End Try
 getout2:
+        cmdManageConnection.Enabled = True
         Msg = "Do Conn Disconn Exit " & DoConnDisconn & " " & pOutReason & " Action=" & mAct & " Pact=" & pAction
         fnDebug(msg, 5, False, True, True, False, , , 3000000)
 
@@ -501,7 +502,7 @@ getout2:
     ''' <summary>
     ''' Asks the platform for a new token pair through callPlatform and copies it into the profile.
     ''' It sets the expiration to six months from now and saves the profile. The result is whatever
-    ''' saveProfileToDisk returns; it is False when the response is empty. The response is not
+    ''' saveProfileToDisk returns; it is False when the response is empty or holds no OAuthToken. The response is not
     ''' parsed inside a Try, so XML that cannot be parsed raises to the caller.
     ''' </summary>
     Private Function callReconnectAndUpdateProfile(Optional ByRef pOutReason As String = "") As Boolean
@@ -511,6 +512,7 @@ getout2:
         Dim url As String = "https://appcenter.intuit.com/api/v1/Connection/Reconnect"
         Dim response As String
         Dim doc As XmlDocument
+        Dim mGotToken As Boolean = False
         Msg = ""
         response = callPlatform(url, Msg)
 
@@ -530,10 +532,15 @@ getout2:
             Select Case FieldName
                 Case "OAuthToken"
                     _ippRealmOAuthProfile.accessToken = element.InnerText
+                    mGotToken = True
                 Case "OAuthTokenSecret"
                     _ippRealmOAuthProfile.accessSecret = element.InnerText
             End Select
         Next
+        If Not mGotToken Then
+            pOutReason = "Reconnect response holds no OAuthToken "
+            GoTo getout
+        End If
         ' The expiration is computed on this machine as six months from now. It is not read from
         ' the response.
         _ippRealmOAuthProfile.expirationDateTime = DateTime.Now.AddMonths(6)
@@ -671,8 +678,8 @@ ErrHandler:
 
             Dim url = "https://status.developer.intuit.com/"
             If Tired = True Then
-                ' When QBOpenIt fails, the reason is appended to the title and the function
-                ' returns False, with no dialog shown.
+                ' When QBOpenIt fails, the function returns False with the reason in pOutReason,
+                ' with no dialog shown.
                 If Not QBOpenIt(True, mOpenOpt1, mOpenOpt2, foundWb, pOutReason) Then
                     Text = Text & " Failed to open QuickBooks " & pOutReason
                 Else
@@ -757,6 +764,7 @@ ErrHandler:
 getout:
         msg = "set Manage Connection To Disconnection exit " & setManageConnectionToDisconnect & " " & pOutReason & " state=" & QBConnectionState
         fnDebug(msg, 5, False, True, True, False, False, False, 3000000)
+        If setManageConnectionToDisconnect = False AndAlso cmdManageConnectionDisconnect.Visible Then setManageConnectionToConnect()
         ' Runs on every exit, including after the error handler, so a pending connection state
         ' never outlives one call.
         QBConnectionState = ""

@@ -317,8 +317,6 @@ SetQBFileErr:
     Private Sub frmQBFiles_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         lblCopyRight.Text = My.Application.Info.Copyright
         lblMsg.Text = ""
-        ' Captures the colour that Logical_load restores to every company name label.
-        OrigForeColor = System.Drawing.ColorTranslator.ToOle(lblQBCompanyName(0).ForeColor)
         If Not MyTesting Then
             ' Outside testing, tab pages are removed through RemoveTabPages.
             RemoveTabPages(SSTab1, False, False)
@@ -330,6 +328,8 @@ SetQBFileErr:
             ReadIni(Me, True, True, Nothing, False, -32, -32, "")
             iniRead = True
         End If
+        ' Captures the colour that Logical_load restores to every company name label.
+        OrigForeColor = System.Drawing.ColorTranslator.ToOle(lblQBCompanyName(0).ForeColor)
         Logical_load()
     End Sub
 

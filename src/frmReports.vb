@@ -84,9 +84,9 @@ Friend Class frmReports
         Dim tabIdx As Short
         lblCopyright.Text = My.Application.Info.Copyright
         If Not MyTesting Then
-            For tabIdx = 0 To SSTab1.TabPages.Count - 1
+            For tabIdx = SSTab1.TabPages.Count - 1 To 0 Step -1
                 ' For example, "Tab 1" and "Tab 2" match the four-character test.
-                If Strings.Left(SSTab1.TabPages(tabIdx).Text, 4) = "Tab " Or Strings.Left(SSTab1.TabPages(tabIdx).Text, 8) = "Internal" Then SSTab1.TabPages(tabIdx).Visible = False
+                If Strings.Left(SSTab1.TabPages(tabIdx).Text, 4) = "Tab " Or Strings.Left(SSTab1.TabPages(tabIdx).Text, 8) = "Internal" Then SSTab1.TabPages.RemoveAt(tabIdx)
             Next
         End If
         If Not iniRead Then
@@ -108,5 +108,6 @@ Friend Class frmReports
             iniRead = True
             SetPVEnables(Me, ToolTip1, "for testing", True, False, False, "internal use", "")
         End If
+        Logical_Form_Load = True
     End Function
 End Class

@@ -195,6 +195,7 @@ ErrorHandler:
         Msg = "Cmd Go Reprint Err=" & Ern & " " & Erd
         ' While testing, this stops in the debugger and then retries the failing line.
         If MyTesting Then Stop : Resume
+        FileClose(5)
         Call DoErrorsNoReturn(Msg, "ERROR" & vbTab & Msg & vbTab & vbTab & vbTab & Msg, "Hit YES to continue, NO to terminate", MsgBoxStyle.YesNo, 7, False, False, 0, 0, Nothing, False, Nothing, 1, False, False)
     End Sub
     ''' <summary>
@@ -213,7 +214,7 @@ ErrorHandler:
         Dim FN As Short
         Dim MyInputLn As String
 
-        Dim iLinesRead As Short
+        Dim iLinesRead As Integer
         If MailMergeArchivePath = "" Then
             Call MailMergeHouseKeeper("")
         End If
@@ -259,7 +260,9 @@ ErrorHandler:
                 iFlds = UBound(Flds)
                 ' A date on or before 1990-01-01 searches every file. Any later date matches only
                 ' files whose name date equals pDate exactly, including the time part.
-                If pDate > #01/01/1990# Then
+                If iFlds < pMMNdx Then
+                    'too few columns on this line, skip it
+                ElseIf pDate > #01/01/1990# Then
                     If pDate = FileDate Then
                         If UCase(Flds(pMMNdx)) Like FV Then
                             FindTSVFfileRec = MyInputLn

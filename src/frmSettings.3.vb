@@ -143,6 +143,8 @@ Friend Partial Class frmSettings
         If Ern <> 0 Then
             MsgBox("Invalid format " & Ern & " " & Erd)
             Cancel = True
+        ElseIf txtFormatDate.Text <> "" Then
+            FormatDate = txtFormatDate.Text
         End If
 
 

@@ -64,7 +64,7 @@ Public Function AccountQuerySub(Optional ByVal pAccnt As string="", Optional ByV
         Dim QBOAccounts As Collection = Nothing
         AccountQuerySub = qbCommonQBOV3.aQBCom.AccountQuerySub(QBOAccounts, "", pAccnt,"", "FullyQualifiedName,Name,Desc,AccountType,IsActive,ParentRef,ListID",True,True,"",True,"","","true",pOutReason)
         If AccountQuerySub Then
-            pOutAccnt = QBOAccounts(1).AccountType
+            pOutAccnt = QBOAccounts(1).Name
             pOutAccntType = QBOAccounts(1).AccountType
         End If
         'now qbfc
@@ -77,7 +77,7 @@ Public Function AccountQuerySub(Optional ByVal pAccnt As string="", Optional ByV
         If Len(pAccnt) = 0 Then
             On Error GoTo L1
             j = AccountCollection.Count()
-            On Error GoTo 0
+            On Error GoTo DoError
 
             For i = 1 To j
                 AccountCollection.Remove(i)
@@ -85,7 +85,7 @@ Public Function AccountQuerySub(Optional ByVal pAccnt As string="", Optional ByV
             AccountCollection = Nothing
             GoTo L2
 L1:
-            On Error GoTo 0
+            On Error GoTo DoError
             Resume L2
 L2:
             AccountCollection = New Collection

@@ -172,9 +172,8 @@ Partial Module qbCommon
 					If Not CObj(ReceivePaymentRet).Unusedcredit Is Nothing Then
 						vTxID = CObj(ReceivePaymentRet).Unusedcredit.GetValue
 					End If
-					' From here on, errors in this function are no longer sent to EndSub; they go
-					' to the caller.
-					On Error GoTo 0
+					' From here on, errors in this function are sent to EndSub again.
+					On Error GoTo EndSub
 					vHaveAP = False
 					
 					vTyp = 0 'initialize to 0
@@ -207,11 +206,15 @@ Partial Module qbCommon
 						Next 
 					End If
 					
+					If Len(pInvoice) > 0 And Not vHaveAP Then
+						GoTo SkipAdd
+					End If
+					
 					' add this trans record
 					pTrnsCol.Add(ReceivePaymentRet)
 					
-					' A payment whose applied list has no matching invoice is still added above;
-					' only its applied entries are filtered.
+					' With an invoice filter, a payment whose applied list has no matching invoice
+					' skips to SkipAdd before the add above.
 					ReceivePaymentQuerySub = True
 ' Skipped payments jump here, which simply moves on to the next payment.
 SkipAdd: 

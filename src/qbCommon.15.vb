@@ -393,12 +393,13 @@ L1:
 		'UPGRADE_WARNING: Couldn't resolve default property of object pDisplay. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 		'UPGRADE_WARNING: Couldn't resolve default property of object pColumnsAR. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 		'UPGRADE_WARNING: Couldn't resolve default property of object pPostingStatus. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-		If BuildCustomDetailReportQuerySub(pName, pTxnNo, pFromModDate, pToModDate, pFromRepDate, pToRepDate, pJob, pMaxNum, pGetLineItems, pGetLinkedTxns, pTypeBefore, pTypeAfter, pDoTypeAfter, pDetailLevel, pDisplay, pColumnsAR, CType(23, Interop.QBFC16.ENSummarizeRowsBy), pPostingStatus, "") = False Then
+		If BuildCustomDetailReportQuerySub(pName, pTxnNo, pFromModDate, pToModDate, pFromRepDate, pToRepDate, pJob, pMaxNum, pGetLineItems, pGetLinkedTxns, IIf(IsArray(pTypeBefore), pTypeBefore, Nothing), pTypeAfter, pDoTypeAfter, pDetailLevel, pDisplay, IIf(IsArray(pColumnsAR), pColumnsAR, Nothing), CType(23, Interop.QBFC16.ENSummarizeRowsBy), pPostingStatus, "") = False Then
 			' Arguments reach BuildCustomDetailReportQuerySub in its own order, modified dates
 			' before report dates. The summarize value is passed as the fixed enum value and the
 			' out-reason as an empty string. A False result is reported through CloseWmsg, and the
-			' DoRequests line below follows in either case.
+			' function then returns False without sending the request.
 			CloseWmsg("Build Custom Detail Report Query Sub Failed")
+			Exit Function
 		End If
 		' The response set is stored only in the module-level ResponseMsgSet. No response object
 		' is passed to the parser on the next call.

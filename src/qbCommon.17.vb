@@ -90,6 +90,7 @@ Partial Module qbCommon
       End If
       ' rColListID is reset so the loop below records the largest column ID of this report alone.
       rColListID = 0
+      rColName = 0 : rColDate = 0 : rColType = 0 : rColTransNo = 0
       Dim rg As String
       Dim rs As String
       Dim rb As Interop.QBFC16.ENReportBasis

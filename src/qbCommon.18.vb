@@ -158,7 +158,7 @@ DoIt:
             n = ResponseList.Count
             pOutReason = ""
             ' The loop reads the module-level ResponseList, which this method never assigns. Each
-            ' nonzero status appends the literal 2, the message and the severity to pOutReason,
+            ' nonzero status appends the status code, the message and the severity to pOutReason,
             ' but TxnDelSub stays True.
             For n = 0 To ResponseList.Count - 1
                 Response = ResponseList.GetAt(n)
@@ -167,7 +167,7 @@ DoIt:
                 StatusMsg = Response.StatusMessage
                 StatusSev = Response.StatusSeverity
                 If StatusCd <> 0 Then
-                    pOutReason = pOutReason & 2 & " " & StatusMsg & " " & StatusSev & " "
+                    pOutReason = pOutReason & StatusCd & " " & StatusMsg & " " & StatusSev & " "
                 End If
             Next
         Else

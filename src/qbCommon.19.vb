@@ -78,6 +78,7 @@ Partial Module qbCommon
                     ' invoice total must be used above before this call. pOutReason is passed
                     ' here, so error text from this call reaches the caller. The per-line calls
                     ' below pass the local s instead.
+                    InvoiceLineRet = Nothing
                     If Not InvoiceRet Is Nothing Then DoInvoiceLineQBD(pOutReason)
 
                     WhereAT = "GIAQBD InvoiceRet aft DIL line 6204 " & CStr(i)
@@ -373,6 +374,7 @@ zzC999:
                         'fill form
                         If Not CFsAreExternal Then
                             If Not CustomerRet.DataExtRetList Is Nothing Then
+                                J2 = J2 + 1
                                 i = CustomerRet.DataExtRetList.Count
 
                                 For i = 0 To CustomerRet.DataExtRetList.Count - 1
@@ -382,7 +384,7 @@ zzC999:
                                     ' gathered for the copy prompt below.
                                     MoreStr &= DataExtRet.DataExtName.GetValue & "|" & DataExtRet.DataExtValue.GetValue & "|" & CustomerRet.FullName.GetValue & vbCrLf
                                     j = j + 1
-                                    If i <= FormCustomFlds.cboCFName.Count Then
+                                    If i < FormCustomFlds.cboCFName.Count Then
                                         FormCustomFlds.cboCFName(i).Text = DataExtRet.DataExtName.GetValue
                                         FormCustomFlds.txtCFData(i).Text = DataExtRet.DataExtValue.GetValue
                                         FormCustomFlds.lblCFOwner(i).Text = DataExtRet.OwnerID.GetValue

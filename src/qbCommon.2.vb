@@ -253,7 +253,7 @@ MaxVerChecked:
                 ' the feature unsupported. The probe request is never sent.
                 CustomerQuery.IncludeRetElementList.Add("Name")
                 Ern = Err.Number : Erd = Err.Description
-                On Error Resume Next
+                On Error GoTo ErrHandler
                 QBCommonBoth.IncludeRetElNOTSupported = Ern <> 0 Or qbMaj < 4.0#
             End If
 

@@ -141,7 +141,8 @@ L0:
     ''' <summary>
     ''' Copies every named, non-empty custom field of pCustomerRet onto pOutToCustomer by calling
     ''' DataExtAddListSub once per field with the target's ListID. It returns True once the loop
-    ''' completes; early exits and exceptions return False and leave the reason in pOutReason.
+    ''' completes with every write accepted; a failed write, early exits and exceptions return False
+    ''' and leave the reason in pOutReason.
     ''' </summary>
     Public Function CopyDataExtents(ByRef pCustomerRet As ICustomerRet,
                                     ByRef pOutToCustomer As ICustomerRet,
@@ -154,6 +155,8 @@ L0:
         Dim bAddDataExt As Boolean
         Dim DataExtAR() As String
         Dim lDEcnt As Integer
+        Dim bFailed As Boolean
+        Dim sFailReason As String = ""
 
         Try
 
@@ -202,16 +205,19 @@ L0:
                         ' one of those skipped.
                         bAddDataExt = ((i + 1) >= pCustomerRet.DataExtRetList.Count)
                         ' A False result does not stop the loop: the remaining fields are still
-                        ' sent and the method still returns True. pOutReason holds whatever the
-                        ' latest call put in it.
+                        ' sent, but the method returns False and pOutReason holds the reason
+                        ' from the first failed call.
                         If Not DataExtAddListSub(dataExtARx(0), dataExtARx(1), PListID, "", ENListDataExtType.ldetCustomer, "0", True, "", bAddDataExt, False, False, False, pOutReason) Then
+                            If Not bFailed Then sFailReason = pOutReason
+                            bFailed = True
                             If MyTesting Then Stop
                         End If
                     End If
                 Next
             End If
 
-            CopyDataExtents = True
+            If bFailed Then pOutReason = sFailReason
+            CopyDataExtents = Not bFailed
         Catch ex As Exception
             ' The reason combines the error number, the message, any inner message and the stack
             ' trace, so that DoErrorsNoReturn gets the full context.
@@ -336,7 +342,7 @@ L0:
                 ' which the Catch reports.
                 ReDim CustFld4ItemsAR(CFItemsMaxEn)
                 ReDim CustFld4CustAR(MaxCustomerCFs)
-                ReDim CustFldsOwnerAR(MaxCustomerCFs)
+                ReDim CustFldsOwnerAR(Math.Max(lciTotalIDs, MaxCustomerCFs))
                 ReDim CustFlds4CustOwnerAR(MaxCustomerCFs)
                 ReDim CustFlds4ItemsOwnerAR(CFItemsMaxEn)
 

@@ -179,7 +179,7 @@ ReSend:
                              MsgBoxStyle.YesNoCancel,
                              7, False, False, 0, 0, Nothing, False, Nothing, 1, False, False)
 
-                    If retB = 6 Then GoTo ReSend
+                    If retB = 6 Then qbDoRequest = True : GoTo ReSend
                 End If
 
                 pOutReason = Msg
@@ -299,7 +299,7 @@ ReSend:
         ' expose TxnID, CustomerRef and EditSequence.
         If TheData IsNot Nothing Then
             pOutTxnID = TheData.TxnID.GetValue
-            pOutListID = TheData.CustomerRef.ListID.GetValue
+            If TheData.CustomerRef IsNot Nothing Then pOutListID = TheData.CustomerRef.ListID.GetValue
             pOutEditSequence = TheData.EditSequence.GetValue
         End If
         frmMainL = Nothing

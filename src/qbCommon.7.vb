@@ -31,7 +31,7 @@ Partial Module qbCommon
         Dim DoMsgSet As Boolean
 
         Dim SendingRequest As String
-        Dim SendingSize As Short
+        Dim SendingSize As Integer
 
         ' The trimmed name is written back through ByRef, so the caller's variable changes too.
         pField = Trim(pField)
@@ -100,8 +100,7 @@ Partial Module qbCommon
                 DataExtAdd.DataExtValue.SetValue(pData)
             End If
 
-            ' The length is held in a Short. XML longer than 32767 characters overflows it and
-            ' lands in the error handler.
+            ' The length is held in an Integer, so long XML from many queued requests fits.
             SendingSize = Len(RequestMsgSetDE.ToXMLString)
 
             ' And binds tighter than Or, so this reads as (pDoNow And the set has grown) Or a raw
@@ -181,7 +180,7 @@ DataExtAddTxn_Error:
         Dim ReturnIt As Boolean
         Dim DoMsgSet As Boolean
         Dim SendingRequest As String
-        Dim SendingSize As Short
+        Dim SendingSize As Integer
 
         ' The reason is cleared up front, so any text left in it on return comes from this call.
         pOutReason = ""
@@ -189,7 +188,9 @@ DataExtAddTxn_Error:
         fnDebug("Data Ext Mod Txn Sub " & pField & "," & pData & "," & pTxnID & "," & pLineTxnID, 5, False, True, True, False, False, False, 3000000)
         pField = Trim(pField)
 
-        QBOpen("", "")
+        If Not QBOpen("", pOutReason) Then
+            GoTo DataExtModTxnErrExit
+        End If
 
         SendingRequest = ""
         ' Same retry path as in the add function. Add element names in the failed set are
@@ -243,10 +244,10 @@ DataExtAddTxn_Error:
 
         ' AndAlso binds tighter than OrElse. The batch is sent when (pDoNow or pDoMsgSet) holds
         ' and the set has grown, or when a raw retry is pending. Otherwise the request stays
-        ' queued and the call reports True.
+        ' queued and the call reports True, or the result of the delete for empty data.
         If (pDoNow OrElse pDoMsgSet) AndAlso (SendingSize > MyMaxByte) OrElse DoMsgSet Then
         Else
-            ReturnIt = True
+            If pDoMsgSet OrElse Len(pData) > 0 Then ReturnIt = True
             GoTo DataExtModTxnErrExit
         End If
 
@@ -260,12 +261,12 @@ DataExtAddTxn_Error:
         If Not qbDoRequest("Data Ext Mod", False, RequestMsgSetDE, ResponseMsgSetDE, False, False, Nothing, False,
                            False, False, Nothing, Nothing, Nothing, DoMsgSet, SendingRequest, pOutReason) Then
 
-            ' The fallback add is passed pDoModIfFails False and pDoingDueToErr True, so it
-            ' resends RequestMsgSetDE as raw XML and does not fall back again.
+            ' The fallback add is passed pDoModIfFails False and pDoingDueToErr False, so it
+            ' builds and sends its own add request and does not fall back again.
             If pDoAddIfFails Then
                 If DataExtAddTxnSub(pField, pData, pTxnID, pLineTxnID, pTxnType, pOwner,
                                     True, True, False,
-                                    pDoMsgSet, True, Nothing, "") Then
+                                    pDoMsgSet, False, Nothing, "") Then
                     ReturnIt = True
                 End If
             Else

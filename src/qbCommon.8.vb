@@ -91,12 +91,15 @@ Partial Module qbCommon
                 TheMax = DataExtAdd.DataExtValue.GetMaxLength()
                 strData = pData
                 ' When the SDK reports no maximum length, CFMaxLen is used only if DataExtOwner is
-                ' "0". Otherwise lenData stays 0 and the value is never cut.
+                ' "0", and for other owners lenData stays 0 and the value is never cut. A maximum
+                ' reported by the SDK is used as the limit.
                 If Val(TheMax) = 0 Then
                     If DataExtOwner = "0" Then ' Not sure why to force for all but it seems to be stupid Intuit issue and they are trying to minimize . Sorry
                         ' Later - The locked fields I tested it on CFPhone25 CFPhone1 none of our other fields specifically tests . If we name our fields we can precisely control if I length specificatin is used. 
                         lenData = CFMaxLen
                     End If
+                Else
+                    lenData = CShort(Val(TheMax))
                 End If
                 ' Example: with CFMaxLen 30, a 45-character value is sent as its first 30
                 ' characters and pOutErr becomes "Trunc".
@@ -202,10 +205,10 @@ Partial Module qbCommon
             End If
 
             ' An empty value, outside resend mode and without pBlankOK, deletes the field.
-            ' pOutReason is given the "Del List Sub Failed" prefix whatever the delete returns.
+            ' pOutReason is given the "Del List Sub Failed" prefix when the delete fails.
             If Len(pData) = 0 AndAlso Not pDoMsgSet AndAlso Not pBlankOK Then
                 DataExtMsg = DataExtDelListSub(pField, pListID, pListType, pOwner, "")
-                pOutReason = "Data Ext Del List Sub Failed " & pOutReason
+                If Not DataExtMsg Then pOutReason = "Data Ext Del List Sub Failed " & pOutReason
             Else
 
                 Call QBOpen("", "")
@@ -249,10 +252,10 @@ Partial Module qbCommon
                     ' Deferred mode: the modify stays queued and is reported as a success without
                     ' being sent.
                     If pDoNow = False Then Return True
-                    ' A blank value with pBlankOK calls the delete routine with list type 1
-                    ' instead of sending the queued modify.
+                    ' A blank value with pBlankOK calls the delete routine with the given list
+                    ' type instead of sending the queued modify.
                     If Trim(pData) = "" And pBlankOK Then
-                        DataExtMsg = DataExtDelListSub(pField, pListID, 1, pOwner, "")
+                        DataExtMsg = DataExtDelListSub(pField, pListID, pListType, pOwner, "")
                         Exit Try
                     End If
                 Else
@@ -284,7 +287,7 @@ Partial Module qbCommon
                     If pDoAddIfFails = True AndAlso (StatusCode = 3120 OrElse StatusCode = 3180) Then
                         ' The add is called with pDoModIfFails False, so its own failure ends the
                         ' chain. Its truncation flag is returned to the caller through pOutErr.
-                        DataExtMsg = DataExtAddListSub(pField, pData, pListID, pName, pListType, pOwner, False, DoAddMsg, True, True, pDoMsgSet, pTruncIsErr, "")
+                        DataExtMsg = DataExtAddListSub(pField, pData, pListID, pName, pListType, pOwner, False, DoAddMsg, True, True, pDoMsgSet, pTruncIsErr, pOutReason)
                         pOutErr = DoAddMsg
                     End If
 

@@ -47,6 +47,7 @@ BuildCustomer:
 		' the new record.
 		QBSetVal(CustomerAdd.BillAddress.Addr1, QBGetVal(CustomerRet.BillAddress.Addr1, "", False), "")
 		QBSetVal(CustomerAdd.BillAddress.Addr2, QBGetVal(CustomerRet.BillAddress.Addr2, "", False), "")
+		QBSetVal(CustomerAdd.BillAddress.Addr3, QBGetVal(CustomerRet.BillAddress.Addr3, "", False), "")
 		QBSetVal(CustomerAdd.BillAddress.Addr4, QBGetVal(CustomerRet.BillAddress.Addr4, "", False), "")
 		QBSetVal(CustomerAdd.BillAddress.Addr5, QBGetVal(CustomerRet.BillAddress.Addr5, "", False), "")
 		QBSetVal(CustomerAdd.BillAddress.Note, QBGetVal(CustomerRet.BillAddress.Note, "", False), "")

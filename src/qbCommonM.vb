@@ -202,7 +202,7 @@ Partial Module qbCommon
                     End If
                     Exit Try
                 End If
-                TheName = "Customer " & TheName & " in  transaction " & " () not defined in " & AccntAp & ". Please correct and redo(CustAddComHdr)" & vbNewLine & "Continue? "
+                Msg = Msg & "Customer " & TheName & " in  transaction " & " () not defined in " & AccntAp & ". Please correct and redo(CustAddComHdr)" & vbNewLine & "Continue? "
 
                 DoErrorsNoReturn(Msg, "ERROR" & vbTab & Msg & vbTab & Row & vbTab & vbTab,
                                  "Hit YES to continue, NO to terminate, Cancel to Stop ", vbYesNoCancel, 7)
@@ -277,7 +277,7 @@ Partial Module qbCommon
                 ' two-letter "XG".
                 pOutTypeCode = "X"
             Case OrderRetTypes.ItemSalesTaxGroupRet
-                ordertypaAj = "ItemSalesGroupTaxRet"
+                ordertypaAj = "ItemSalesTaxGroupRet"
                 pOutTypeCode = "XG"
             Case OrderRetTypes.ItemPaymentRet
                 ordertypaAj = "ItemPaymentRet"

@@ -35,6 +35,27 @@ Public Class JobsBillingTests
         Dim inv As XElement = JobsEnv.Co().Root.Elements("InvoiceRet").Last()
         Dim row = FormInputResults.lvwTrans.Items.Cast(Of Windows.Forms.ListViewItem).Last()
         Assert.Equal({inv.Element("RefNumber").Value, "640.00", CDate(inv.Element("TxnDate").Value).ToString("yyyy-MM-dd")}, {row.SubItems(2).Text, row.SubItems(3).Text, row.SubItems(4).Text})
+        ' the same rate table as tab-separated text
+        Run("Readings.csv", "Tiers.txt")
+        Assert.Equal("1 invoices created, 0 failed", FormMain.lblMsg.Text)
+        Assert.Equal({"Water Base   15", "Water Usage 250 2.5 625"}, LastInvoice("Adams, Ann"))
+    End Sub
+
+    ''' <summary>J13: usage above the warning percent of the previous reading is warned of, and the reading is billed.</summary>
+    <Fact>
+    Public Sub BillingRun_WarnsOnUsageOverPercentOfPrevious()
+        JobsEnv.Ready()
+        FormMain.txtErrPCB4Warning(0).Text = "20" ' usage 250 on a previous reading of 1000 is 25 %
+        Try
+            Run("Readings.csv")
+        Finally
+            FormMain.txtErrPCB4Warning(0).Text = ""
+        End Try
+        Assert.Equal("1 invoices created, 0 failed", FormMain.lblMsg.Text)
+        CloseErrLog() ' written out to read it
+        Dim all As String = File.ReadAllText(TheErrFFN.Replace("\", "/"))
+        OpenErrLog("APPEND", True, True, "")
+        Assert.Contains("WARNING" & vbTab & "2" & vbTab & "1001" & vbTab & "Reading > Err % of 20%", all)
     End Sub
 
     ''' <summary>J22: the session's log is open between runs and a run adds to it: a row written after one run is still there after the next.</summary>

@@ -83,6 +83,33 @@ Public Class TiersTests
     End Sub
 
     <Fact>
+    Public Sub CalcTiered_NotInclusiveComparesTheWholeQuantity()
+        SetRow({2, 1, 0.5}, {100, 300, 99999})
+        FormSettings.chkTierQtyIsNOTInclusive.Checked = True
+        Dim amt, price As Double
+        Assert.True(Tiered(350, amt, price))
+        Assert.Equal(425.0, amt, 6)
+    End Sub
+
+    <Fact>
+    Public Sub CalcTiered_RatePerThousandTakesWholeTierWidths()
+        SetRow({2, 1, 0.5}, {1000, 3000, 99999})
+        TiersHandling.lUnits = 1000
+        Dim amt, price As Double
+        Assert.True(Tiered(5000, amt, price))
+        Assert.Equal(5.0, amt, 6)
+    End Sub
+
+    <Fact>
+    Public Sub CalcTiered_DontDeductAllowedKeepsTheWholeQuantity()
+        SetRow({2, 1}, {100, 300}, 50)
+        FormSettings.chkTierDontDeductAllowe.Checked = True
+        Dim amt, price As Double
+        Assert.True(Tiered(80, amt, price))
+        Assert.Equal(160.0, amt, 6)
+    End Sub
+
+    <Fact>
     Public Sub CalcTiered_ZeroRateTierTakesTheRateBelow()
         SetRow({2, 0}, {100, 300})
         Dim amt, price As Double

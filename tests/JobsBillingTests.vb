@@ -24,7 +24,7 @@ Public Class JobsBillingTests
         Return inv.Descendants("InvoiceLineRet").Select(Function(l) String.Join(" ", {"ItemRef", "Quantity", "Rate", "Amount"}.Select(Function(n) If(l.Descendants(n).FirstOrDefault()?.Element("FullName")?.Value, If(l.Descendants(n).FirstOrDefault()?.Value, ""))))).ToList()
     End Function
 
-    ''' <summary>J11/J12/J13: Go reads the rate table and the readings and adds the invoice (base + tiered usage), then stores the new reading.</summary>
+    ''' <summary>Go reads the rate table and the readings and adds the invoice (base + tiered usage), then stores the new reading.</summary>
     <Fact>
     Public Sub BillingRun_CreatesInvoiceLines()
         Run("Readings.csv")
@@ -41,7 +41,7 @@ Public Class JobsBillingTests
         Assert.Equal({"Water Base   15", "Water Usage 250 2.5 625"}, LastInvoice("Adams, Ann"))
     End Sub
 
-    ''' <summary>J13: usage above the warning percent of the previous reading is warned of, and the reading is billed.</summary>
+    ''' <summary>Usage above the warning percent of the previous reading is warned of, and the reading is billed.</summary>
     <Fact>
     Public Sub BillingRun_WarnsOnUsageOverPercentOfPrevious()
         JobsEnv.Ready()
@@ -58,7 +58,7 @@ Public Class JobsBillingTests
         Assert.Contains("WARNING" & vbTab & "2" & vbTab & "1001" & vbTab & "Reading > Err % of 20%", all)
     End Sub
 
-    ''' <summary>J22: the session's log is open between runs and a run adds to it: a row written after one run is still there after the next.</summary>
+    ''' <summary>The session's log is open between runs and a run adds to it: a row written after one run is still there after the next.</summary>
     <Fact>
     Public Sub BillingRuns_KeepTheSessionsLog()
         Run("Readings.csv")
@@ -70,7 +70,7 @@ Public Class JobsBillingTests
         Assert.Contains("between runs", all)
     End Sub
 
-    ''' <summary>J39: Create Report asks for the transaction detail of the window's dates, displayed (the stand-in's report file); an empty range says so.</summary>
+    ''' <summary>Create Report asks for the transaction detail of the window's dates, displayed (the stand-in's report file); an empty range says so.</summary>
     <Fact>
     Public Sub Report_TransactionDetailOfDates()
         Run("Readings.csv")
@@ -89,7 +89,7 @@ Public Class JobsBillingTests
         Return JobsEnv.Co().Root.Elements("InvoiceRet").Count(Function(i) i.Element("CustomerRef").Element("FullName").Value = pCustomer)
     End Function
 
-    ''' <summary>J12/J20: a reading that is not a number fails its row (no invoice, an ERROR line); a row's extra items (Readings file layout) reach its invoice.</summary>
+    ''' <summary>A reading that is not a number fails its row (no invoice, an ERROR line); a row's extra items (Readings file layout) reach its invoice.</summary>
     <Fact>
     Public Sub BillingRun_BadReadingFailsItsRow_ExtraItemsOnTheInvoice()
         JobsEnv.Ready()
@@ -115,7 +115,7 @@ Public Class JobsBillingTests
         Assert.Contains("Garbage 2 10 20", LastInvoice("Adams, Ann"))
     End Sub
 
-    ''' <summary>J12: "Load initial readings" stores each customer's reading as its reading history and creates no invoice.</summary>
+    ''' <summary>"Load initial readings" stores each customer's reading as its reading history and creates no invoice.</summary>
     <Fact>
     Public Sub InitialLoad_StoresReadingHistory()
         JobsEnv.Ready()
@@ -126,7 +126,7 @@ Public Class JobsBillingTests
         Assert.Equal(before, Invoices("Adams, Ann"))
     End Sub
 
-    ''' <summary>J15/J16: with a sewer-rate field and the month columns set, the run stores the row's customer's sewer rate, and its sewer lines bill it.</summary>
+    ''' <summary>With a sewer-rate field and the month columns set, the run stores the row's customer's sewer rate, and its sewer lines bill it.</summary>
     <Fact>
     Public Sub BillingRun_StoresSewerRate()
         JobsEnv.Ready()
@@ -158,7 +158,7 @@ Public Class JobsBillingTests
         Assert.Equal({"Water Base   15", "Water Usage 100 2.5 250", "Sewer Base   25", "Sewer Usage 125 1 125"}, LastInvoice("Adams, Ann"))
     End Sub
 
-    ''' <summary>J17: a rate-table row marked "Qty In CF" bills its item in the quantity of the customer's special-quantity field.</summary>
+    ''' <summary>A rate-table row marked "Qty In CF" bills its item in the quantity of the customer's special-quantity field.</summary>
     <Fact>
     Public Sub BillingRun_SpecialQtyFromCustomField()
         JobsEnv.Ready()
@@ -171,7 +171,7 @@ Public Class JobsBillingTests
         Assert.Contains("Garbage 3 10 30", LastInvoice("Cole, Carl"))
     End Sub
 
-    ''' <summary>J11: a rate-table row marked "Is Tax Item" bills its amount after a taxable line, for a taxable customer only;
+    ''' <summary>A rate-table row marked "Is Tax Item" bills its amount after a taxable line, for a taxable customer only;
     ''' each base line carries its own item's description.</summary>
     <Fact>
     Public Sub BillingRun_TaxRowAndLineDescriptions()
@@ -183,7 +183,7 @@ Public Class JobsBillingTests
         Assert.DoesNotContain(LastInvoice("Adams, Ann"), Function(l) l.StartsWith("Utility Tax"))
     End Sub
 
-    ''' <summary>J19: Reprint finds the customer's row of the day typed in the mail-merge archive and writes it to the mail-merge file;
+    ''' <summary>Reprint finds the customer's row of the day typed in the mail-merge archive and writes it to the mail-merge file;
     ''' a bad date is reported.</summary>
     <Fact>
     Public Sub Reprint_FromArchive()

@@ -22,7 +22,7 @@ Public Class JobsCustomerTests
         MeterPrefix = "MTR"
     End Sub
 
-    ''' <summary>J25/J26: "Add A Cust" adds the customer typed in; Add Meters adds numbered meter customers of the meter type.</summary>
+    ''' <summary>"Add A Cust" adds the customer typed in; Add Meters adds numbered meter customers of the meter type.</summary>
     <Fact>
     Public Sub NewCustomerAndMeters_AddedToCompany()
         MeterSettings()
@@ -44,7 +44,7 @@ Public Class JobsCustomerTests
         Next
     End Sub
 
-    ''' <summary>J24: Add links the chosen meter (not the first free one) to the chosen customer: each names the other in the
+    ''' <summary>Add links the chosen meter (not the first free one) to the chosen customer: each names the other in the
     ''' link field, the meter gets the customer's address, and the window tells and drops that meter.</summary>
     <Fact>
     Public Sub LinkMeters_WritesLinkFields()
@@ -60,7 +60,7 @@ Public Class JobsCustomerTests
         Assert.DoesNotContain("MTR0003", FormCustomerNew.lstMetersFree.Items.Cast(Of String))
     End Sub
 
-    ''' <summary>J23: Close Account bills the meter's final reading, unlinks the meter and marks the customer inactive with an account-number suffix.</summary>
+    ''' <summary>Close Account bills the meter's final reading, unlinks the meter and marks the customer inactive with an account-number suffix.</summary>
     <Fact>
     Public Sub CloseAccount_FinalBill()
         MeterSettings()
@@ -99,7 +99,7 @@ Public Class JobsCustomerTests
         Assert.Equal("", JobsEnv.CF("MTR0002", "MeterLink"))
     End Sub
 
-    ''' <summary>J27: Get Customers fills the customer box and splits customers and meters into their grids; the link
+    ''' <summary>Get Customers fills the customer box and splits customers and meters into their grids; the link
     ''' check shows the customer whose meter links to someone else.</summary>
     <Fact>
     Public Sub CustomerMetersLists_GridsAndLinkCheck()
@@ -117,7 +117,7 @@ Public Class JobsCustomerTests
         Assert.Contains(msgs, Function(m) m.Contains("Baker, Bob") AndAlso m.Contains("Meter does not match (MTR0004)"))
     End Sub
 
-    ''' <summary>J41: Reading entry shows the picked customer's previous reading as stored now (a run stored it after reading the customers) and the usage, refuses a reading that is not a number, bills a number and stores it; the session's log stays open.</summary>
+    ''' <summary>Reading entry shows the picked customer's previous reading as stored now (a run stored it after reading the customers) and the usage, refuses a reading that is not a number, bills a number and stores it; the session's log stays open.</summary>
     <Fact>
     Public Sub ReadingEntry_BillsOneReading()
         JobsBillingTests.Run("Special.csv") ' Cole, Carl: 2000 to 2100
@@ -139,7 +139,7 @@ Public Class JobsCustomerTests
         Assert.True(ErrLogOpened)
     End Sub
 
-    ''' <summary>J28/J29: Define adds the program's custom fields; Change stores a customer's value; Report lists it, as the company holds
+    ''' <summary>Define adds the program's custom fields; Change stores a customer's value; Report lists it, as the company holds
     ''' it now, in a CSV; the start made its report too (settings: Startup and Closedown).</summary>
     <Fact>
     Public Sub CustomFields_DefineChangeReport()
@@ -163,7 +163,7 @@ Public Class JobsCustomerTests
         Assert.NotEmpty(Directory.GetFiles(ProdPath.Replace("\", "/"), "LorveTorCustomersMetersStartup_*.csv"))
     End Sub
 
-    ''' <summary>J30: CustomerAlternatives.csv goes over the customers as they load: type and each field by its column's name; a row
+    ''' <summary>CustomerAlternatives.csv goes over the customers as they load: type and each field by its column's name; a row
     ''' naming no customer is reported.</summary>
     <Fact>
     Public Sub AlternateData_LoadedIntoCustomers()
@@ -182,7 +182,7 @@ Public Class JobsCustomerTests
         Assert.Equal({"Commercial", "1100 120126", "Commercial", "2222 120126", "7"}, {CustomerTypeAR(a), cf(a, "PREVREADING"), CustomerTypeAR(c), cf(c, "PREVREADING"), cf(c, "SPECIALQTY")})
     End Sub
 
-    ''' <summary>J31: the lists the start queried are in the cache; with "Bypass Initial Item/Customer Query" QBInit takes them from it
+    ''' <summary>The lists the start queried are in the cache; with "Bypass Initial Item/Customer Query" QBInit takes them from it
     ''' (a company opened by name too), and without, the query fills it again.</summary>
     <Fact>
     Public Sub ListCache_BypassReadsCache()

@@ -6,7 +6,7 @@ Imports MeterBillingMgr
 ''' </summary>
 Public Class JobsOnlineTests
 
-    ''' <summary>J6: Connect signs in: the user is saved and the broker's company is open online; its lists load and a run adds the invoice there.</summary>
+    ''' <summary>Connect signs in: the user is saved and the broker's company is open online; its lists load and a run adds the invoice there.</summary>
     <Fact>
     Public Sub OnlineEdition_SignIn()
         JobsEnv.BillingSettings()
@@ -26,7 +26,7 @@ Public Class JobsOnlineTests
         End Try
     End Sub
 
-    ''' <summary>J7: File > Add QuickBooks Online company is refused below Diamond (the trial); a profile saved by an earlier
+    ''' <summary>File > Add QuickBooks Online company is refused below Diamond (the trial); a profile saved by an earlier
     ''' add is listed as the start lists them, and picking it in the company list opens the company with that profile.</summary>
     <Fact>
     Public Sub OnlineAddCompany_SavedAndPicked()
@@ -48,7 +48,7 @@ Public Class JobsOnlineTests
         End Try
     End Sub
 
-    ''' <summary>J6: after a sign-in that failed (the broker down), File > QuickBooks Online connection opens the window, and its
+    ''' <summary>After a sign-in that failed (the broker down), File > QuickBooks Online connection opens the window, and its
     ''' Connect signs in through the broker; the company's name is then in the Company box.</summary>
     <Fact>
     Public Sub OnlineConnectMenu_ConnectsAfterFailedSignIn()

@@ -7,7 +7,7 @@ Imports MeterBillingMgr
 ''' </summary>
 Public Class JobsStartTests
 
-    ''' <summary>J1/J2: the main window's Load on a fresh machine opens the company and begins a 30-day Gold trial.</summary>
+    ''' <summary>The main window's Load on a fresh machine opens the company and begins a 30-day Gold trial.</summary>
     <Fact>
     Public Sub Start_BeginsTrial()
         JobsEnv.Ready()
@@ -19,7 +19,7 @@ Public Class JobsStartTests
         Assert.Equal(7, thisPV)
     End Sub
 
-    ''' <summary>J5: the start loads the company's lists: the main window's A/R account lists offer its receivables account,
+    ''' <summary>The start loads the company's lists: the main window's A/R account lists offer its receivables account,
     ''' and not its income or payables account.</summary>
     <Fact>
     Public Sub Start_LoadsARAccounts()
@@ -30,7 +30,7 @@ Public Class JobsStartTests
         Assert.DoesNotContain("Accounts Payable", accounts)
     End Sub
 
-    ''' <summary>J2: past the trial and its grace days the licence check fails and the run controls are disabled.</summary>
+    ''' <summary>Past the trial and its grace days the licence check fails and the run controls are disabled.</summary>
     <Fact>
     Public Sub TrialEnd_DisablesTheRun()
         JobsEnv.Ready()
@@ -52,7 +52,7 @@ Public Class JobsStartTests
         Assert.Equal(7, thisPV)
     End Sub
 
-    ''' <summary>J36: the update check asks the vendor's server, which holds no licence: no update, nothing disabled, still a trial.</summary>
+    ''' <summary>The update check asks the vendor's server, which holds no licence: no update, nothing disabled, still a trial.</summary>
     <Fact>
     Public Sub UpdateCheck_Refused()
         JobsEnv.Licence()
@@ -72,7 +72,7 @@ Public Class JobsStartTests
         Assert.True(pvTrial)
     End Sub
 
-    ''' <summary>J37: online activation posts to the vendor's server, which refuses; the trial key stays.</summary>
+    ''' <summary>Online activation posts to the vendor's server, which refuses; the trial key stays.</summary>
     <Fact>
     Public Sub Registration_Refused()
         JobsEnv.Ready()
@@ -88,7 +88,7 @@ Public Class JobsStartTests
         Assert.False(File.Exists(ProdPath & "CTL\ActReg.dat"))
     End Sub
 
-    ''' <summary>J4/J3: Save Settings writes the forms' values to the ini (Web download's too) and keeps the sections of windows it
+    ''' <summary>Save Settings writes the forms' values to the ini (Web download's too) and keeps the sections of windows it
     ''' does not write; ReadIni puts them back into the controls. The start gates the settings windows at the trial's edition.</summary>
     <Fact>
     Public Sub Settings_SavedAndReadBack()
@@ -116,7 +116,7 @@ Public Class JobsStartTests
         End Try
     End Sub
 
-    ''' <summary>J35: Download All fetches the file the URL names (the from-date keyword filled in) into the output folder.</summary>
+    ''' <summary>Download All fetches the file the URL names (the from-date keyword filled in) into the output folder.</summary>
     <Fact>
     Public Sub HttpDownload_FromLocalServer()
         JobsEnv.Ready()

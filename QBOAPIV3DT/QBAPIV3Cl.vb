@@ -1,5 +1,5 @@
 ' QBOAPIV3DT: the maker's library for the online edition, written from its callers
-' (qbCommonOAuth2.vb, qbCommonQBOV3.vb, QBCommon.4.vb, qbCommon.2.vb, SecurityIncludeM.vb).
+' (qbCommonOAuth2.vb, qbCommonQBOV3.vb, qbCommon.GetSetValues.vb, qbCommon.QBOpen.vb, SecurityIncludeM.vb).
 Imports System.IO
 Imports System.Security.Cryptography
 Imports System.Text

@@ -1,5 +1,5 @@
 ' QBOAPIV3DT: the maker's library for the online edition, written from its callers
-' (qbCommonOAuth2.vb, qbCommonQBOV3.vb, qbCommon.10.vb, qbCommon.12.vb, frmQBConnectDist.vb).
+' (qbCommonOAuth2.vb, qbCommonQBOV3.vb, qbCommon.ItemArrays.vb, qbCommon.AccountQuery.vb, frmQBConnectDist.vb).
 Imports System.IO
 Imports Intuit.Ipp.Core
 Imports Intuit.Ipp.Data

@@ -182,7 +182,7 @@ Partial Friend Class frmMain
 		Me.mnuProductUpdate = Mnu(mnuHelp, "mnuProductUpdate", "Check for updates", "")
 		Me.mnuPayRenewal = Mnu(mnuHelp, "mnuPayRenewal", "Pay for Renewal", "")
 		'
-		'SSTab1: page order fixed by dravaLorMeterBillingM.3 (TabMainEn .. TabInternalEn)
+		'SSTab1: page order fixed by dravaLorMeterBillingM.Constants (TabMainEn .. TabInternalEn)
 		'
 		Me.SSTab1 = New System.Windows.Forms.TabControl()
 		Me.SSTab1.Name = "SSTab1"

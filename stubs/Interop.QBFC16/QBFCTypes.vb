@@ -462,7 +462,7 @@ Namespace Interop.QBFC16
         Public Property SalesAndPurchase As ISalesAndPurchase
     End Class
     ''' <summary>Fields of items of every kind. Each kind below has only its own further fields, so that reading one it
-    ''' lacks fails late-bound, as the program expects (Add2ItemAR, qbCommon.10.vb, skips it under On Error Resume Next).</summary>
+    ''' lacks fails late-bound, as the program expects (Add2ItemAR, qbCommon.ItemArrays.vb, skips it under On Error Resume Next).</summary>
     Public Class QBItemRet : Inherits QBListRet
         Public Property DataExtRetList As IDataExtRetList
         ''' <summary>The kind of item, from its class (read late-bound by ItemQuerySub).</summary>

@@ -308,7 +308,7 @@ ErrHandler:
         Dim keyN As String
         Dim connI As Integer
         Dim qbCompCnt As Integer
-        Dim tmpSting As String
+        Dim tmpString As String
         Dim QBconnTkt As String
         Dim scanOut As String
         Dim theSubKey As String = pSubKey
@@ -329,7 +329,7 @@ ErrHandler:
             QBCompanySelectedFromFormLO = New List(Of String)
             For connI = 0 To keyCnt
                 QBconnTkt = ""
-                tmpSting = ""
+                tmpString = ""
                 ' Drops as many leading characters as the ConnTkt prefix has, then splits at
                 ' the first tab. For example, "ConnTktAcme<tab>ab12" gives "Acme" in row 0 and
                 ' "ab12" in row 1. Entries with no tab or an empty left part are skipped and
@@ -337,13 +337,13 @@ ErrHandler:
                 keyN = Mid(QBOEConnectionsAR(connI), Len(QBOEKeyConnTktCon) + 1)
                 i = InStr(keyN, Chr(9))
                 If i > 0 Then
-                    tmpSting = Trim(Mid(keyN, i + 1))
+                    tmpString = Trim(Mid(keyN, i + 1))
                     QBconnTkt = Trim(Left(keyN, i - 1))
                 End If
                 If QBconnTkt <> "" Then
                     QBOECompRegistryAR(0, qbCompCnt) = QBconnTkt
                     QBCompanySelectedFromFormLO.Add(QBconnTkt)
-                    QBOECompRegistryAR(1, qbCompCnt) = tmpSting
+                    QBOECompRegistryAR(1, qbCompCnt) = tmpString
                     qbCompCnt += 1
                 End If
             Next

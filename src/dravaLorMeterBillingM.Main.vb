@@ -685,7 +685,7 @@ L0:
     ''' OSCommon.DataPath, when present, first replaces ReadingsNamesAR and leaves ReadingsAbvAR
     ''' untouched.
     ''' </summary>
-    Public Sub PopluateReadingNames(ByRef pCBOAR As List(Of ComboBox), Optional ByRef pOutReason As String = "")
+    Public Sub PopulateReadingNames(ByRef pCBOAR As List(Of ComboBox), Optional ByRef pOutReason As String = "")
         On Error GoTo L0
         CommonM.TheFFN = OSCommon.DataPath & "ReadingNames.txt"
         If My.Computer.FileSystem.FileExists(CommonM.TheFFN) Then

@@ -25,7 +25,7 @@ Friend Class frmCustomerMetersLists
         CommonM.CollectionClear(cMetersCustomer)
         CommonM.CollectionClear(cNotMeterCust)
         CommonM.CollectionClear(cNotMeterCustMeterLinkErrors)
-        Dim iCollectionPement, iArrayPosition, x, sMeterLinkCustomerCnt As Integer
+        Dim iCollectionElement, iArrayPosition, x, sMeterLinkCustomerCnt As Integer
         Dim custName, MeterLinkCustomerNme, sMeterLinkCustomer, AnswerToUpdate, s, sPreviousMeterLinkName As String
         Dim sMeterLinkCustomerArr(), sMeterLinkCustomerQBFCErrorsArr(), sMeterLinkCustomerChoices(), sPreviousMeterLinkArr() As String
         Dim j, ArrCnt As Integer
@@ -74,12 +74,12 @@ Friend Class frmCustomerMetersLists
                         sarCnt = UBound(sAR)
                         For x = 0 To sarCnt
                             ' Linear search of the meter names. When nothing matches, the For ends
-                            ' with iCollectionPement equal to iMetersCustomerPosition, which the
+                            ' with iCollectionElement equal to iMetersCustomerPosition, which the
                             ' next test treats as "not found".
-                            For iCollectionPement = 0 To iMetersCustomerPosition - 1
-                                If sAR(x) = sMeterLinkCustomerChoices(iCollectionPement) Then Exit For
-                            Next iCollectionPement
-                            If iCollectionPement >= iMetersCustomerPosition Then
+                            For iCollectionElement = 0 To iMetersCustomerPosition - 1
+                                If sAR(x) = sMeterLinkCustomerChoices(iCollectionElement) Then Exit For
+                            Next iCollectionElement
+                            If iCollectionElement >= iMetersCustomerPosition Then
                                 ' Each message lands in its own slot of the error array, because
                                 ' the index advances after every append.
                                 If iMeterLinkQBFCErrors > UBound(sMeterLinkCustomerQBFCErrorsArr) Then ReDim Preserve sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors)
@@ -88,20 +88,20 @@ Friend Class frmCustomerMetersLists
                             Else
                                 ' The Collection is one-based while the name array is zero-based,
                                 ' hence the +1 to fetch the matching meter record.
-                                aCustomerRet = cMetersCustomer(iCollectionPement + 1)
+                                aCustomerRet = cMetersCustomer(iCollectionElement + 1)
                                 If aCustomerRet.DataExtRetList Is Nothing Then
                                     If iMeterLinkQBFCErrors > UBound(sMeterLinkCustomerQBFCErrorsArr) Then ReDim Preserve sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors)
                                     sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "no Meter custom field " & vbNewLine
                                     iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
                                 Else
                                     ArrCnt = aCustomerRet.DataExtRetList.Count
-                                    ' iCollectionPement is reused here as the counter over the
+                                    ' iCollectionElement is reused here as the counter over the
                                     ' meter record's fields, since the found position has already
                                     ' been used to fetch the record.
-                                    For iCollectionPement = 0 To aCustomerRet.DataExtRetList.Count - 1
-                                        s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtName.GetValue()
+                                    For iCollectionElement = 0 To aCustomerRet.DataExtRetList.Count - 1
+                                        s = aCustomerRet.DataExtRetList.GetAt(iCollectionElement).DataExtName.GetValue()
                                         If s = MeterBillingMgr.frmMain.cboCFCustMeterLink.Text Then
-                                            s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtValue.GetValue()
+                                            s = aCustomerRet.DataExtRetList.GetAt(iCollectionElement).DataExtValue.GetValue()
                                             ' A meter links back correctly only when its own link
                                             ' field equals this customer's full name in full. A
                                             ' meter linked to "Smith" while the customer is
@@ -143,20 +143,20 @@ GetOutCust:
                         sAR = Split(DataExtValue, "~")
                         sarCnt = UBound(sAR)
                         For x = 0 To sarCnt
-                            For iCollectionPement = 0 To cMetersPosition - 1
-                                If sAR(x) = sMeterLinkCustomerArr(iCollectionPement) Then Exit For
-                            Next iCollectionPement
-                            If iCollectionPement >= cMetersPosition Then
-                                iCollectionPement = iCollectionPement
+                            For iCollectionElement = 0 To cMetersPosition - 1
+                                If sAR(x) = sMeterLinkCustomerArr(iCollectionElement) Then Exit For
+                            Next iCollectionElement
+                            If iCollectionElement >= cMetersPosition Then
+                                iCollectionElement = iCollectionElement
                             Else
-                                aCustomerRet = cMeters(iCollectionPement + 1)
+                                aCustomerRet = cMeters(iCollectionElement + 1)
                                 If aCustomerRet.DataExtRetList Is Nothing Then
                                 Else
                                     ArrCnt = aCustomerRet.DataExtRetList.Count
-                                    For iCollectionPement = 0 To aCustomerRet.DataExtRetList.Count - 1
-                                        s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtName.GetValue()
+                                    For iCollectionElement = 0 To aCustomerRet.DataExtRetList.Count - 1
+                                        s = aCustomerRet.DataExtRetList.GetAt(iCollectionElement).DataExtName.GetValue()
                                         If s = MeterBillingMgr.frmMain.cboCFCustMeterLink.Text Then
-                                            s = aCustomerRet.DataExtRetList.GetAt(iCollectionPement).DataExtValue.GetValue()
+                                            s = aCustomerRet.DataExtRetList.GetAt(iCollectionElement).DataExtValue.GetValue()
                                             If Array.IndexOf(Split(s, "~"), custName) < 0 Then
                                                 cNotMeterCustMeterLinkErrors.Add(CustomerRet)
                                             End If

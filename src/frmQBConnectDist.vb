@@ -634,7 +634,7 @@ ErrHandler:
         Dim compiList As List(Of Company)
         Dim mOpenOpt1 As Boolean
         Dim mOpenOpt2 As Boolean
-        Dim Tired As Boolean = False
+        Dim Tried As Boolean = False
         Try
             msg = "set Manage Connection To Disconnection Entered "
             fnDebug(msg, 5, False, True, True, False, False, False, 3000000)
@@ -660,7 +660,7 @@ ErrHandler:
             compiList = compiList
             TheContext = Nothing
             foundWb = True
-            Tired = True
+            Tried = True
             If QBConnectionState = "N" Then
                 mNop = mNop
             Else
@@ -677,7 +677,7 @@ ErrHandler:
             OAuthProfileFFn = ""
 
             Dim url = "https://status.developer.intuit.com/"
-            If Tired = True Then
+            If Tried = True Then
                 ' When QBOpenIt fails, the function returns False with the reason in pOutReason,
                 ' with no dialog shown.
                 If Not QBOpenIt(True, mOpenOpt1, mOpenOpt2, foundWb, pOutReason) Then

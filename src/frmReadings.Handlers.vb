@@ -11,7 +11,7 @@ Partial Friend Class frmReadings
     ''' AddHandlers runs last so that cboExtraItem has been filled before its combos get the
     ''' Validating handler.
     ''' </summary>
-    Private Sub PolulateListOFs()
+    Private Sub PopulateListOFs()
         Call CommonM.MakeCtlArray(_txtMaxBlankRows_0, txtMaxBlankRows, 100, Me, False)
         Call CommonM.MakeCtlArray(_txtReadingMaxDigits_0, txtReadingMaxDigits, 100, Me, False)
         Call CommonM.MakeCtlArray(_txtRowStart_0, txtRowStart, 100, Me, False)
@@ -55,7 +55,7 @@ Partial Friend Class frmReadings
 
         If iniRead = False Then
             Call CommonM.CreateCtlCollection(Me, -3, "")
-            Call PolulateListOFs()
+            Call PopulateListOFs()
             Call LoadCOLsIntoCBOs()
             Call ReadIni(Me, True, True, Nothing, False, -32, -32, "")
             iniRead = True
@@ -185,7 +185,7 @@ EventExitSub:
 
         If iniRead = False Then
             Call CommonM.CreateCtlCollection(Me, -3, "")
-            Call PolulateListOFs()
+            Call PopulateListOFs()
             Call LoadCOLsIntoCBOs()
             Call ReadIni(Me, True, True, Nothing, False, -32, -32, "")
             iniRead = True
@@ -198,7 +198,7 @@ EventExitSub:
 
     ''' <summary>
     ''' Every column list gets the same arguments. cboReadingName is filled separately, by
-    ''' PopluateReadingNames.
+    ''' PopulateReadingNames.
     ''' </summary>
     Private Sub LoadCOLsIntoCBOs()
         Call CommonM.LoadColsIntoCBOArray(cboCustomerLO, True, -2, "")
@@ -213,7 +213,7 @@ EventExitSub:
         Call CommonM.LoadColsIntoCBOArray(cboReadingsDate, True, -2, "")
         Call CommonM.LoadColsIntoCBOArray(cboReadingsDatePrev, True, -2, "")
 
-        Call dravaLorMeterBillingM.PopluateReadingNames(cboReadingName, "")
+        Call dravaLorMeterBillingM.PopulateReadingNames(cboReadingName, "")
 
     End Sub
 

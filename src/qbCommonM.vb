@@ -247,57 +247,57 @@ Partial Module qbCommon
         On Error GoTo ErrHnd
         WhereAT = "GITTSFO starting"
         pOutTypeCode = ""
-        Dim ordertypaAj As String
-        ordertypaAj = ""
+        Dim ItemTypeName As String
+        ItemTypeName = ""
         Select Case pTT
             Case OrderRetTypes.ItemInventoryRet
-                ordertypaAj = "ItemInventoryRet"
+                ItemTypeName = "ItemInventoryRet"
                 ' Mid takes the fifth character, the first letter after "Item". For example,
                 ' "ItemInventoryRet" gives "I", "ItemServiceRet" gives "S" and
                 ' "ItemOtherChargeRet" gives "O".
-                pOutTypeCode = Mid(ordertypaAj, 5, 1)
+                pOutTypeCode = Mid(ItemTypeName, 5, 1)
             Case OrderRetTypes.ItemInventoryAssemblyRet
-                ordertypaAj = "ItemInventoryAssemblyRet"
+                ItemTypeName = "ItemInventoryAssemblyRet"
                 ' A fixed code is needed here, because the fifth character of
                 ' "ItemInventoryAssemblyRet" is "I", the same as the plain inventory code.
                 pOutTypeCode = "A"
             Case OrderRetTypes.ItemNonInventoryRet
-                ordertypaAj = "ItemNonInventoryRet"
-                pOutTypeCode = Mid(ordertypaAj, 5, 1)
+                ItemTypeName = "ItemNonInventoryRet"
+                pOutTypeCode = Mid(ItemTypeName, 5, 1)
             Case OrderRetTypes.ItemServiceRet
-                ordertypaAj = "ItemServiceRet"
-                pOutTypeCode = Mid(ordertypaAj, 5, 1)
+                ItemTypeName = "ItemServiceRet"
+                pOutTypeCode = Mid(ItemTypeName, 5, 1)
             Case OrderRetTypes.ItemSubtotalRet
-                ordertypaAj = "ItemSubtotalRet"
+                ItemTypeName = "ItemSubtotalRet"
                 ' "ItemSubtotalRet" would yield "S", the same as Service, so it gets "T".
                 pOutTypeCode = "T"
             Case OrderRetTypes.ItemSalesTaxRet
-                ordertypaAj = "ItemSalesTaxRet"
+                ItemTypeName = "ItemSalesTaxRet"
                 ' Sales tax gets "X" rather than another "S", and the tax group gets the
                 ' two-letter "XG".
                 pOutTypeCode = "X"
             Case OrderRetTypes.ItemSalesTaxGroupRet
-                ordertypaAj = "ItemSalesTaxGroupRet"
+                ItemTypeName = "ItemSalesTaxGroupRet"
                 pOutTypeCode = "XG"
             Case OrderRetTypes.ItemPaymentRet
-                ordertypaAj = "ItemPaymentRet"
-                pOutTypeCode = Mid(ordertypaAj, 5, 1)
+                ItemTypeName = "ItemPaymentRet"
+                pOutTypeCode = Mid(ItemTypeName, 5, 1)
 
             Case OrderRetTypes.ItemGroupRet
-                ordertypaAj = "ItemGroupRet"
-                pOutTypeCode = Mid(ordertypaAj, 5, 1)
+                ItemTypeName = "ItemGroupRet"
+                pOutTypeCode = Mid(ItemTypeName, 5, 1)
             Case OrderRetTypes.ItemOtherChargeRet
-                ordertypaAj = "ItemOtherChargeRet"
-                pOutTypeCode = Mid(ordertypaAj, 5, 1)
+                ItemTypeName = "ItemOtherChargeRet"
+                pOutTypeCode = Mid(ItemTypeName, 5, 1)
             Case OrderRetTypes.ItemDiscountRet
-                ordertypaAj = "ItemDiscountRet"
-                pOutTypeCode = Mid(ordertypaAj, 5, 1)
+                ItemTypeName = "ItemDiscountRet"
+                pOutTypeCode = Mid(ItemTypeName, 5, 1)
             Case OrderRetTypes.ItemFixedAssetRet
-                ordertypaAj = "ItemFixedAssetRet"
-                pOutTypeCode = Mid(ordertypaAj, 5, 1)
+                ItemTypeName = "ItemFixedAssetRet"
+                pOutTypeCode = Mid(ItemTypeName, 5, 1)
         End Select
         ' The explicit Return keeps a normal run from falling into the error handler.
-        Return ordertypaAj
+        Return ItemTypeName
 
 ErrHnd:
         Ern = Err.Number

@@ -439,7 +439,7 @@ Partial Module CommonM
                     If retB = 7 Then
                         DoErrorsNoReturn = True
                         retB = MsgBox("Are you sure you want to terminate?", MsgBoxStyle.YesNo)
-                        If retB = 6 Then
+                        If retB = vbYes Then
                             CloseEnd()
                         End If
                         Continue Do
@@ -452,7 +452,7 @@ Partial Module CommonM
                 ' with SetSkip set.
                 If retB = pTermOn Then
                     retB = MsgBox("Are you sure you want to terminate?", MsgBoxStyle.YesNo)
-                    If retB = 6 Then
+                    If retB = vbYes Then
                         CloseEnd()
                     End If
                     SetSkip = True

@@ -82,7 +82,7 @@ Module InternarProcesses
 
                                 retB = MsgBox("Customer has no active jobs Cust=" & curCust, MsgBoxStyle.YesNo)
                             End If
-                            If retB <> 6 Then curCust = "" : Exit Do
+                            If retB <> vbYes Then curCust = "" : Exit Do
                         End If
 
                         ' The count restarts and curCust takes this customer's name, so the next

@@ -395,9 +395,8 @@ GetKeyError: ' Cleanup After An Error Has Occured...
 		Clipboard.SetText("support@LorveTor.com")
 		lblMsg.Text = "Clipboard now has support@LorveTor.com in it. Paste into your email to address"
 
-		' Style 4 shows Yes and No buttons, and 6 is the Yes result.
-		retB = MsgBox("Try to Invoke your email program?", 4)
-		If retB = 6 Then
+		retB = MsgBox("Try to Invoke your email program?", MsgBoxStyle.YesNo)
+		If retB = vbYes Then
 			retB = ShellExecute(0, vbNullString, "mailto:support@LorveTor.com", vbNullString, AaaTeXEXEPath, 1)
 			' A return of 32 or less from ShellExecute means it failed, for example when there is
 			' no mail handler.

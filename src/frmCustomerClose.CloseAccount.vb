@@ -391,7 +391,7 @@ CustFound:
                                     msgStr = "Customer (" & CustericName & ") has a balance Of " & DedBalance.ToString(CommonM.FormatAmt) & " Continue To make inactive?"
                                     Call CommonM.fnDebug(msgStr) 'open CO OK
                                     CommonM.retB = MsgBox("Customer (" + CustericName + ") has a balance of " + DedBalance.ToString(CommonM.FormatAmt) + " continue to make inactive?", MsgBoxStyle.YesNo)
-                                    KillMsg = CommonM.retB = 6
+                                    KillMsg = CommonM.retB = vbYes
                                 End If
 
                                 ' The negation of KillMsg is passed as text, so a confirmed

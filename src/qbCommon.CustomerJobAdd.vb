@@ -103,7 +103,7 @@ BuildCustomer:
 		' From here CustomerRet holds this response's detail, so the next call copies from it
 		' rather than from the record read earlier.
 		CustomerRet = Response.Detail
-		retB = 6
+		retB = vbYes
 		Msg = "Status: Code = " & Response.StatusCode & ", Message = " & Response.StatusMessage & ", Severity = " & Response.StatusSeverity & vbCrLf
 		' Status 0 counts the add. Status 1 falls through with no count and no prompt. Any higher
 		' status logs the status line and both XML messages, then asks the user whether to go on.

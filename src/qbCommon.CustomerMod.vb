@@ -116,9 +116,9 @@ Partial Module qbCommon
             StatusMessage = Response.StatusMessage
             StatusCode = Response.StatusCode
             StatusSeverity = Response.StatusSeverity
-            ' retB stays 6 on success and when the status is 1 or below, and takes the status code
+            ' retB stays vbYes on success and when the status is 1 or below, and takes the status code
             ' when it is above 1.
-            retB = 6
+            retB = vbYes
             Msg = Response.Type.GetAsString() & " Status: Code = " & Response.StatusCode & ", Message = " & Response.StatusMessage & ", Severity = " & Response.StatusSeverity & vbCrLf
 
             ' Status 0 always counts as success; 530 counts too, but only when DoingQBOE is set.

@@ -179,7 +179,7 @@ ReSend:
                              MsgBoxStyle.YesNoCancel,
                              7, False, False, 0, 0, Nothing, False, Nothing, 1, False, False)
 
-                    If retB = 6 Then qbDoRequest = True : GoTo ReSend
+                    If retB = vbYes Then qbDoRequest = True : GoTo ReSend
                 End If
 
                 pOutReason = Msg
@@ -209,7 +209,7 @@ ReSend:
                     DoErrorsNoReturn(Msg, hdr, Reason, MsgBoxStyle.YesNoCancel, 7, False, False, 0, 0, Nothing, False, Nothing, 1, False, False)
                     ' Yes goes back to ReTry, which clears the collections and resets the result
                     ' to True before resending.
-                    If retB = 6 Then GoTo ReTry
+                    If retB = vbYes Then GoTo ReTry
 
                 Else
                     DoErrorsNoReturnCancel(Msg, "ERROR" & vbTab & Row & vbTab & theName & vbTab & Msg,

@@ -404,10 +404,10 @@ zzC999:
                 End If
 
                 If MoreStr <> "" Then
-                    ' A return value of 6 is the Yes button. In that case the collected text
+                    ' The Yes button makes the collected text
                     ' replaces the clipboard contents.
                     retB = MsgBox(MoreStr, MsgBoxStyle.YesNo)
-                    If retB = 6 Then My.Computer.Clipboard.Clear() : My.Computer.Clipboard.SetText(MoreStr)
+                    If retB = vbYes Then My.Computer.Clipboard.Clear() : My.Computer.Clipboard.SetText(MoreStr)
                 End If
                 Exit Sub
             End If

@@ -169,7 +169,7 @@ Partial Module qbCommon
                 pOutEditSequence = CustomerRet.EditSequence.GetValue()
                 QBCommonBoth.EditSequence = CustomerRet.EditSequence.GetValue()
             End If
-            retB = 6
+            retB = vbYes
 
             ' A successful add increments counter slot 5. Under QBOE, status 530 is counted as a
             ' success as well.

@@ -626,12 +626,8 @@ SecurityOK:
                                         End If
                                         ' Lists with fewer than two items that were not added to
                                         ' above then get the value appended and selected.
-                                        If CBO.Items.Count < 2 OrElse CBO.DropDownStyle = ComboBoxStyle.DropDown Then      'if drop down does not have value, add it. Helps with using ini in different pc's
-                                            If CBO.DropDownStyle = ComboBoxStyle.DropDown Then
-                                                CBO.Items.Add(KeyValHold)
-                                            Else
-                                                CBO.Items.Add(KeyVal)
-                                            End If
+                                        If CBO.Items.Count < 2 Then      'if drop down does not have value, add it. Helps with using ini in different pc's
+                                            CBO.Items.Add(KeyVal)
                                             CBO.SelectedIndex = CBO.Items.Count - 1
                                             GoTo NextCTLCheck1
                                         End If

@@ -72,16 +72,7 @@ Module InternarProcesses
                         ' customer's jobs is checked; any answer but Yes (6) ends the loop,
                         ' leaving the output with the rows written so far.
                         If actA <> 1 And curCust <> "" Then
-                            If actA > 1 Then
-
-                                WriteLog("WARNING" & vbTab & InCnt & vbTab & curCust & vbTab & "Customer has " & actA & " active jobs Cust=" & curCust, False, False, "", "", "", "", "", "", "")
-
-                                retB = MsgBox("Customer has " & actA & " active jobs Cust=" & curCust, MsgBoxStyle.YesNo)
-                            Else
-                                WriteLog("WARNING" & vbTab & InCnt & vbTab & curCust & vbTab & "Customer has no active jobs Cust=" & curCust, False, False, "", "", "", "", "", "", "")
-
-                                retB = MsgBox("Customer has no active jobs Cust=" & curCust, MsgBoxStyle.YesNo)
-                            End If
+                            retB = WarnActiveJobs(curCust, actA, MsgBoxStyle.YesNo)
                             If retB <> vbYes Then curCust = "" : Exit Do
                         End If
 
@@ -153,19 +144,22 @@ nextline:
 NewXXline:
                 PrintLine(4, InLine)
             Loop
-            If actA <> 1 And curCust <> "" Then
-                If actA > 1 Then
-                    WriteLog("WARNING" & vbTab & InCnt & vbTab & curCust & vbTab & "Customer has " & actA & " active jobs Cust=" & curCust, False, False, "", "", "", "", "", "", "")
-                    retB = MsgBox("Customer has " & actA & " active jobs Cust=" & curCust)
-                Else
-                    WriteLog("WARNING" & vbTab & InCnt & vbTab & curCust & vbTab & "Customer has no active jobs Cust=" & curCust, False, False, "", "", "", "", "", "", "")
-                    retB = MsgBox("Customer has no active jobs Cust=" & curCust)
-                End If
-            End If
+            ' The last customer's count has no later customer row to check it.
+            If actA <> 1 And curCust <> "" Then retB = WarnActiveJobs(curCust, actA)
         End If
 
         FileClose(1, 4)
 
     End Sub
+
+    ''' <summary>
+    ''' Logs and shows that pCust has pActA active jobs (or none), with the buttons of pStyle, and
+    ''' returns the answer.
+    ''' </summary>
+    Private Function WarnActiveJobs(ByVal pCust As String, ByVal pActA As Short, Optional ByVal pStyle As MsgBoxStyle = MsgBoxStyle.OkOnly) As MsgBoxResult
+        Dim s As String = If(pActA > 1, "Customer has " & pActA & " active jobs Cust=", "Customer has no active jobs Cust=") & pCust
+        WriteLog("WARNING" & vbTab & InCnt & vbTab & pCust & vbTab & s, False, False, "", "", "", "", "", "", "")
+        Return MsgBox(s, pStyle)
+    End Function
 
 End Module

@@ -73,6 +73,8 @@ Friend Class frmCustomerMetersLists
                         sAR = Split(DataExtValue, "~")
                         sarCnt = UBound(sAR)
                         For x = 0 To sarCnt
+                            ' Each meter name adds at most one message, so one slot is made room for here.
+                            If iMeterLinkQBFCErrors > UBound(sMeterLinkCustomerQBFCErrorsArr) Then ReDim Preserve sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors)
                             ' Linear search of the meter names. When nothing matches, the For ends
                             ' with iCollectionElement equal to iMetersCustomerPosition, which the
                             ' next test treats as "not found".
@@ -82,7 +84,6 @@ Friend Class frmCustomerMetersLists
                             If iCollectionElement >= iMetersCustomerPosition Then
                                 ' Each message lands in its own slot of the error array, because
                                 ' the index advances after every append.
-                                If iMeterLinkQBFCErrors > UBound(sMeterLinkCustomerQBFCErrorsArr) Then ReDim Preserve sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors)
                                 sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "Meter (" & sAR(x) & ") not found " & vbNewLine
                                 iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
                             Else
@@ -90,7 +91,6 @@ Friend Class frmCustomerMetersLists
                                 ' hence the +1 to fetch the matching meter record.
                                 aCustomerRet = cMetersCustomer(iCollectionElement + 1)
                                 If aCustomerRet.DataExtRetList Is Nothing Then
-                                    If iMeterLinkQBFCErrors > UBound(sMeterLinkCustomerQBFCErrorsArr) Then ReDim Preserve sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors)
                                     sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "no Meter custom field " & vbNewLine
                                     iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
                                 Else
@@ -108,7 +108,6 @@ Friend Class frmCustomerMetersLists
                                             ' "Smith:Job1" counts as a mismatch.
                                             If s <> custName Then
                                                 If cNotMeterCustMeterLinkErrors.Count = 0 OrElse cNotMeterCustMeterLinkErrors(cNotMeterCustMeterLinkErrors.Count) IsNot CustomerRet Then cNotMeterCustMeterLinkErrors.Add(CustomerRet)
-                                                If iMeterLinkQBFCErrors > UBound(sMeterLinkCustomerQBFCErrorsArr) Then ReDim Preserve sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors)
                                                 sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) = sMeterLinkCustomerQBFCErrorsArr(iMeterLinkQBFCErrors) & "Meter does not match (" & sAR(x) & ") " & vbNewLine
                                                 iMeterLinkQBFCErrors = iMeterLinkQBFCErrors + 1
                                             End If

@@ -102,7 +102,8 @@ Partial Module CommonM
             End If
             ' The tooltip text is appended, so a level, testing or internal marker in the tooltip
             ' works the same as one in the Tag.
-            pToolTip2 = pToolTip.GetToolTip(Ctl).ToString
+            pToolTip2 = ""
+            If pToolTip IsNot Nothing Then pToolTip2 = pToolTip.GetToolTip(Ctl).ToString
             tParse = tParse & pToolTip2 & tTag
             tTag = tParse
             '//////////////////////////////////////////
@@ -157,11 +158,13 @@ Partial Module CommonM
                 paramStr = Trim(Mid(tTag, LIdx + 1, RIdx - LIdx - 1))
                 '//////////////////////////////////////////
             Else
-                ' Without "(", a "{word" marker is read instead. For "{DESKTOP}", no space gives
-                ' eIdx = 9, and Mid(2, 7) = "DESKTOP", which drops the closing brace.
+                ' Without "(", a "{word" marker is read instead. The word ends at the first space or
+                ' "}", so "{DESKTOP}", "{DESKTOP} ..." and "{DESKTOP}tooltip" all give "DESKTOP".
                 LIdx = InStr(tTag, "{")
                 If LIdx > 0 Then
                     eIdx = InStr(LIdx + 1, tTag, " ")
+                    bIdx = InStr(LIdx + 1, tTag, "}")
+                    If bIdx > 0 And (eIdx = 0 Or bIdx < eIdx) Then eIdx = bIdx
                     If eIdx = 0 Then
                         eIdx = Len(tTag)
                     End If
@@ -233,8 +236,7 @@ CntinueForNext:
             '//////////////////////////////////////////
             If Len(tvParms) > 0 Then
                 ' A DESKTOP marker disables and unchecks the control when DoingQBOE is set and not
-                ' testing. Exit For then leaves the whole control loop, so later controls in the
-                ' collection are not processed in this call.
+                ' testing, and the loop goes on with the next control.
                 If tvParms = "DESKTOP" AndAlso DoingQBOE And Not MyTesting Then
                     Ctl.Enabled = False
                     If TypeOf Ctl Is RadioButton Then
@@ -245,7 +247,7 @@ CntinueForNext:
                         CHK.Checked = False
                     Else
                     End If
-                    Exit For
+                    Continue For
                 End If
             End If
         Next

@@ -200,11 +200,13 @@ L0:
             change = Trim(Mid$(aTxt, pos + 1, I1 - pos - 1))
           End If
         Else
-          ' The brace form is read only when there is no "(". For "{DESKTOP}", I1 falls back to
-          ' Len=9 and Mid(2, 7) yields "DESKTOP".
+          ' The brace form is read only when there is no "(". The word ends at the first space or
+          ' "}", so "{DESKTOP}", "{DESKTOP} ..." and "{DESKTOP}tooltip" all yield "DESKTOP".
           pos = InStr(aTxt, "{")
           If pos > 0 Then
             I1 = InStr(pos + 1, aTxt, " ")
+            I2 = InStr(pos + 1, aTxt, "}")
+            If I2 > 0 AndAlso (I1 = 0 OrElse I2 < I1) Then I1 = I2
             If I1 = 0 Then I1 = Len(aTxt)
             who = UCase$(Trim$(Mid$(aTxt, pos + 1, I1 - pos - 1)))
           End If
@@ -268,8 +270,7 @@ skip:
           End If
         End If
         ' A DESKTOP brace tag disables and clears the control while DoingQBOE is set outside
-        ' testing. Exit For then ends the whole control loop, so later controls in the collection
-        ' are not processed.
+        ' testing, and the loop goes on with the next control.
         If Len(who) > 0 Then
           If who = "DESKTOP" AndAlso DoingQBOE AndAlso Not MyTesting Then
             Ctl.Enabled = False
@@ -279,7 +280,7 @@ skip:
               CHK = Ctl : CHK.Checked = False
             Else
             End If
-            Exit For
+            Continue For
           End If
         End If
       Next

@@ -30,7 +30,7 @@ Partial Friend Class frmReadings
         Call CommonM.MakeCtlArray(_cboReadingsCol_0, cboReadingsCol, 20, Me, False)
         Call CommonM.MakeCtlArray(_cboReadingsDate_0, cboReadingsDate, 20, Me, False)
         Call CommonM.MakeCtlArray(_cboReadingsDatePrev_0, cboReadingsDatePrev, 20, Me, False)
-        Call CommonM.MakeCtlArray(_cboCustomerCol_0, cboReadingName, 20, Me, False)
+        Call CommonM.MakeCtlArray(_cboReadingName_0, cboReadingName, 20, Me, False)
         AddHandlers() 'for the extra gems
     End Sub
 

@@ -52,6 +52,24 @@ Public Class JobsStartTests
         Assert.Equal(7, thisPV)
     End Sub
 
+    ''' <summary>With the online edition, every control marked {DESKTOP} in its Tag is disabled, also with text after the marker.</summary>
+    <Fact>
+    Public Sub EditionEnables_DesktopMarkersOff()
+        JobsEnv.Ready()
+        Dim ctls() As System.Windows.Forms.Control = {FormMain.cmdEditRunOnly, FormMain.cmdLoadInitialReadings, FormMain.cmdStop}
+        FormMain.cmdEditRunOnly.Tag = "{DESKTOP}" : FormMain.cmdLoadInitialReadings.Tag = "{DESKTOP} only" : FormMain.cmdStop.Tag = "{Desktop}"
+        DoingQBOE = True
+        Try
+            Assert.True(SetPVEnables(FormMain, FormMain.ToolTip1))
+            Assert.All(ctls, Sub(c) Assert.False(c.Enabled, c.Name))
+        Finally
+            DoingQBOE = False
+            For Each c In ctls
+                c.Tag = Nothing : c.Enabled = True
+            Next
+        End Try
+    End Sub
+
     ''' <summary>The update check asks the vendor's server, which holds no licence: no update, nothing disabled, still a trial.</summary>
     <Fact>
     Public Sub UpdateCheck_Refused()
@@ -94,6 +112,11 @@ Public Class JobsStartTests
     Public Sub Settings_SavedAndReadBack()
         JobsEnv.Ready()
         Assert.True(FormReadings.chkMultipleReadings.Enabled) ' "(Gold Edition or Better)": gated after the licence check
+        ' the readings layout: the customer column offers the columns, the reading name the reading names
+        Dim offers = Function(c As Windows.Forms.ComboBox) c.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToList()
+        Assert.Contains("B", offers(FormReadings.cboCustomerLO(0)))
+        Assert.DoesNotContain("Gas", offers(FormReadings.cboCustomerLO(0)))
+        Assert.Contains("Gas", offers(FormReadings.cboReadingName(0)))
         Dim http As frmHTTPSettings = MeterBillingMgr.My.MyProject.Forms.frmHTTPSettings
         http.Logical_Form_Load(0, "")
         http.txtHTTPOutFn.Text = "Water.IIF"

@@ -38,9 +38,9 @@ Partial Module CommonM
                 ' checks pass, so the result is "EFG". The shared check after the If repeats the
                 ' cut with the same result.
                 EndPos = StartPos + FieldLen - 1
-                ' The start must be strictly less than the line length. With a 10-character line,
-                ' start 10 is rejected even though one character exists there.
-                If StartPos < Len(pS) Then
+                ' The start must lie on the line. With a 10-character line, start 10 still gives
+                ' its last character.
+                If StartPos <= Len(pS) Then
                     If EndPos <= Len(pS) Then
                         retC = Mid(pS, StartPos, FieldLen)
                     End If
@@ -75,7 +75,7 @@ Partial Module CommonM
 
         ' Any other part count leaves StartPos at 0. On a non-empty line, Mid then raises an error
         ' because it needs a start of at least 1, and the handler returns "".
-        If StartPos < Len(pS) Then
+        If StartPos <= Len(pS) Then
             If EndPos <= Len(pS) Then
                 retC = Mid(pS, StartPos, FieldLen)
             End If

@@ -38,10 +38,10 @@ an:
 b:      'dlm
 ba:
             ' Only the first character of the delimiter text is searched for in stored account
-            ' numbers, taken after "~" becomes a space and the text is trimmed.
+            ' numbers, taken after "~" becomes a space.
             mVr = FormMain.cboAccntNoCloseSuffixDelimiter.Text.Trim
             mVr = mVr.Replace("~", " ")
-            mDLMFirst = Left(mVr.Trim, 1)
+            mDLMFirst = Left(mVr, 1)
             mSNo = 0
 bc:
             mVr = FormMain.cboAccntNoCloseSuffixDelimiter.Text.Trim
@@ -56,11 +56,12 @@ bc:
 ca:
             mAccntNoU = UCase(pAccntNo)
             ' The loop runs to CustomerFNAR's length but indexes CustomerAccntNoAR, so that array
-            ' must hold at least as many entries. Matching is a case-insensitive prefix test, so a
-            ' longer number such as 10015-2 also counts as a row of 1001.
+            ' must hold at least as many entries. Matching is case-insensitive: the number itself
+            ' or the number followed by the delimiter, so 1001-2 counts as a row of 1001 and
+            ' 10015-2 does not.
             For mNn = 0 To CustomerFNAR.Length - 1
                 If CustomerAccntNoAR(mNn) <> "" Then
-                    If CustomerAccntNoAR(mNn).ToUpper.StartsWith(mAccntNoU) Then ' and has a sno
+                    If CustomerAccntNoAR(mNn).ToUpper = mAccntNoU OrElse CustomerAccntNoAR(mNn).ToUpper.StartsWith(mAccntNoU & mDLMFirst) Then ' and has a sno
                         ' The first prefix match sets mSNoNdx; after that only a higher suffix
                         ' (d1 below) moves it, so it ends at the row with the highest suffix.
                         If Not mFound Then mSNoNdx = mNn
@@ -111,8 +112,8 @@ ga:              ' add same dlm
                 ' A two-character delimiter wraps the number, so <> gives 1001<04>; any other
                 ' length leaves both suffix outputs blank, while pOutNxtSuffixNo is still set.
                 If FormMain.cboAccntNoCloseSuffixDelimiter.Text.Length = 1 Then
-                    pOutNxtSuffix = FormMain.cboAccntNoCloseSuffixDelimiter.Text & mTemp
-                    pOutNxtSuffixFull = pAccntNo & FormMain.cboAccntNoCloseSuffixDelimiter.Text & mTemp
+                    pOutNxtSuffix = mDLMFirst & mTemp
+                    pOutNxtSuffixFull = pAccntNo & mDLMFirst & mTemp
                 ElseIf FormMain.cboAccntNoCloseSuffixDelimiter.Text.Length = 2 Then
                     pOutNxtSuffix = Left(FormMain.cboAccntNoCloseSuffixDelimiter.Text, 1) & mTemp &
                                     Right(FormMain.cboAccntNoCloseSuffixDelimiter.Text, 1)

@@ -48,7 +48,8 @@ Module QBCache
     Public Const NameMax As Short = 200
     ''' <summary>
     ''' Custom field labels stored at the slot given by the INDEX column of CUSTITEMDICT rows.
-    ''' DoItemBuildIIF compares them by position with CustFld4ItemsAR.
+    ''' DoItemBuildIIF looks up each CUSTFLDn column's label here and finds it by name in
+    ''' CustFld4ItemsAR.
     ''' </summary>
     Private IIFCFNamesAR() As String
     ''' <summary>
@@ -185,14 +186,13 @@ L0:     Ern = Err.Number() : Erd = Err.Description()
         TheNdxAR = VB6.CopyArray(sNdxAR)
         GetFldIfThere(ItemXListIDAR(ItemXNdx), fListID, False, 0)
         GetFldIfThere(ss, fINVITEMTYPE, False, 0)
-        ' A GRP item switches on group mode and leaves its type slots unset. Any other code is
-        ' mapped to an ENORItemRet value, with -9 for codes the mapping does not list.
+        ' A GRP item switches on group mode. Every code is mapped to an ENORItemRet value, with
+        ' -9 for codes the mapping does not list.
         If ss = "GRP" Then
             InGroupBol = True
-        Else
-            ItemXTypeAR(ItemXNdx) = GetOrirFromIIFInvType(ss)
-            ItemXTypeStrAR(ItemXNdx) = GetItemTypeStringFromOrir(ItemXTypeAR(ItemXNdx), ItemXTypeCodeAR(ItemXNdx))
         End If
+        ItemXTypeAR(ItemXNdx) = GetOrirFromIIFInvType(ss)
+        ItemXTypeStrAR(ItemXNdx) = GetItemTypeStringFromOrir(ItemXTypeAR(ItemXNdx), ItemXTypeCodeAR(ItemXNdx))
         GetFldIfThere(ItemXPriceAR(ItemXNdx), fPRICE, False, 0)
         GetFldIfThere(ItemXCostAR(ItemXNdx), fCOST, False, 0)
         GetFldIfThere(ItemXDescAR(ItemXNdx), fDESC, False, 0)
@@ -209,15 +209,16 @@ L0:     Ern = Err.Number() : Erd = Err.Description()
         Ern = Err.Number() : Erd = Err.Description()
         On Error GoTo L0
         If Ern = 0 Then
-            ' Walks field codes fCUSTFLD1 through fCUSTFLD15 as a consecutive range. Each
-            ' non-empty value is stored in the first slot j where CustFld4ItemsAR(j) equals
-            ' IIFCFNamesAR(j), ignoring case. For example, with CustFld4ItemsAR(0) = Zone and
-            ' IIFCFNamesAR(0) = ZONE, the value goes to ItemXCustomFldValuesAR(0, ItemXNdx).
+            ' Walks field codes fCUSTFLD1 through fCUSTFLD15 as a consecutive range. CUSTFLDn is
+            ' the field of INDEX n - 1, and each non-empty value is stored in the first slot j
+            ' where CustFld4ItemsAR(j) equals that field's label, ignoring case. For example, with
+            ' CustFld4ItemsAR(2) = Zone and IIFCFNamesAR(0) = ZONE, CUSTFLD1 goes to
+            ' ItemXCustomFldValuesAR(2, ItemXNdx).
             For nNdx = fCUSTFLD1 To fCUSTFLD15
                 GetFldIfThere(ss, nNdx, False, 0)
                 If ss <> "" Then
                     For j As Int16 = 0 To UBound(CustFld4ItemsAR)
-                        m1 = UCase(CustFld4ItemsAR(j)) : m2 = UCase(IIFCFNamesAR(j))
+                        m1 = UCase(CustFld4ItemsAR(j)) : m2 = UCase(IIFCFNamesAR(nNdx - fCUSTFLD1))
                         If m1 = m2 Then ItemXCustomFldValuesAR(j, ItemXNdx) = ss : Exit For
                     Next
                 End If
@@ -336,6 +337,8 @@ L0:     Ern = Err.Number() : Erd = Err.Description()
             nm = GetIIFInvTypeFromOrir(ItemXTypeAR(nNdx))
             PrintLine(iFile, "INVITEM" & vbTab & ItemXFNAR(nNdx) & vbTab & ItemXListIDAR(nNdx) & vbTab &
                       nm & vbTab & ItemXPriceAR(nNdx) & vbTab & ItemXCostAR(nNdx) & vbTab & ItemXDescAR(nNdx))
+            ' A group is closed at once, so the items after it are not read back as its members.
+            If nm = "GRP" Then PrintLine(iFile, "ENDGRP")
         Next
         FileClose(iFile)
         DoItemsCacheWriteIIF = True : Exit Function

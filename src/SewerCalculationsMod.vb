@@ -285,13 +285,14 @@ GetOut:
 
 
             'Get cust total readings excess.
-            minReadingBox = "_txtMinReading" & (pBSUsageNo + 1) & "_" & (pBSBaseNo - 1)
-            ' The control name pairs usage index + 1 with base index − 1. Val returns 0 for blank
-            ' or non-numeric text, which means no allowance. If no control has that name, indexing
-            ' (0) throws and the catch block handles it.
+            minReadingBox = "_txtMinReading" & (pBSUsageNo + 1) & "_" & ThisCustTypeNdx
+            ' The control name pairs usage index + 1 with the customer type's list. Val returns 0
+            ' for blank or non-numeric text, which means no allowance. If no control has that name,
+            ' indexing (0) throws and the catch block handles it.
             minReading = Val(FormMain.Controls.Find(minReadingBox, True)(0).Text)
-            If totalReadings > minReading Then
-
+            ' Readings below the allowance use up only what they have, so the usage is 0.
+            If totalReadings < minReading Then
+                minReading = totalReadings
             End If
 
             ' A blank or non-numeric units box gives 0 from Val. It is replaced by 1 so the
@@ -301,7 +302,7 @@ GetOut:
                 minReadingMultiplier = 1
             End If
 
-            usageRounding = "_cboUsageRounding" & (pBSUsageNo + 1) & "_" & (pBSBaseNo - 1)
+            usageRounding = "_cboUsageRounding" & (pBSUsageNo + 1) & "_" & ThisCustTypeNdx
             usageRounding = FormMain.Controls.Find(usageRounding, True)(0).Text
 
             ' Example: 1250 readings, a 200 minimum and 100 units give 10.5. "Ceiling" makes that
@@ -315,7 +316,7 @@ GetOut:
                 usage = workUsage
             End If
 
-            minReadingBox = "_txtItemForUsage" & (pBSUsageNo + 1) & "Price_" & (pBSBaseNo - 1)
+            minReadingBox = "_txtItemForUsage" & (pBSUsageNo + 1) & "Price_" & ThisCustTypeNdx
             ' D is read from the per-item usage price box; Val turns non-numeric text into 0.
             ' Example: 11 units at 2.50 gives 27.50.
             D = Val(FormMain.Controls.Find(minReadingBox, True)(0).Text)
@@ -669,9 +670,8 @@ GetOutFunction:
                 SewerStartDateStr = Left(ListWorkAR(UBound(ListWorkAR)), 2) & "/" & Mid(ListWorkAR(UBound(ListWorkAR)), 3, 2) & "/" & Right(ListWorkAR(UBound(ListWorkAR)), 2)
                 SewerRateStartDate = CDate(SewerStartDateStr)
                 ' The cutoff is day 1 of month (rate start month + rate months) in the current
-                ' year. For example, 3 + 3 gives month 6. A sum above 12 makes CDate throw, and
-                ' the catch block handles it.
-                SewerRateStartDateOK = CDate(CStr(FormMain.nudSewerRateMonthStart.Value + FormMain.nudSewerRateMonths.Value) & "/01/" & CStr(Today.Year))
+                ' year. For example, 3 + 3 gives month 6, and 11 + 3 gives February of next year.
+                SewerRateStartDateOK = DateSerial(Today.Year, FormMain.nudSewerRateMonthStart.Value + FormMain.nudSewerRateMonths.Value, 1)
 
                 newDateMonth = SewerRateStartDate.Month
 

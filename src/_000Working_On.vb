@@ -138,12 +138,9 @@ Module _000Working_On
                     pSalesTaxCodeRef_ListIDAdd, pTermsRef_FullNameAdd, pTermsRef_ListIDAdd, False, pOutReason)
 
                 If Not rtnval Then GoTo get0
-                ' The add request is held in the ICustomerRet variable so it can be passed as the
-                ' target of CopyDataExtents, and it is handed back through pOutCustomerAdd
-                ' afterwards.
-                pParentCustoomerRet = pOutCustomerAdd
+                ' CustomerAddSub hands back the customer it added in pParentCustoomerRet, and the
+                ' custom fields are copied onto that customer.
                 rtnval = CopyDataExtents(pCustomerRet, pParentCustoomerRet, pOutReason)
-                pOutCustomerAdd = pParentCustoomerRet ' should be pdome all calls to this function
                 ' A failed data-extension copy does not change the outcome; the function still
                 ' returns True, with the failure text left in pOutReason.
                 If Not rtnval Then i = i

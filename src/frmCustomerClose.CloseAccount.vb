@@ -209,9 +209,6 @@ CustFound:
                                         Next
                                         ndxAR = ndxAR
                                     End If
-                                    ' After the search, CustomerRet holds the matched meter record
-                                    ' when the loop left on a match.
-                                    MeterCustomerRet = CustomerRet      'how do I know which Meter to grab if more than one in the customer
                                     ' The meter update and the link delete both need the meter's
                                     ' ListID, so a blank ID stops the close.
                                     If Len(MeterListID) = 0 Then

@@ -32,9 +32,10 @@ Partial Friend Class frmCustomerClose
             myFind = "Populate Lst Customers Entered " & FormMain.cboCFCustMeterLink.Text
             fnDebug(myFind, 5, False, True, True, False, False, False, 3000000)
             Me.lstCustomers.Items.Clear()
-            myDelimiterStart = FormMain.cboAccntNoCloseSuffixDelimiter.Text
+            myDelimiterStart = FormMain.cboAccntNoCloseSuffixDelimiter.Text.Replace("~", " ")
             ' A multi-character setting is split into its first and last characters, e.g. "[]"
-            ' gives start "[" and end "]"; a single character such as "~" leaves the end empty.
+            ' gives start "[" and end "]"; a single character such as "-" leaves the end empty,
+            ' and "~" stands for a space, as in the account numbers the close gives.
             If myDelimiterStart.Length > 1 Then
                 myDelimiterEnd = Strings.Right(myDelimiterStart, 1)
                 myDelimiterStart = Strings.Left(myDelimiterStart, 1)

@@ -508,8 +508,9 @@ DiaErr1:
                     rS = Mid(rS, Len(FormSettings.txtMeterPrefixDefault.Text) + 1, 3)
                     MtrsAR(J) = rS
                     If J > 0 Then
+                        ' The type was just stored at J, so a match before J is another meter of that type.
                         FoundNdx = Array.IndexOf(MtrsAR, rS)
-                        If FoundNdx < 0 Then
+                        If FoundNdx < J Then
                             For dJ = 0 To J - 1
                                 If rS = MtrsAR(dJ) Then
                                     Msg = "Meters must be of different types " & rS

@@ -258,6 +258,8 @@ Friend Class frmQBFiles
                 If ub > 0 Then sAR(ub) = ""
                 OutFN = Join(sAR, "\")
                 If VB.Right(OutFN, 1) <> "\" Then OutFN = OutFN & "\"
+                ' Path and file name give the file the unattended open uses.
+                FormMain.txtQBFFn.Text = If(ub > 0, OutFN, "") & Outpth
             End If
         End If
         ' Yes saves the settings, starts a fresh copy of this program's exe from its own folder,

@@ -235,9 +235,9 @@ ExitFunction:
                 fnDebug(mPrpS, , , True, True)
                 Call DoErrorsNoReturn(Msg, "WARNING" & vbTab & vbTab & Msg)
                 pOutNotDelCnt += 1  'annoying msg
-                End
+                Continue For
             End If
-            ' One is added per response handled by the loop.
+            ' One is added per response whose delete succeeded.
             pOutDelCnt += 1
             On Error GoTo ErrorHandler
         Next

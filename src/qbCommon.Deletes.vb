@@ -341,7 +341,7 @@ ErrorHandler:
 
     End Function
     ''' <summary>
-    ''' Copies each plain line of InvoiceRet into InvoiceLineAdd, dividing its amount by pDivideBy
+    ''' Copies each plain line of InvoiceRet into a new line of InvoiceAdd, dividing its amount by pDivideBy
     ''' and optionally applying the invoice date. It returns True only when every line completes
     ''' without error.
     ''' </summary>
@@ -412,6 +412,9 @@ ErrorHandler:
                 D = Math.Round(D, 2)
                 Txt4 = Format(D, "0.00")
 
+                ' Each copied line gets its own line add on the invoice.
+                orInvoiceLineAdd = InvoiceAdd.ORInvoiceLineAddList.Append()
+                InvoiceLineAdd = orInvoiceLineAdd.InvoiceLineAdd
                 QBSetValFN(InvoiceLineAdd.ItemRef, txt1)
                 QBSetVal(InvoiceLineAdd.Amount, Txt4, "")
                 QBSetVal(InvoiceLineAdd.Quantity, Txt2, "")

@@ -17,7 +17,7 @@ Public Class CustomerTests
 
     Private Function NextAccnt(pAccnt As String, pDelim As String, ByRef pSuffix As String, ByRef pNo As Integer, ByRef pWhy As String) As Integer
         TestEnv.Ready()
-        Dim rows() As String = {"1001", "2002", "1001-1", "3003<2>", "1001-3", "3003"}
+        Dim rows() As String = {"1001", "2002", "1001-1", "3003<2>", "1001-3", "3003", "10015-7", "4004", "4004 2"}
         CustomerFNAR = rows.Select(Function(r) "Cust " & r).ToArray()
         CustomerAccntNoAR = rows
         FormMain.cboAccntNoCloseSuffixPattern.Text = "00"
@@ -32,6 +32,7 @@ Public Class CustomerTests
     <InlineData("1001", "-", 4, "-04", 4)>
     <InlineData("2002", "-", 1, "-01", 1)>
     <InlineData("3003", "<>", 3, "<03>", 3)>
+    <InlineData("4004", "~", 8, " 03", 3)>
     Public Sub GetCustomerNdxBasedOnHighAccntNo_NextSuffixAfterTheHighest(accnt As String, delim As String, ndx As Integer, suffix As String, no As Integer)
         Dim sfx As String = "", n As Integer, why As String = ""
         Assert.Equal(ndx, NextAccnt(accnt, delim, sfx, n, why))

@@ -51,6 +51,14 @@ Public Class JobsCustomerTests
         MeterSettings()
         FormCustomerNew.Logical_Form_Load()
         FormCustomerNew.lstCustomersFree.SelectedItem = FormCustomerNew.lstCustomersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("Cole, Carl"))
+        ' two meters of one type (the three characters after the prefix, "000") are refused
+        Dim meters = FormCustomerNew.lstMetersFree.Items.Cast(Of Object).Select(Function(i) CStr(i)).ToList()
+        FormCustomerNew.lstMetersFree.SetSelected(meters.FindIndex(Function(i) i.Contains("MTR0001")), True)
+        FormCustomerNew.lstMetersFree.SetSelected(meters.FindIndex(Function(i) i.Contains("MTR0003")), True)
+        Dim shown As List(Of String) = JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormCustomerNew, "cmdAdd_Click"))
+        Assert.Contains(shown, Function(m) m.EndsWith("Meters must be of different types 000"))
+        Assert.NotEqual("Cole, Carl", JobsEnv.CF("MTR0001", "MeterLink"))
+        FormCustomerNew.lstMetersFree.ClearSelected()
         FormCustomerNew.lstMetersFree.SelectedItem = FormCustomerNew.lstMetersFree.Items.Cast(Of Object).First(Function(i) CStr(i).Contains("MTR0003"))
         JobsEnv.Dialogs("OK", Sub() JobsEnv.Click(FormCustomerNew, "cmdAdd_Click"))
         Assert.Equal("Cole, Carl", JobsEnv.CF("MTR0003", "MeterLink"))
@@ -204,5 +212,31 @@ Public Class JobsCustomerTests
             JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))
         End Try
         Assert.DoesNotContain("Cached Fee", File.ReadAllText(cache & ItemsCacheFN))
+    End Sub
+
+    ''' <summary>The items cache keeps each item custom field in its own slot, and a group item stays a group, with the items after it, once the cache is written and read again.</summary>
+    <Fact>
+    Public Sub ListCache_KeepsGroupsAndItemCustomFields()
+        JobsEnv.Ready()
+        Dim cache As String = ProdPath.Replace("\", "/") & "Cache/", t As String = vbTab
+        File.WriteAllLines(cache & ItemsCacheFN, {
+            "!CUSTITEMDICT" & t & "INDEX" & t & "LABEL" & t & "INUSE", "CUSTITEMDICT" & t & "0" & t & "Zone" & t & "Y", "CUSTITEMDICT" & t & "1" & t & "Units" & t & "Y",
+            "!INVITEM" & t & "NAME" & t & "LISTID" & t & "INVITEMTYPE" & t & "CUSTFLD1" & t & "CUSTFLD2",
+            "INVITEM" & t & "Water Pack" & t & "20-90" & t & "GRP", "ENDGRP",
+            "INVITEM" & t & "Fee A" & t & "20-91" & t & "SERV" & t & "North" & t & "1000",
+            "INVITEM" & t & "Fee B" & t & "20-92" & t & "SERV", "INVITEM" & t & "Fee C" & t & "20-93" & t & "SERV"})
+        Dim keepCFs() As String = CustFld4ItemsAR
+        CustFld4ItemsAR = {"Units", "Zone"}
+        Try
+            Assert.True(BuildListARsFromCache())
+            Assert.Equal({"1000", "North"}, {ItemXCustomFldValuesAR(0, 1), ItemXCustomFldValuesAR(1, 1)})
+            Assert.True(DoItemsCacheWriteIIF())
+            Assert.True(BuildListARsFromCache())
+            Assert.Equal({"Water Pack", "Fee A", "Fee B", "Fee C"}, ItemXFNAR.Take(ItemXNdx))
+            Assert.Equal(CShort(Interop.QBFC16.ENORItemRet.orirItemGroupRet), ItemXTypeAR(0))
+        Finally
+            CustFld4ItemsAR = keepCFs
+            JobsEnv.Dialogs("OK", Sub() FormMain.QBInit(""))
+        End Try
     End Sub
 End Class

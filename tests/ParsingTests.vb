@@ -47,6 +47,7 @@ Public Class ParsingTests
     <Theory>
     <InlineData("5,3", "EFG")>
     <InlineData("8,3", "HIJ")>
+    <InlineData("10,1", "J")>
     <InlineData("5,0,8", "EFGH")>
     <InlineData("7,,10", "GHIJ")>
     <InlineData("9,5", "")>

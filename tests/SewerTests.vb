@@ -53,6 +53,21 @@ Public Class SewerTests
     End Sub
 
     <Fact>
+    Public Sub CalcSewerUsage_BelowTheMinimumIsNoUsage_ItemBoxesOfTheCustomerTypesList()
+        OpenSheet()
+        FormMain.txtSewerStartMonthInd.Text = "apr*"
+        Dim why As String = ""
+        FormMain.Controls.Find("_txtMinReading1_0", True)(0).Text = "2000"
+        Assert.Equal("25.00 0.00 1450", Sewer(2, "Ceiling", why))
+        ' base item at index 0 and usage item 2 at index 1 of customer type 0: (1450 - 450) / 100 = 10 units at 1.00
+        FormMain.Controls.Find("_txtMinReading2_0", True)(0).Text = "450"
+        FormMain.Controls.Find("_txtItemForUsage2Price_0", True)(0).Text = "1.00"
+        Dim outUsage As String = ""
+        Assert.True(SewerCalculationsMod.CalcSewerUsage(ExcelStuffM.WS, 2, 0, 1, outUsage, why), why)
+        Assert.Equal("25.00 10.00 1450", outUsage)
+    End Sub
+
+    <Fact>
     Public Sub CalcSewerUsage_MissingMonthGivesTheFallbackFees()
         OpenSheet()
         FormMain.txtSewerStartMonthInd.Text = "6"

@@ -138,6 +138,7 @@ Public Class JobsBillingTests
             .txtSewerItemKeyWord.Text = "Sewer"
             .txtSewerStartMonthInd.Text = "Dec*"
             .nudSewerRateMonths.Value = 3
+            .nudSewerRateMonthStart.Value = 11 ' the rate's cutoff month wraps into next year (the warning is answered Yes)
             .txtSewerFee.Text = "25.00" : .txtSewerMissingFee.Text = "40.00" : .txtSewerMissingUsageFee.Text = "0.00"
         End With
         items(0).Text = "Sewer Usage" : items(1).Text = "Sewer Base"
@@ -146,7 +147,7 @@ Public Class JobsBillingTests
         Try
             Run("Sewer.csv", "TiersSewer.csv")
         Finally
-            FormMain.cboCFCustSewerRate.Text = ""
+            FormMain.cboCFCustSewerRate.Text = "" : FormMain.nudSewerRateMonthStart.Value = 1
             For i As Integer = 0 To 6
                 If i <> 2 AndAlso i <> 3 Then items(i).Text = ""
             Next
